@@ -1,0 +1,7 @@
+''' <summary>
+''' SteamAPI is 0, the default for an unassigned import service.
+''' </summary>
+Public Enum EnumGamesImportService
+    SteamAPI
+    XboxAPI
+End Enum

@@ -1,0 +1,59 @@
+Partial Class GameEditorForm
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents KComboBoxDLCParent As ComponentFactory.Krypton.Toolkit.KryptonComboBox
+    Friend WithEvents KCheckBoxDLC As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KLblParentGame As ComponentFactory.Krypton.Toolkit.KryptonLabel
+
+    Friend WithEvents KryptonPanel5 As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents KryptonBorderEdge1 As ComponentFactory.Krypton.Toolkit.KryptonBorderEdge
+    Friend WithEvents KCheckListGenres As ComponentFactory.Krypton.Toolkit.KryptonCheckedListBox
+    Friend WithEvents LockGenre As UCLock
+    Friend WithEvents KLblGenre As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KBtnPSimpleProvider As ComponentFactory.Krypton.Toolkit.KryptonDropButton
+    Friend WithEvents KLinkSeeGameGiantBomb As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents KLinkSeeGameGamesDB As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents KLinkSeeGameAmazon As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents KCtxMenuCover As ComponentFactory.Krypton.Toolkit.KryptonContextMenu
+    Friend WithEvents KCtxMenuHeadCover As ComponentFactory.Krypton.Toolkit.KryptonContextMenuHeading
+    Friend WithEvents KryptonContextMenuItems5 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KCtxMenuCoverPaste As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KryptonContextMenuSeparator1 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuSeparator
+    Friend WithEvents KCtxMenuCoverClear As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents RemoveGiantBombLink As PictureBox
+    Friend WithEvents RemoveGamesDBLink As PictureBox
+    Friend WithEvents KLblWebLinks As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KLinkIsthereAnyDeal As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents RemoveSteamLink As PictureBox
+    Friend WithEvents KLinkSeeGameSteam As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents KDetailsPersonalPage As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KLblGameStatus As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KComboBoxStatus As JDHSoftware.Krypton.Toolkit.KryptonUltraComboBox.KryptonUltraComboBox
+    Friend WithEvents KTextBoxExecutable As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents BtnSpecExecutableFind As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents KLblMin As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KTimePlayedMinutes As ComponentFactory.Krypton.Toolkit.KryptonNumericUpDown
+    Friend WithEvents LockTimePlayed As UCLock
+    Friend WithEvents KTimePlayedHours As ComponentFactory.Krypton.Toolkit.KryptonNumericUpDown
+    Friend WithEvents KryptonLabel16 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KLblTimePlayed As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents LockPurchasePrice As UCLock
+    Friend WithEvents KNumericUpDownPurchasePrice As ComponentFactory.Krypton.Toolkit.KryptonNumericUpDown
+    Friend WithEvents KryptonLabel14 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KLblPurchasePrice As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KComboBoxFormat As JDHSoftware.Krypton.Toolkit.KryptonUltraComboBox.KryptonUltraComboBox
+    Friend WithEvents KLblFormat As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents LockRating As UCLock
+    Friend WithEvents KComboBoxESD As JDHSoftware.Krypton.Toolkit.KryptonUltraComboBox.KryptonUltraComboBox
+    Friend WithEvents KLblESD As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KTextBoxCDKey As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonLabel3 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents LockPurchaseDate As UCLock
+    Friend WithEvents KLblRate As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents RatingBar1 As JDHSoftware.Krypton.Toolkit.RatingBar.RatingBar
+    Friend WithEvents KLblRating As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KDateTimePurchase As ComponentFactory.Krypton.Toolkit.KryptonDateTimePicker
+    Friend WithEvents KLblPurchaseDate As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents LockStore As UCLock
+    Friend WithEvents KComboBoxStore As JDHSoftware.Krypton.Toolkit.KryptonUltraComboBox.KryptonUltraComboBox
+End Class

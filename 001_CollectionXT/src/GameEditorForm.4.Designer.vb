@@ -1,0 +1,53 @@
+Partial Class GameEditorForm
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents KLblStore As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KComboBoxWishlistPriority As JDHSoftware.Krypton.Toolkit.KryptonUltraComboBox.KryptonUltraComboBox
+    Friend WithEvents KLblWishlistPriority As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KRadioWishlist As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents KRadioCollection As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents KLblCollection As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KLblTags As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KCheckedListBoxTags As ComponentFactory.Krypton.Toolkit.KryptonCheckedListBox
+    Friend WithEvents KLblExecPath As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents PictureBoxLinkSteam As PictureBox
+    Friend WithEvents KCtxMenuItemIGDB As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KDetailedPriceHistory As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KDGWPriceHistory As ComponentFactory.Krypton.Toolkit.KryptonDataGridView
+    Friend WithEvents KryptonGroup2 As ComponentFactory.Krypton.Toolkit.KryptonGroup
+    Friend WithEvents KryptonHeader1 As ComponentFactory.Krypton.Toolkit.KryptonHeader
+    Friend WithEvents BtnSpecDeletePH As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents BtnSpecEditPH As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents BtnSpecAddPH As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents PHDate As DataGridViewTextBoxColumn
+    Friend WithEvents PHPrice As ComponentFactory.Krypton.Toolkit.KryptonDataGridViewTextBoxColumn
+    Friend WithEvents PHStore As DataGridViewTextBoxColumn
+    Friend WithEvents PHWebsite As DataGridViewTextBoxColumn
+    Friend WithEvents RemoveIGDBLink As PictureBox
+    Friend WithEvents KLinkSeeGameIGDB As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents KryptonPage1 As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KPictureBoxPfDep As JDHSoftware.Krypton.Toolkit.KryptonPictureBox.KryptonPictureBox
+    Friend WithEvents KryptonHeader2 As ComponentFactory.Krypton.Toolkit.KryptonHeader
+    Friend WithEvents KryptonHeader4 As ComponentFactory.Krypton.Toolkit.KryptonHeader
+    Friend WithEvents KryptonPanel1 As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents KLblSimpleRelDate As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KSimpleCover As JDHSoftware.Krypton.Toolkit.KryptonPictureBox.KryptonPictureBox
+    Friend WithEvents KlblSimpleTitle As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KLblSimpleDescription As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KLblFrontCover As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents LockCover As UCLock
+    Friend WithEvents PictureBoxReset As PictureBox
+    Friend WithEvents PictureBoxZoom As PictureBox
+    Friend WithEvents KPictureBoxFrontCover As JDHSoftware.Krypton.Toolkit.KryptonPictureBox.KryptonPictureBox
+    Friend WithEvents KryptonLabel2 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KPictBoxBackdrop As JDHSoftware.Krypton.Toolkit.KryptonPictureBox.KryptonPictureBox
+    Friend WithEvents KryptonCommand1 As ComponentFactory.Krypton.Toolkit.KryptonCommand
+    Friend WithEvents KCtxMenuCoverCopy As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents LockBackdrop As UCLock
+    Friend WithEvents PictureBoxZoomPfCover As PictureBox
+    Friend WithEvents PictureBoxZoomBackDrop As PictureBox
+    Friend WithEvents KBtnSetLastPrice As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KDateTimeEndPlay As ComponentFactory.Krypton.Toolkit.KryptonDateTimePicker
+    Friend WithEvents KDateTimeStartPlay As ComponentFactory.Krypton.Toolkit.KryptonDateTimePicker
+    Friend WithEvents KLblEndPlay As ComponentFactory.Krypton.Toolkit.KryptonLabel
+End Class

@@ -1,0 +1,21 @@
+Imports Manina.Windows.Forms
+Imports CollectionXT.Data
+Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
+
+''' <summary>
+''' Groups tiles by the store column text.
+''' </summary>
+Public Class ImageListViewESDGrouper
+    Implements ImageListView.IGrouper
+
+    Public Function GetGroupInfo(item As ImageListViewItem) As ImageListView.GroupInfo Implements ImageListView.IGrouper.GetGroupInfo
+        Dim val As String = item.SubItems.Item(GamesColumn.ColumnESD.ToString).Text
+        If val Is Nothing Then
+            ' Integer.MaxValue as order places the missing-value group after all others.
+            Return New ImageListView.GroupInfo(LangManager.Instance.GetString("UnknownIndeterminateGenre"), Integer.MaxValue)
+        Else
+            ' Equal texts share a hash code, so they land in one group.
+            Return New ImageListView.GroupInfo(val, val.GetHashCode)
+        End If
+    End Function
+End Class

@@ -1,0 +1,25 @@
+Imports Manina.Windows.Forms
+
+''' <summary>
+''' Sorts tiles by genre text.
+''' </summary>
+Public Class ImageListViewGenreComparer
+    Implements Collections.Generic.IComparer(Of ImageListViewItem)
+
+    Public Function Compare(x As ImageListViewItem, y As ImageListViewItem) As Integer Implements IComparer(Of ImageListViewItem).Compare
+        ' A Nothing item sorts after any real item, and two Nothings are equal.
+        If x Is Nothing AndAlso y Is Nothing Then
+            Return 0
+        ElseIf x Is Nothing AndAlso y IsNot Nothing Then
+            Return 1
+        ElseIf x IsNot Nothing AndAlso y Is Nothing Then
+            Return -1
+        Else
+            Dim vx As String = CStr(x.SubItems.Item(GamesColumn.ColumnGenre.ToString).Text)
+            Dim vy As String = CStr(y.SubItems.Item(GamesColumn.ColumnGenre.ToString).Text)
+            ' Both genre texts must be non-null here; the comparison is culture-sensitive and
+            ' case-aware.
+            Return vx.CompareTo(vy)
+        End If
+    End Function
+End Class

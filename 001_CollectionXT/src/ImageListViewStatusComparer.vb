@@ -1,0 +1,24 @@
+Imports Manina.Windows.Forms
+
+''' <summary>
+''' Sorts tiles by status value rather than by the displayed status text.
+''' </summary>
+Public Class ImageListViewStatusComparer
+    Implements Collections.Generic.IComparer(Of ImageListViewItem)
+
+    Public Function Compare(x As ImageListViewItem, y As ImageListViewItem) As Integer Implements IComparer(Of ImageListViewItem).Compare
+        ' A Nothing item sorts after any real item, and two Nothings are equal.
+        If x Is Nothing AndAlso y Is Nothing Then
+            Return 0
+        ElseIf x Is Nothing AndAlso y IsNot Nothing Then
+            Return 1
+        ElseIf x IsNot Nothing AndAlso y Is Nothing Then
+            Return -1
+        Else
+            Dim vx As String = CStr(x.SubItems.Item(GamesColumn.ColumnStatus.ToString).Text)
+            Dim vy As String = CStr(y.SubItems.Item(GamesColumn.ColumnStatus.ToString).Text)
+            ' Both texts go through the same translation, so ordering follows the status value.
+            Return StatusTranslation.GetGameStatusValue(vx).CompareTo(StatusTranslation.GetGameStatusValue(vy))
+        End If
+    End Function
+End Class

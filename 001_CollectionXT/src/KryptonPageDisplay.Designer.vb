@@ -1,0 +1,4 @@
+Partial Class KryptonPageDisplay
+    Inherits ComponentFactory.Krypton.Navigator.KryptonPage
+
+End Class

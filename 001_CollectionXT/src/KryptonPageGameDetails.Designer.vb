@@ -1,0 +1,4 @@
+Partial Class KryptonPageGameDetails
+    Inherits ComponentFactory.Krypton.Navigator.KryptonPage
+
+End Class

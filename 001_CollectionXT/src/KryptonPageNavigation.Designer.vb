@@ -1,0 +1,4 @@
+Partial Class KryptonPageNavigation
+    Inherits ComponentFactory.Krypton.Navigator.KryptonPage
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class MainForm
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents KRibbonNavigation As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonDisplay As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupSeparator4 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+    Friend WithEvents KryptonRibbonGroupTriple10 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonDataGridView As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonThumbnails As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupSeparator5 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+    Friend WithEvents KryptonRibbonGroupTriple11 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonStats As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonDetails As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonGroupToolsDatabase As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple12 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonDatabaseOps As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupTriple13 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KryptonRibbonGroupSeparator6 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+    Friend WithEvents KRibbonGroupViewActions As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple2 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonHideAll As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonShowAll As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonContextSearch As ComponentFactory.Krypton.Ribbon.KryptonRibbonContext
+    Friend WithEvents KryptonContextMenuHeading1 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuHeading
+    Friend WithEvents KCtxtMenuItemNewGame As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents BtnSpecAppMenuExit As ComponentFactory.Krypton.Ribbon.ButtonSpecAppMenu
+    Friend WithEvents KRibbonTabSearch As ComponentFactory.Krypton.Ribbon.KryptonRibbonTab
+    Friend WithEvents KryptonRibbonSearchTabGroupSearch As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonSearchTabGroupFilter As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KRibbonQATBtnLang As ComponentFactory.Krypton.Ribbon.KryptonRibbonQATButton
+    Friend WithEvents KryptonRibbonSearchTabGroupClose As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple16 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KryptonRibbonGroupButton3 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupTriple17 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonSearchTabNameField As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupLines3 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLines
+    Friend WithEvents KryptonRibbonSearchTabLblColumn As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLabel
+    Friend WithEvents KryptonRibbonSearchTabLblOp As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLabel
+    Friend WithEvents KryptonRibbonSearchTabLblVal As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLabel
+    Friend WithEvents KryptonRibbonGroupLines2 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLines
+    Friend WithEvents KRibbonComboBoxFilterColumns As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupComboBox
+    Friend WithEvents KRibbonComboBoxFilterOperations As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupComboBox
+    Friend WithEvents KRibbonTextBoxFilterValue As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTextBox
+    Friend WithEvents KryptonRibbonGroupTriple15 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonBtnAddEditFilter As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupSeparator7 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+    Friend WithEvents KryptonRibbonGroupTriple18 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonBtnClearFilters As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonGalleryRange1 As ComponentFactory.Krypton.Ribbon.KryptonGalleryRange
+    Friend WithEvents KryptonGalleryRange2 As ComponentFactory.Krypton.Ribbon.KryptonGalleryRange
+    Friend WithEvents ToolStripStatusFilters As System.Windows.Forms.ToolStripStatusLabel
+End Class

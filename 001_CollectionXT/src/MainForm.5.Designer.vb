@@ -1,0 +1,52 @@
+Partial Class MainForm
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents KRibbonGroupHelpSupport As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple20 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonForums As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonReportBug As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonFeatures As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupSeparator11 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+    Friend WithEvents KryptonRibbonGroupTriple22 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonDALNOLIXHome As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonTwitter As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonEditList As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KCtxMenuEditLists As ComponentFactory.Krypton.Toolkit.KryptonContextMenu
+    Friend WithEvents KryptonContextMenuItems3 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KCtxEditListPlatform As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KCtxEditListDeveloper As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KCtxEditListStore As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KCtxEditListPublisher As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents StatusStripSeparator1 As MinoLix.Krypton.Toolkit.StatusStripSeparator
+    Friend WithEvents ToolStripLblTotalDisplayed As ToolStripStatusLabel
+    Friend WithEvents KryptonRibbonGroupLines5 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLines
+    Friend WithEvents KRibbonFilterPredicateAnd As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonFilterPredicateOr As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonFilterPredicateNot As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonComboBoxFilterValue As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupComboBox
+    Friend WithEvents KRibbonDateTimeFilterValue As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupDateTimePicker
+    Friend WithEvents KRibbonGroupLayouts As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple23 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonRestoreLastSavedLayout As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonRestoreDefaultLayout As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonChangeLayout As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupSeparator12 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+    Friend WithEvents KryptonRibbonGroupTriple24 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonSaveCurrentLayout As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KCtxLayouts As ComponentFactory.Krypton.Toolkit.KryptonContextMenu
+    Friend WithEvents KCtxLayoutBuiltInMenuHeading As ComponentFactory.Krypton.Toolkit.KryptonContextMenuHeading
+    Friend WithEvents KCtxLayoutBuiltInMenuItems As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KCtxLayoutCustomsHeading As ComponentFactory.Krypton.Toolkit.KryptonContextMenuHeading
+    Friend WithEvents KCtxLayoutCustomsMenuItems As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KryptonContextMenuItems2 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KryptonContextMenuHeading4 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuHeading
+    Friend WithEvents KRibbonBtnRestore As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupSeparator13 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+    Friend WithEvents KryptonRibbonGroupTriple25 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonCustomizeCell As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonContextCustomize As ComponentFactory.Krypton.Ribbon.KryptonRibbonContext
+    Friend WithEvents KRibbonTabCustomize As ComponentFactory.Krypton.Ribbon.KryptonRibbonTab
+    Friend WithEvents KryptonRibbonGroup1 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupLines6 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLines
+    Friend WithEvents KRibbonCellsLblCells As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLabel
+End Class

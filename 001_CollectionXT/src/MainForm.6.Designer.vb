@@ -1,0 +1,52 @@
+Partial Class MainForm
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents KRibbonCellsComboBox As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupComboBox
+    Friend WithEvents KryptonRibbonGroupTriple26 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonCellsChangeStyle As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonCellsPagesAsGrid As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KCtxCells As ComponentFactory.Krypton.Toolkit.KryptonContextMenu
+    Friend WithEvents KCtxCellsItems As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KryptonRibbonGroup2 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple27 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonCellsClose As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents BgWorkerUpdates As System.ComponentModel.BackgroundWorker
+    Friend WithEvents KRibbonContactUs As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroup3 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple28 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonHTMLTemplate As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KCtxMenuDetailsTemplates As ComponentFactory.Krypton.Toolkit.KryptonContextMenu
+    Friend WithEvents KCtxDetailsTemplatesBuiltInHeading As ComponentFactory.Krypton.Toolkit.KryptonContextMenuHeading
+    Friend WithEvents KCtxDetailsTemplatesItems As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KCtxEditListGenre As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KCtxEditListTag As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KCtxGridMenuItemEditTags As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KRibbonTotals As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonBtnCancelEditFilter As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonBtnDisplayFilters As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents ToolStripLblDLCAgr As ToolStripStatusLabel
+    Friend WithEvents StatusStripSeparatorDLCAgr As JDHSoftware.Krypton.Toolkit.StatusStripSeparator
+    Friend WithEvents KCtxGridMenuSepAmazon As ComponentFactory.Krypton.Toolkit.KryptonContextMenuSeparator
+    Friend WithEvents KCtxGridMenuItemAmazon As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KryptonContextMenuSeparator1 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuSeparator
+    Friend WithEvents KryptonContextMenuSeparator2 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuSeparator
+    Friend WithEvents KCtxEditListFormat As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KRibbonRandomGame As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupSeparator14 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+    Friend WithEvents KryptonRibbonGroupTriple29 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRBtnImportConfig As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KCtxImportConfig As ComponentFactory.Krypton.Toolkit.KryptonContextMenu
+    Friend WithEvents KryptonContextMenuItems4 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KryptonContextMenuHeading5 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuHeading
+    Friend WithEvents KCtxImportConfigSteam As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents ToolStripStatusTimeTracking As ToolStripStatusLabel
+    Friend WithEvents StatusStripSepTT As JDHSoftware.Krypton.Toolkit.StatusStripSeparator
+    Friend WithEvents KRibbonGpTracking As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
+    Friend WithEvents KryptonRibbonGroupTriple30 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
+    Friend WithEvents KRibbonBtnAutoTimeTrack As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KryptonRibbonGroupButton2 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents TimerTracker As Timer
+    Friend WithEvents KCtxGridMItemEditStatus As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
+    Friend WithEvents KCtxGridMenuEditStatusItems As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents KryptonRibbonGroupSeparator15 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members, so it behaves as a plain Object.
+''' </summary>
+Public Class RenderFlatToolstrip
+
+End Class

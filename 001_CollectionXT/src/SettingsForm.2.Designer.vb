@@ -1,0 +1,53 @@
+Partial Class SettingsForm
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents KLblGamesNavigation As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KLblGamesGrid As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KLblGamesTreeview As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KCheckBoxGridStatsChangeOnNav As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KCheckBoxWishlistPriorityPurchased As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KCheckBoxFoldersCounters As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PictureBox10 As PictureBox
+    Friend WithEvents KComboBoxLoggingThreshold As ComponentFactory.Krypton.Toolkit.KryptonComboBox
+    Friend WithEvents KLblLoggingThreshold As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KCheckBoxLoadSaveFilters As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PictureBox5 As PictureBox
+    Friend WithEvents KryptonGroup1 As ComponentFactory.Krypton.Toolkit.KryptonGroup
+    Friend WithEvents KCheckBoxDLCTreeGrid As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonHeaderForm1 As JDHSoftware.Krypton.Toolkit.KryptonHeaderForm.KryptonHeaderForm
+    Friend WithEvents KryptonPanel As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents KryptonPanel2 As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents KryptonBorderEdge1 As ComponentFactory.Krypton.Toolkit.KryptonBorderEdge
+    Friend WithEvents KCheckBoxDLCAggregateData As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KGroupBoxStats As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KCheckBoxStatsPfColors As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PictureBox6 As PictureBox
+    Friend WithEvents KryptonPageParsers As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KGroupBoxGiantBomb As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents PictureBox11 As PictureBox
+    Friend WithEvents KTextBoxGiantBombCode As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KLblGiantBombIntro2 As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KLinkLblGiantBombCode As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents KLblGiantBombIntro As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KLblGiantBombCode As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KLblGiantBombApiKey As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents BtnSpecCheckGBCode As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents KGroupBoxProviders As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents PictureBox12 As PictureBox
+    Friend WithEvents KComboGamesProvider As ComponentFactory.Krypton.Toolkit.KryptonComboBox
+    Friend WithEvents KLblProvider As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KBtnDeleteGBKey As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents KLblTitleGames As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KCheckBoxEnableStoreIcons As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KRadioBtnStartupRandomG As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents KRadioBtnStartupFirstG As ComponentFactory.Krypton.Toolkit.KryptonRadioButton
+    Friend WithEvents KLblAtStartup As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KryptonGroupBox1 As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KryptonLabel1 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KTextBoxXboxApi As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KryptonWrapLabel1 As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KryptonLinkLabel1 As ComponentFactory.Krypton.Toolkit.KryptonLinkLabel
+    Friend WithEvents KryptonWrapLabel2 As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents PictureBox13 As PictureBox
+End Class

@@ -1,0 +1,56 @@
+Partial Class SettingsForm
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents KryptonNavigator1 As ComponentFactory.Krypton.Navigator.KryptonNavigator
+    Friend WithEvents KryptonPageInterface As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KBtnSave As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KryptonPage3 As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KGroupBoxLayout As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents PictureBox3 As PictureBox
+    Friend WithEvents KComboBoxCellsStyle As ComponentFactory.Krypton.Toolkit.KryptonComboBox
+    Friend WithEvents KLblBarStyle As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KCheckBoxRearrangeWorkSpace As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonPageUpdates As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KGroupBoxAppUpdates As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KLblPrivateBuildsInfo As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KTextBoxPrivateBuildsCode As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KLblPrivateBuildsCode As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KCheckBoxBetaBuilds As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PictureBox4 As PictureBox
+    Friend WithEvents KLblCheckUpdates As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KCheckBoxAutoCheckUpdates As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PictureBoxPrivateBuildsCode As PictureBox
+    Friend WithEvents BGWorkerBetaValidation As System.ComponentModel.BackgroundWorker
+    Friend WithEvents KryptonPageCloud As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KGroupBoxCloud As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KLblCloudSyncIntro As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KTextBoxCloudKey As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KLblCloudKey As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents PictureBox7 As PictureBox
+    Friend WithEvents KBtnCloudLogIn As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KryptonPageReports As ComponentFactory.Krypton.Navigator.KryptonPage
+    Friend WithEvents KGroupBoxErrors As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents PictureBox9 As PictureBox
+    Friend WithEvents KGroupBoxAnalytics As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KCheckBoxAnalyticsData As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PictureBox8 As PictureBox
+    Friend WithEvents KLblErrors As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KLblAnalyticsData As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KGroupBoxLogging As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KLblLoggingWarning As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KBtnLoggingOpen As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents KCheckBoxLogging As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents KTextBoxErrorsEmail As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents KGroupBoxAppearance As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+    Friend WithEvents KryptonPaletteDropButton1 As JDHSoftware.Krypton.Toolkit.PalettesSelector.KryptonPaletteDropButton
+    Friend WithEvents KLblFormChromeInfo As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KCBFormChrome As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents KCheckBoxLoadSaveConfig As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents KryptonWrapLabel4 As ComponentFactory.Krypton.Toolkit.KryptonWrapLabel
+    Friend WithEvents KBtnCloudDelete As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Friend WithEvents BtnSpecEmailCrashClear As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents KLblPrivateBuilds As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents KGroupBoxGames As ComponentFactory.Krypton.Toolkit.KryptonGroupBox
+End Class

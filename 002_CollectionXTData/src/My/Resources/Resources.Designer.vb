@@ -1,0 +1,72 @@
+Option Strict On
+Option Explicit On
+
+Imports System
+
+Namespace My.Resources
+    
+    '''<summary>
+    '''  A strongly-typed resource class, for looking up localized strings, etc.
+    '''</summary>
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "16.0.0.0"),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
+    Friend Module Resources
+        
+        Private resourceMan As Global.System.Resources.ResourceManager
+        
+        Private resourceCulture As Global.System.Globalization.CultureInfo
+        
+        '''<summary>
+        '''  Returns the cached ResourceManager instance used by this class.
+        '''</summary>
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("CollectionXT.Data.Resources", GetType(Resources).Assembly)
+                    resourceMan = temp
+                End If
+                Return resourceMan
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Overrides the current thread's CurrentUICulture property for all
+        '''  resource lookups using this strongly typed resource class.
+        '''</summary>
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+        Friend Property Culture() As Global.System.Globalization.CultureInfo
+            Get
+                Return resourceCulture
+            End Get
+            Set
+                resourceCulture = value
+            End Set
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized string similar to CREATE TABLE SchemaInfo (DbVersion INT NOT NULL);
+        '''
+        '''CREATE TABLE IF NOT EXISTS DownloadBookCover(
+        '''    IdBook                  INTEGER PRIMARY KEY AUTOINCREMENT,
+        '''    IsAdded                 BOOLEAN NOT NULL,
+        '''    RemoteGuid              CHAR(128) NOT NULL,
+        '''    IsDeleted               BOOLEAN NOT NULL,
+        '''    IsDirty                 BOOLEAN NOT NULL,
+        '''    USN                     INT NOT NULL
+        ''');
+        '''
+        '''CREATE TABLE IF NOT EXISTS DownloadBookPicture(
+        '''    IdBook                  INTEGER PRIMARY KEY AUTOINCREMENT,
+        '''    FileSize                BIGINT NOT NULL,
+        '''    IsAdded                 BOOLEAN NOT NULL,
+        '''  [rest of string was truncated]&quot;;.
+        '''</summary>
+        Friend ReadOnly Property CreateDB() As String
+            Get
+                Return ResourceManager.GetString("CreateDB", resourceCulture)
+            End Get
+        End Property
+    End Module
+End Namespace
