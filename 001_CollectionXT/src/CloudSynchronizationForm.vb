@@ -162,7 +162,7 @@ Public Class CloudSynchronizationForm
             Me.AddRow(DataGridImg.Progress, Me.ObjPlatform, "Getting all from server.")
             Dim result = Await lCloud.GetAllPlatforms()
             Select Case result.Result
-                Case EnumAPIResult.Success
+                Case EnumAPIResult.OK
                     cloudPlatforms = result.Platforms
                     ' Rewrites the "Getting all from server" row added just above rather than
                     ' adding a new one.

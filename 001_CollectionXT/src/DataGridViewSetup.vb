@@ -862,10 +862,10 @@ Public Class DataGridViewSetup
                 Case GamesColumn.ColumnDeveloper
                     arrayList.Add(DataManager.Instance.GetDeveloperName(CType(g, Game).IdDeveloper))
                 Case GamesColumn.ColumnGenre
-                    arrayList.Add(PublicFcts.ConvertListToString(Of Data.Genre)(CType(g, Game).Genres))
+                    arrayList.Add(PublicFcts.ConvertListToString(Of Genre)(CType(g, Game).Genres))
                 Case GamesColumn.ColumnTag
                     ' Each Tag is returned as a Token for the token list column.
-                    arrayList.Add(CType(g, Game).Tags.ConvertAll(Function(t As Data.Tag) As Token
+                    arrayList.Add(CType(g, Game).Tags.ConvertAll(Function(t As Tag) As Token
                                                                      Return t
                                                                  End Function))
                 Case GamesColumn.ColumnStatus

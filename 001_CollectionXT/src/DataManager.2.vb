@@ -163,9 +163,10 @@ Partial Public NotInheritable Class DataManager
     ''' <summary>
     ''' No usage check is made before the row is removed.
     ''' </summary>
-    Friend Sub DeletePriceHistory(priceHistory As PriceHistory)
+    Friend Sub DeletePriceHistory(priceHistory As PriceHistory, Optional t As SqliteTransaction = Nothing)
         Using cmd As New SqliteCommand
             cmd.Connection = DatabaseWrapper.Instance(EnumCollectionType.Game).Connection
+            cmd.Transaction = t
             cmd.CommandText = "Delete FROM PriceHistory WHERE IdPriceHistory=(@id)"
             cmd.Parameters.AddWithValue("@id", priceHistory.Id.ToString)
             cmd.ExecuteNonQuery()
@@ -492,7 +493,7 @@ Partial Public NotInheritable Class DataManager
             Return Nothing
         End If
         Return (From g As Game In PGameList
-                Where g.MyGuid = guid).FirstOrDefault
+                Where g.RemoteGuid = guid).FirstOrDefault
 
     End Function
 
@@ -530,7 +531,7 @@ Partial Public NotInheritable Class DataManager
             Return Nothing
         End If
         Return (From g As Game In PGameList
-                Where g.ExePath = exePath).FirstOrDefault
+                Where g.ExecutablePath = exePath).FirstOrDefault
 
     End Function
 
@@ -563,7 +564,7 @@ Partial Public NotInheritable Class DataManager
             Return Nothing
         End If
         Return (From p As Platform In PPlatformList
-                Where p.MyGuid = guid).FirstOrDefault
+                Where p.RemoteGuid = guid).FirstOrDefault
 
     End Function
 

@@ -337,7 +337,7 @@ Partial Public NotInheritable Class DataManager
 
         End If
         Select Case Options.Instance.PreferredTypeCover
-            Case EnumPreferredTypeCover.Main
+            Case EnumCoverType.MainCover
                 ' Guid.ToString gives lowercase hex, so it is upper-cased before comparing. The
                 ' match only works if NOPICTUREGUID is held in uppercase.
                 If g.IdCoverPicture.ToString.ToUpper = StaticInfos.NOPICTUREGUID Then
@@ -383,7 +383,7 @@ Partial Public NotInheritable Class DataManager
             Return StaticInfos.NOPICTUREGUID
         End If
         Select Case Options.Instance.PreferredTypeCover
-            Case EnumPreferredTypeCover.Main
+            Case EnumCoverType.MainCover
                 Return b.IdCoverPicture.ToString
         End Select
 

@@ -1,4 +1,3 @@
-Option Strict On
 Imports CollectionXT.Data
 Imports log4net
 Imports System.Net.Http

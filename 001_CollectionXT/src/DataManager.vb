@@ -73,14 +73,14 @@ Partial Public NotInheritable Class DataManager
                 Dim lToDeletePh As IEnumerable(Of PriceHistory) = lPriceHistorys.Except(g.PriceHistory, New PriceHistoryComparer())
                 Dim lToAddPh As IEnumerable(Of PriceHistory) = g.PriceHistory.Except(lPriceHistorys, New PriceHistoryComparer())
                 For Each tPriceHistory In lToDeletePh
-                    tPriceHistory.Delete()
+                    DeletePriceHistory(tPriceHistory, t)
                 Next
                 For Each tPriceHistory In lToAddPh
-                    tPriceHistory.Create()
+                    CreatePriceHistory(tPriceHistory, t)
                 Next
                 For Each tPriceHistory In lToUpdate
                     If tPriceHistory.isChanged Then
-                        tPriceHistory.Update()
+                        UpdatePriceHistory(tPriceHistory, t)
                         tPriceHistory.isChanged = False
                     End If
                 Next
@@ -207,11 +207,12 @@ Partial Public NotInheritable Class DataManager
         End Using
     End Sub
 
-    Friend Sub UpdatePriceHistory(ByVal priceHistory As PriceHistory)
+    Friend Sub UpdatePriceHistory(ByVal priceHistory As PriceHistory, Optional t As SqliteTransaction = Nothing)
         priceHistory.IsDirty = True
         Using cmd As New SqliteCommand()
             SetParameterizedCommandText(cmd, "UPDATE PriceHistory SET IdGame = @p0, IsDirty = @p1, DateTime = @p2, Price = @p3, URL = @p4, IdStore = @p5 WHERE IdPriceHistory = @p6", priceHistory.IdGame.ToString(), If(priceHistory.IsDirty, 1, 0), priceHistory.HistoryDate.ToString("yyyy-MM-dd"), priceHistory.HistoryPrice.ToString(Globalization.CultureInfo.CreateSpecificCulture("en-US")), priceHistory.URL, priceHistory.IdStore.ToString(), priceHistory.Id.ToString())
             cmd.Connection = DatabaseWrapper.Instance(EnumCollectionType.Game).Connection
+            cmd.Transaction = t
             cmd.ExecuteNonQuery()
         End Using
     End Sub

@@ -59,6 +59,15 @@ Public Class Developer
         End If
     End Function
 
+    ''' <summary>The same object (a game's Developer against a list entry).</summary>
+    Public Shared Operator =(a As Developer, b As Developer) As Boolean
+        Return ReferenceEquals(a, b)
+    End Operator
+
+    Public Shared Operator <>(a As Developer, b As Developer) As Boolean
+        Return Not ReferenceEquals(a, b)
+    End Operator
+
     Public Sub Create() Implements ICollectionXTObject.Create
         DataManager.Instance.CreateDeveloper(Me)
     End Sub

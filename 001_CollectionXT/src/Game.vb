@@ -96,6 +96,53 @@ Public Class Game
             Return Not IsPurchased
         End Get
     End Property
+
+    ''' <summary>
+    ''' The list entries the ids point at, looked up in DataManager's lists: Nothing when an id
+    ''' matches none (Format then gives a placeholder carrying IdFormat). Platforms and Stores hold
+    ''' the one entry, or none.
+    ''' </summary>
+    Public ReadOnly Property Platform As Platform
+        Get
+            Return DataManager.Instance.GetPlatform(IdPlatform)
+        End Get
+    End Property
+
+    Public ReadOnly Property Developer As Developer
+        Get
+            Return DataManager.Instance.GetDeveloper(IdDeveloper)
+        End Get
+    End Property
+
+    Public ReadOnly Property Publisher As Publisher
+        Get
+            Return DataManager.Instance.GetPublisher(IdPublisher)
+        End Get
+    End Property
+
+    Public ReadOnly Property Store As Store
+        Get
+            Return DataManager.Instance.GetStore(IdStore)
+        End Get
+    End Property
+
+    Public ReadOnly Property Format As Format
+        Get
+            Return If(DataManager.Instance.GetFormat(IdFormat), New Format(IdFormat))
+        End Get
+    End Property
+
+    Public ReadOnly Property Platforms As List(Of Platform)
+        Get
+            Return If(Platform Is Nothing, New List(Of Platform), New List(Of Platform) From {Platform})
+        End Get
+    End Property
+
+    Public ReadOnly Property Stores As List(Of Store)
+        Get
+            Return If(Store Is Nothing, New List(Of Store), New List(Of Store) From {Store})
+        End Get
+    End Property
 #End Region
 
     ''' <summary>

@@ -145,42 +145,42 @@ Partial Public Class GameEditorForm
 
             'Setting values if lock isn't enabled 
             'Title
-            If LockName.State = LockState.NoLock Then
+            If LockName.State = LockState.Open Then
                 localGame.Name = game.Name
             End If
 
             'ReleaseDate
-            If LockReleaseDate.State = LockState.NoLock Then
+            If LockReleaseDate.State = LockState.Open Then
                 localGame.ReleaseDate = game.ReleaseDate
             End If
 
             'Description
-            If LockDescription.State = LockState.NoLock Then
+            If LockDescription.State = LockState.Open Then
                 ' A null description becomes an empty string, so the text boxes below never get
                 ' Nothing.
                 localGame.Description = If(game.Description, String.Empty)
             End If
 
             'Platform
-            If LockPlatform.State = LockState.NoLock Then
+            If LockPlatform.State = LockState.Open Then
                 'System
                 localGame.PlatformText = game.Platform
             End If
 
             'Publisher
-            If LockPublisher.State = LockState.NoLock Then
+            If LockPublisher.State = LockState.Open Then
                 'Publisher
                 localGame.PublisherText = game.Publisher
             End If
 
             'developer
-            If LockDeveloper.State = LockState.NoLock Then
+            If LockDeveloper.State = LockState.Open Then
                 'developer
                 localGame.DeveloperText = game.Developer
             End If
 
             'Cover
-            If LockCover.State = LockState.NoLock Then
+            If LockCover.State = LockState.Open Then
                 If Not game.CoverPictureURI Is Nothing Then
                     ' The download runs off the UI thread and fills game.CoverPicture. With no
                     ' cover URI, the existing cover is kept.
@@ -190,7 +190,7 @@ Partial Public Class GameEditorForm
             End If
 
             'Backdrop
-            If LockBackdrop.State = LockState.NoLock Then
+            If LockBackdrop.State = LockState.Open Then
                 'Backdrop
                 If game.ArtworksURI.Count > 0 Then
                     Await Task.Run(Function() game.DownloadAndSerializeArtwork())
@@ -199,14 +199,14 @@ Partial Public Class GameEditorForm
             End If
 
             'Store
-            If LockStore.State = LockState.NoLock Then
+            If LockStore.State = LockState.Open Then
                 ' The Store field is cleared when unlocked because no store value is taken from
                 ' the provider.
                 localGame.StoreText = ""
             End If
 
             'Genre
-            If LockGenre.State = LockState.NoLock Then
+            If LockGenre.State = LockState.Open Then
                 localGame.GenreText = game.Genre
             End If
 
@@ -230,7 +230,7 @@ Partial Public Class GameEditorForm
 
             'Filling in fields and cover and backdrop
             'Title
-            If LockName.State = LockState.NoLock Then
+            If LockName.State = LockState.Open Then
                 KTextBoxName.Text = localGame.Name
                 KTextBoxTitleSimple.Text = localGame.Name
             End If
@@ -240,19 +240,19 @@ Partial Public Class GameEditorForm
 
 
             'Description
-            If LockDescription.State = LockState.NoLock Then
+            If LockDescription.State = LockState.Open Then
                 KTextBoxDesc.Text = localGame.Description
                 KLblSimpleDescription.Text = localGame.Description
             End If
 
             'ReleaseDate
-            If LockReleaseDate.State = LockState.NoLock Then
+            If LockReleaseDate.State = LockState.Open Then
                 KDateTimeRelease.Value = localGame.ReleaseDate
                 KLblSimpleRelDate.Text = localGame.ReleaseDate.ToString
             End If
 
             'Platform
-            If LockPlatform.State = LockState.NoLock Then
+            If LockPlatform.State = LockState.Open Then
                 'System
                 Dim platformtext As String = DataManager.Instance.AnalyzePlatformSynonyms(localGame.PlatformText)
                 ' Clearing the selection first lets the free text stand even when it matches no
@@ -262,21 +262,21 @@ Partial Public Class GameEditorForm
             End If
 
             'Publisher
-            If LockPublisher.State = LockState.NoLock Then
+            If LockPublisher.State = LockState.Open Then
                 'Publisher
                 KComboBoxPublishers.SelectedIndex = -1
                 KComboBoxPublishers.Text = localGame.PublisherText
             End If
 
             'Developer
-            If LockDeveloper.State = LockState.NoLock Then
+            If LockDeveloper.State = LockState.Open Then
                 'Developer
                 KComboboxDevelopers.SelectedIndex = -1
                 KComboboxDevelopers.Text = localGame.DeveloperText
             End If
 
             'Genre
-            If LockGenre.State = LockState.NoLock Then
+            If LockGenre.State = LockState.Open Then
                 'Reset selection
                 For i = 0 To KCheckListGenres.Items.Count - 1
                     KCheckListGenres.SetItemChecked(i, False)
@@ -325,7 +325,7 @@ Partial Public Class GameEditorForm
             End If
 
             'cover
-            If LockCover.State = LockState.NoLock Then
+            If LockCover.State = LockState.Open Then
                 If localGame.CoverPicture Is Nothing Then
                     ' With no cover, a placeholder image is shown: the French one for "fr", the
                     ' English one otherwise.
@@ -348,7 +348,7 @@ Partial Public Class GameEditorForm
 
 
             'and the backdrop
-            If LockBackdrop.State = LockState.NoLock Then
+            If LockBackdrop.State = LockState.Open Then
                 If localGame.BackDropPicture Is Nothing Then
                     ' With no backdrop bytes, any previous backdrop image is removed.
                     KPictBoxBackdrop.Image = Nothing

@@ -46,7 +46,7 @@ Public Class GameImageListViewSetup
     ''' </summary>
     Public Sub LoadDefaultConfiguration(ByVal imgList As Manina.Windows.Forms.ImageListView, ByVal colType As EnumCollectionType)
 
-        If colType = EnumCollectionType.Games Then
+        If colType = EnumCollectionType.Game Then
             activeColumns = New List(Of Integer)(New Integer() {GamesColumn.ColumnName,
                                                                    GamesColumn.ColumnPlatform,
                                                                    GamesColumn.ColumnReleaseDate,
@@ -158,7 +158,7 @@ Public Class GameImageListViewSetup
             'Add Sub Items
             For iloop1 As Integer = 0 To activeColumns.Count - 1
 
-                If colType = EnumCollectionType.Games Then
+                If colType = EnumCollectionType.Game Then
                     Select Case activeColumns.Item(iloop1)
                         ' Select Case takes the first match, so if a named GamesColumn member
                         ' equals 0 it gets an empty cell here and never reaches its own case.

@@ -217,7 +217,7 @@ Public Class ImportForm
     KryptonDataGridView1.SuspendLayout()
     For Each l As DataGridViewRow In KryptonDataGridView1.Rows
       ' Hides or shows only rows marked as adds. Update rows keep their own visibility.
-      If CType(l.Tag, CollectionXTImportGame).importType = EditAddType.adding Then
+      If CType(l.Tag, CollectionXTImportGame).importType = EditAddType.ADD Then
         l.Visible = KCheckBoxAdd.Checked
       End If
     Next
@@ -228,7 +228,7 @@ Public Class ImportForm
   Private Sub KCheckBoxUpdate_CheckedChanged(sender As Object, e As EventArgs) Handles KCheckBoxUpdate.CheckedChanged
     KryptonDataGridView1.SuspendLayout()
     For Each l As DataGridViewRow In KryptonDataGridView1.Rows
-      If CType(l.Tag, CollectionXTImportGame).importType = EditAddType.updating Then
+      If CType(l.Tag, CollectionXTImportGame).importType = EditAddType.EDIT Then
         l.Visible = KCheckBoxUpdate.Checked
       End If
     Next
@@ -325,18 +325,18 @@ Public Class ImportForm
             ' A game is an update if its Xbox title id is known, or if its name matches a game
             ' already in the collection. Only a miss on both makes it an add.
             If DataManager.Instance.GetGameFromXbox(g.titleId) IsNot Nothing Then
-              game.importType = EditAddType.updating
+              game.importType = EditAddType.EDIT
               countUpdate += 1
             Else
               If DataManager.Instance.GetGame(g.name) Is Nothing Then
-                game.importType = EditAddType.adding
+                game.importType = EditAddType.ADD
                 count += 1
               Else
-                game.importType = EditAddType.updating
+                game.importType = EditAddType.EDIT
                 countUpdate += 1
               End If
             End If
-            AddRow(DataGridImg.Wait, game.Name & " (" & If(game.importType = EditAddType.adding, LangManager.Instance.GetString("AddCommonName"), LangManager.Instance.GetString("UpdateCommonName")) & " - id: " & CType(game.Game, XboxAPIClient.Models.V2.XboxOneTitle).titleId.ToString() & ")", "", game)
+            AddRow(DataGridImg.Wait, game.Name & " (" & If(game.importType = EditAddType.ADD, LangManager.Instance.GetString("AddCommonName"), LangManager.Instance.GetString("UpdateCommonName")) & " - id: " & CType(game.Game, XboxAPIClient.Models.V2.XboxOneTitle).titleId.ToString() & ")", "", game)
           Next
           TableLayoutPanel1.Visible = True
           ' A filter box is enabled and checked only when at least one row of its kind exists.
@@ -374,18 +374,18 @@ Public Class ImportForm
           Dim game As CollectionXTImportGame = g
           ' Same classification as for Xbox, using the Steam AppID first and the name second.
           If DataManager.Instance.GetGameFromSteam(g.AppID) IsNot Nothing Then
-            game.importType = EditAddType.updating
+            game.importType = EditAddType.EDIT
             countUpdate += 1
           Else
             If DataManager.Instance.GetGame(g.Name) Is Nothing Then
-              game.importType = EditAddType.adding
+              game.importType = EditAddType.ADD
               count += 1
             Else
-              game.importType = EditAddType.updating
+              game.importType = EditAddType.EDIT
               countUpdate += 1
             End If
           End If
-          AddRow(DataGridImg.Wait, game.Name & " (" & If(game.importType = EditAddType.adding, LangManager.Instance.GetString("AddCommonName"), LangManager.Instance.GetString("UpdateCommonName")) & " - id: " & CType(game.Game, SteamGame).AppID.ToString() & ")", "", game)
+          AddRow(DataGridImg.Wait, game.Name & " (" & If(game.importType = EditAddType.ADD, LangManager.Instance.GetString("AddCommonName"), LangManager.Instance.GetString("UpdateCommonName")) & " - id: " & CType(game.Game, SteamGame).AppID.ToString() & ")", "", game)
         Next
         TableLayoutPanel1.Visible = True
         KCheckBoxAdd.Enabled = (count > 0)
@@ -426,7 +426,7 @@ Public Class ImportForm
           ReportProgress(SyncOperation.AddOrRefreshGames, currentPercent, DataGridImg.Progress, row.Index, String.Format(LangManager.Instance.GetString("ImportProcessing"), game.Name))
 
           Dim gForSearch As Game = game
-          If game.importType = EditAddType.adding Then
+          If game.importType = EditAddType.ADD Then
             selectedGame = gForSearch
             ReportProgress(SyncOperation.LogText, currentPercent, DataGridImg.Progress, 0, String.Format(LangManager.Instance.GetString("ImportSearchOn"), m_ImportParameters.Provider.ToString))
             If (ct.IsCancellationRequested) Then

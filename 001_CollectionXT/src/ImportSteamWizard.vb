@@ -52,7 +52,7 @@ Public Class ImportSteamWizard
 
         KCheckBoxSeekData.Checked = steamParams.UpdateDataFromProvider
 
-        KComboGamesProvider.Items.Add(New KryptonListItem("TheGamesDB") With {.Tag = GameProviders.tgdb})
+        KComboGamesProvider.Items.Add(New KryptonListItem("TheGamesDB") With {.Tag = GameProviders.TheGamesDB})
         KComboGamesProvider.Items.Add(New KryptonListItem("GiantBomb") With {.Tag = GameProviders.giantbomb})
         KComboGamesProvider.Items.Add(New KryptonListItem("IGDB") With {.Tag = GameProviders.igdb})
 

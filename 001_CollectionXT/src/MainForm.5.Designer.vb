@@ -8,7 +8,7 @@ Partial Class MainForm
     Friend WithEvents KRibbonFeatures As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
     Friend WithEvents KryptonRibbonGroupSeparator11 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupSeparator
     Friend WithEvents KryptonRibbonGroupTriple22 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
-    Friend WithEvents KRibbonDALNOLIXHome As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
+    Friend WithEvents KRibbonJDHHome As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
     Friend WithEvents KRibbonTwitter As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
     Friend WithEvents KRibbonEditList As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
     Friend WithEvents KCtxMenuEditLists As ComponentFactory.Krypton.Toolkit.KryptonContextMenu
@@ -17,7 +17,7 @@ Partial Class MainForm
     Friend WithEvents KCtxEditListDeveloper As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
     Friend WithEvents KCtxEditListStore As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
     Friend WithEvents KCtxEditListPublisher As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
-    Friend WithEvents StatusStripSeparator1 As MinoLix.Krypton.Toolkit.StatusStripSeparator
+    Friend WithEvents StatusStripSeparator1 As JDHSoftware.Krypton.Toolkit.StatusStripSeparator
     Friend WithEvents ToolStripLblTotalDisplayed As ToolStripStatusLabel
     Friend WithEvents KryptonRibbonGroupLines5 As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupLines
     Friend WithEvents KRibbonFilterPredicateAnd As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton

@@ -48,6 +48,15 @@ Public Class Platform
         If Name = other.Name Then Return True Else Return False
     End Function
 
+    ''' <summary>The same object (a game's Platform against a list entry).</summary>
+    Public Shared Operator =(a As Platform, b As Platform) As Boolean
+        Return ReferenceEquals(a, b)
+    End Operator
+
+    Public Shared Operator <>(a As Platform, b As Platform) As Boolean
+        Return Not ReferenceEquals(a, b)
+    End Operator
+
     Public Sub Create() Implements ICollectionXTObject.Create
         DataManager.Instance.CreatePlatform(Me)
     End Sub

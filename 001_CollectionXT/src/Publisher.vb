@@ -41,6 +41,15 @@ Public Class Publisher
         End If
     End Function
 
+    ''' <summary>The same object (a game's Publisher against a list entry).</summary>
+    Public Shared Operator =(a As Publisher, b As Publisher) As Boolean
+        Return ReferenceEquals(a, b)
+    End Operator
+
+    Public Shared Operator <>(a As Publisher, b As Publisher) As Boolean
+        Return Not ReferenceEquals(a, b)
+    End Operator
+
     ''' <summary>
     ''' All persistence goes through the shared DataManager instance.
     ''' </summary>

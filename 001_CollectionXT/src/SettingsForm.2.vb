@@ -52,7 +52,7 @@ Partial Public Class SettingsForm
 
         ' Only Empty_Page selects the first radio button; every other StartupGame value selects
         ' the random one.
-        If Options.Instance.StartupGame = Options.EnumStartupGame.Empty_Page Then
+        If Options.Instance.StartupGame = EnumStartupGame.FirstVisible Then
             KRadioBtnStartupFirstG.Checked = True
         Else
             KRadioBtnStartupRandomG.Checked = True

@@ -54,8 +54,8 @@ namespace Monitor64
                         sw.AutoFlush = true;
                         // Send a 'sync message' and wait for client to receive it.
                         sw.WriteLine("SYNC");
-                        // Blocks until the parent has read the SYNC line.
-                        sync_server.WaitForPipeDrain();
+                        // Blocks until the parent has read the SYNC line (Mono on Unix has no such wait).
+                        try { sync_server.WaitForPipeDrain(); } catch (PlatformNotSupportedException) { }
                         // Send the console client executable full name.
                         sw.WriteLine(executable);
                         sw.WriteLine("END");

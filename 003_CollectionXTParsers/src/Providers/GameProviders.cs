@@ -1,0 +1,14 @@
+namespace CollectionXT.Parsers.Providers
+{
+    /// <summary>Stored as Integer in the settings: keep the values.</summary>
+    public enum GameProviders
+    {
+        None = 0,
+        /// <summary>Short name the Steam import wizard uses.</summary>
+        tgdb = 1,
+        TheGamesDB = 1,
+        GiantBomb = 2,
+        IGDB = 3,
+        Steam = 4,
+    }
+}

@@ -1,0 +1,16 @@
+#!/usr/bin/env bash
+# Builds if needed, starts the stand-in web service, then runs CollectionXT with the given arguments.
+set -e
+cd "$(dirname "$0")"
+. ./scripts/setup.sh
+OUT=001_CollectionXT/src/bin/Debug
+if [ ! -f "$OUT/CollectionXT.exe" ] || [ -n "$(find 00* stubs -newer "$OUT/CollectionXT.dll" -name '*.vb' -o -newer "$OUT/CollectionXT.dll" -name '*.cs' 2>/dev/null | head -1)" ]; then
+  dotnet build CollectionXT.sln -v:q -nologo 2>&1 | grep -E " error |Build succeeded" | sort -u
+fi
+if [ ! -f "$OUT/CollectionXT.exe" ]; then
+  echo "CollectionXT is still incomplete: 001 builds only as a library while files stay in the Compile Remove list of its .vbproj (see README)."
+  exit 1
+fi
+start_webservices "$OUT"
+trap stop_webservices EXIT
+with_display mono "$OUT/CollectionXT.exe" "$@"

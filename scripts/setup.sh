@@ -1,0 +1,18 @@
+# Shared by test.sh and run.sh: installs what is missing, and starts or stops the stand-in web service.
+export MONO_IOMAP=all
+missing=""
+for p in mono-runtime mono-devel libmono-system-windows-forms4.0-cil libmono-system-windows-forms-datavisualization4.0a-cil libgdiplus xvfb xauth gcc libc6-dev libx11-6 libxres1; do
+  dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"
+done
+if [ -n "$missing" ]; then
+  apt-get update -qq >/dev/null && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $missing >/dev/null
+fi
+with_display() { if [ -n "$DISPLAY" ]; then "$@"; else xvfb-run -a -s "-screen 0 1600x1000x24" "$@"; fi; }
+WEB_PID=""
+start_webservices() { # $1: the folder of the exe that the stand-in addresses are written beside
+  cp stubs/WebServices/webservices.config "$1/" 2>/dev/null || true
+  [ -f stubs/WebServices/bin/Debug/WebServices.exe ] || return 0
+  (cd stubs/WebServices && mono bin/Debug/WebServices.exe 18080 >/tmp/webservices.log 2>&1) & WEB_PID=$!
+  sleep 1
+}
+stop_webservices() { if [ -n "$WEB_PID" ]; then kill "$WEB_PID" 2>/dev/null || true; fi; WEB_PID=""; }

@@ -1,0 +1,39 @@
+// Stand-in for JDHSoftware.Krypton.Toolkit (not served): Utils.ScreenCapture, copying the screen's pixels.
+using System;
+using System.Drawing;
+using System.Drawing.Imaging;
+using System.Windows.Forms;
+
+namespace JDHSoftware.Krypton.Toolkit.Utils
+{
+    public partial class ScreenCapture
+    {
+        /// <summary>The whole primary screen.</summary>
+        public Image CaptureScreen() => Capture(Screen.PrimaryScreen.Bounds, null);
+
+        /// <summary>The window of the handle as it shows on screen, saved in the given format.</summary>
+        public void CaptureWindowToFile(IntPtr handle, string filename, ImageFormat format)
+        {
+            Control c = Control.FromHandle(handle);
+            Rectangle bounds = c == null ? Screen.PrimaryScreen.Bounds : (c.Parent == null ? c.Bounds : c.RectangleToScreen(c.ClientRectangle));
+            using (Image img = Capture(bounds, c))
+                img.Save(filename, format);
+        }
+
+        static Image Capture(Rectangle bounds, Control fallback)
+        {
+            var bmp = new Bitmap(Math.Max(1, bounds.Width), Math.Max(1, bounds.Height));
+            try
+            {
+                using (Graphics g = Graphics.FromImage(bmp))
+                    g.CopyFromScreen(bounds.Location, Point.Empty, bounds.Size);
+            }
+            catch (Exception) when (fallback != null)
+            {
+                // No screen to copy from: the window paints itself.
+                fallback.DrawToBitmap(bmp, new Rectangle(Point.Empty, bmp.Size));
+            }
+            return bmp;
+        }
+    }
+}

@@ -1,0 +1,20 @@
+#!/usr/bin/env bash
+# Builds CollectionXT.sln and runs the tests under Mono (inside xvfb-run when there is no display).
+set -e
+cd "$(dirname "$0")"
+. ./scripts/setup.sh
+dotnet build CollectionXT.sln -v:q -nologo 2>&1 | grep -E "error|Warn.*error|Build succeeded" | sort -u
+[ "${PIPESTATUS[0]}" = 0 ] || { echo "build failed"; exit 1; }
+start_webservices tests/bin/Debug
+RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+set +e
+with_display mono "$RUNNER" tests/bin/Debug/CollectionXT.Tests.dll -noshadow "$@" | tee /tmp/xunit.out
+rc=${PIPESTATUS[0]}
+set -e
+stop_webservices
+line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" /tmp/xunit.out | tail -1)
+total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); errors=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
+failed=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); skipped=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
+[ -n "$line" ] || { echo "0 passed, 1 failed"; exit 1; }
+echo "$((total - failed - skipped)) passed, $((failed + errors)) failed"
+[ "$rc" = 0 ] && [ "$failed" = 0 ] && [ "$errors" = 0 ]
