@@ -148,7 +148,7 @@ Partial Public Class MainForm
         Return Nothing
     End Function
 
-    Public Function FindGameImageListView() As ImageListView
+    Public Function FindGameImageListView() As Manina.Windows.Forms.ImageListView
         Dim thumbnailPage = FindKryptonPageGameThumbnailView()
         If thumbnailPage IsNot Nothing Then
             Return thumbnailPage.ImageListView

@@ -124,7 +124,11 @@ namespace JDHSoftware.Krypton.Toolkit.KryptonUltraComboBox
 
 namespace JDHSoftware.Krypton.Toolkit.KryptonPictureBox
 {
-    public partial class KryptonPictureBox : PictureBox { }
+    public partial class KryptonPictureBox : PictureBox
+    {
+        public KryptonPictureBox() { }
+        public KryptonPictureBox(IContainer container) { container?.Add(this); }
+    }
 }
 
 namespace JDHSoftware.Krypton.Toolkit.KryptonTooltip
