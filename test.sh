@@ -3,7 +3,7 @@
 set -e
 cd "$(dirname "$0")"
 . ./scripts/setup.sh
-dotnet build CollectionXT.sln -v:q -nologo 2>&1 | grep -E "error|Warn.*error|Build succeeded" | sort -u
+dotnet build CollectionXT.sln -v:q -nologo 2>&1 | grep -E " error |Build succeeded" | sort -u
 [ "${PIPESTATUS[0]}" = 0 ] || { echo "build failed"; exit 1; }
 start_webservices tests/bin/Debug
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)

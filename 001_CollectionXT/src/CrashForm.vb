@@ -141,7 +141,7 @@ Public Class CrashForm
         ws.Proxy = WebRequest.GetSystemWebProxy
         AddHandler ws.UploadValuesCompleted, AddressOf Download_Completed
 
-        Dim uriString = "https://api.crashreports.example/crashreporting/"
+        Dim uriString = System.Configuration.ConfigurationManager.AppSettings("CrashReportsUrl")
 
         Dim postData As New Specialized.NameValueCollection
         postData.Add("app", KryptonTextBoxApp.Text)

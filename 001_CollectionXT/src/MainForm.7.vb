@@ -446,9 +446,9 @@ Partial Public Class MainForm
         Dim fileName As String
         Select Case DataManager.Instance.CollectionType
             Case EnumCollectionType.Game
-                fileName = GetLayoutFolder() + StrInputName + "_game"
+                fileName = "_game"
             Case EnumCollectionType.Book
-                fileName = GetLayoutFolder() + StrInputName + "_book"
+                fileName = "_book"
             Case Else
                 ' Only Game and Book collections can save a layout. Any other type throws out of
                 ' this handler, which has no catch.

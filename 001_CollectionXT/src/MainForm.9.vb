@@ -64,13 +64,13 @@ Partial Public Class MainForm
                 pipeRead.DisposeLocalCopyOfClientHandle()
                 pipeWrite.DisposeLocalCopyOfClientHandle()
 
-                ' The request is "SYNC", then the pid, then "END", written with no line breaks.
+                ' The request is "SYNC" and the pid, each on its own line (Monitor64 reads lines), then "END".
                 ' Disposing the writer flushes it and closes pipeWrite, which ends the helper's
                 ' input.
                 Using writer = New StreamWriter(pipeWrite)
-                    writer.Write("SYNC")
-                    pipeWrite.WaitForPipeDrain()
-                    writer.Write(pid.ToString())
+                    writer.WriteLine("SYNC")
+                    Try : pipeWrite.WaitForPipeDrain() : Catch ex As PlatformNotSupportedException : End Try
+                    writer.WriteLine(pid.ToString())
                     writer.Write("END")
 
                     Console.WriteLine("Sending message to Process B...")

@@ -54,7 +54,7 @@ Partial Public Class SettingsForm
             Dim client = New Net.WebClient With {.Proxy = Net.WebRequest.GetSystemWebProxy}
             ' The product id and the code go in the query string, and the raw response body is
             ' kept as a string for RunWorkerCompleted to compare.
-            ResBetaHash = client.DownloadString(String.Format("https://www.updates-host.example/checkhash.php?id={0}&hash={1}", StaticInfos.PRODUCT_ID, e.Argument.ToString))
+            ResBetaHash = client.DownloadString(String.Format(System.Configuration.ConfigurationManager.AppSettings("UpdatesUrl") & "checkhash.php?id={0}&hash={1}", StaticInfos.PRODUCT_ID, e.Argument.ToString))
         Catch ex As Exception
             MsgBox("An error has occured during the process !")
         End Try
@@ -399,7 +399,7 @@ Partial Public Class SettingsForm
             }
 
             ' Ajoute les paramètres
-            Dim uri = Utils.AttachParameters(New Uri("https://www.giantbomb.com/api/validate"), queryString)
+            Dim uri = Utils.AttachParameters(New Uri(System.Configuration.ConfigurationManager.AppSettings("GiantBombApiUrl") & "validate"), queryString)
 
             'Envoi de la requete
             Dim res As HttpResponseMessage = Await HttpClient.GetAsync(uri)

@@ -46,6 +46,7 @@ Public NotInheritable Class SplashScreenManager
 
         If formBase IsNot Nothing Then
             formBase.CloseSplashScreen()
+            formBase = Nothing
         End If
     End Sub
 

@@ -2,11 +2,12 @@
 Imports System.Runtime.InteropServices
 
 Public Class User32
-    Private Const WM_USER As Integer = &H400
-    ' Messages that a second instance sends to the running one (Main.ProcessArguments).
-    Public Const AddNewGame As Integer = WM_USER + 1
-    Public Const ChooseRandomGame As Integer = WM_USER + 2
-    Public Const LikeUs As Integer = WM_USER + 3
+    Private Const WM_APP As Integer = &H8000
+    ' Messages that a second instance sends to the running one (Main.ProcessArguments). WM_APP range:
+    ' Mono's Windows Forms itself uses WM_USER + 1 (mouse enter) and WM_USER + 3 (async calls).
+    Public Const AddNewGame As Integer = WM_APP + 1
+    Public Const ChooseRandomGame As Integer = WM_APP + 2
+    Public Const LikeUs As Integer = WM_APP + 3
 
     <DllImport("user32.dll")>
     Public Shared Function SetProcessDPIAware() As Boolean

@@ -19,6 +19,7 @@ Public Class SQLiteHelper
         If reader.Read() Then
             id = reader.GetInt32(0)
         End If
+        reader.Close()
         Return id
     End Function
 

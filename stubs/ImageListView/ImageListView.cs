@@ -7,7 +7,7 @@ using System.Windows.Forms;
 
 namespace Manina.Windows.Forms
 {
-    public enum SortOrder { None, Ascending, Descending }
+    public enum SortOrder { Ascending, Descending }
     public enum CacheMode { OnDemand }
     public enum ColumnType { Name }
 

@@ -25,7 +25,7 @@ namespace JDHSoftware.Krypton.Toolkit.KryptonWizard
     /// <summary>
     /// Shows one page at a time under a header (the page's Title and Description) above the Back,
     /// Next, Finish and Cancel buttons. Next and Back raise BeforeSwitchPages (cancellable) then
-    /// AfterSwitchPages; Finish (on the last page) raises Finish; Cancel raises Cancel.
+    /// AfterSwitchPages; Finish (on the last page) raises Finish; Cancel raises Cancel, or closes the form when unhandled.
     /// </summary>
     public partial class KryptonWizard : UserControl
     {
@@ -60,7 +60,8 @@ namespace JDHSoftware.Krypton.Toolkit.KryptonWizard
             _back.Click += (s, e) => Back();
             _next.Click += (s, e) => Next();
             _finish.Click += (s, e) => Finish?.Invoke(this, EventArgs.Empty);
-            _cancel.Click += (s, e) => Cancel?.Invoke(this, new CancelEventArgs());
+            // With no Cancel handler, Cancel closes the form the wizard sits on.
+            _cancel.Click += (s, e) => { if (Cancel != null) Cancel(this, new CancelEventArgs()); else FindForm()?.Close(); };
         }
 
         public event EventHandler<BeforeSwitchPagesEventArgs> BeforeSwitchPages;
