@@ -13,4 +13,5 @@ if [ ! -f "$OUT/CollectionXT.exe" ]; then
 fi
 start_webservices "$OUT"
 trap stop_webservices EXIT
-with_display mono "$OUT/CollectionXT.exe" "$@"
+# explorer.exe and Monitor64.exe are started by name: the program's folder is on PATH.
+PATH="$PWD/$OUT:$PATH" with_display mono "$OUT/CollectionXT.exe" "$@"
