@@ -7,6 +7,14 @@ done
 if [ -n "$missing" ]; then
   apt-get update -qq >/dev/null && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $missing >/dev/null
 fi
+# A 32-bit X program for the play-time tracking test (its path is read directly, without Monitor64).
+XMESSAGE32=/opt/xmessage32/usr/bin/xmessage
+if [ ! -x "$XMESSAGE32" ]; then
+  dpkg --add-architecture i386 && apt-get update -qq >/dev/null &&
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq libxaw7:i386 libxmu6:i386 libxt6:i386 >/dev/null &&
+  (cd /tmp && apt-get download -qq x11-utils:i386 && dpkg -x x11-utils_*_i386.deb /opt/xmessage32)
+fi
+export XMESSAGE32
 with_display() { if [ -n "$DISPLAY" ]; then "$@"; else xvfb-run -a -s "-screen 0 1600x1000x24" "$@"; fi; }
 WEB_PID=""
 start_webservices() { # $1: the folder of the exe that the stand-in addresses are written beside

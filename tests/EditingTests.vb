@@ -8,10 +8,7 @@ Imports Microsoft.Data.Sqlite
 Public Class EditingTests
 
     Shared Sub New()
-        If String.IsNullOrEmpty(Environment.GetEnvironmentVariable("COLLECTIONXT_DATA_ROOT")) Then
-            Environment.SetEnvironmentVariable("COLLECTIONXT_DATA_ROOT", IO.Path.Combine(IO.Path.GetTempPath(), "cxt-edit-" & Guid.NewGuid().ToString("N")))
-        End If
-        PublicFcts.InitializeDirectories()
+        Assert.NotNull(TestSetup.Root)
         DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
         Data.Database.CheckAndUpgradeDatabase(DatabaseWrapper.Instance(EnumCollectionType.Game).Connection)
         DataManager.Instance.Initialize(EnumCollectionType.Game)

@@ -15,11 +15,7 @@ Public Class MainFormTests
     Private Shared ReadOnly Prefix As String = "MF" & Guid.NewGuid().ToString("N").Substring(0, 6)
 
     Private Shared Function Setup() As String
-        Dim r = Environment.GetEnvironmentVariable("COLLECTIONXT_DATA_ROOT")
-        If String.IsNullOrEmpty(r) Then
-            r = Path.Combine(Path.GetTempPath(), "cxt-tests-" & Guid.NewGuid().ToString("N"))
-            Environment.SetEnvironmentVariable("COLLECTIONXT_DATA_ROOT", r)
-        End If
+        Dim r = TestSetup.Root
         Return r
     End Function
 

@@ -14,14 +14,7 @@ Public Class ToolsTests
     Private Shared ReadOnly Root As String = Setup()
 
     Private Shared Function Setup() As String
-        Dim r = Environment.GetEnvironmentVariable("COLLECTIONXT_DATA_ROOT")
-        If String.IsNullOrEmpty(r) Then
-            r = Path.Combine(Path.GetTempPath(), "cxt-tests-" & Guid.NewGuid().ToString("N"))
-            Environment.SetEnvironmentVariable("COLLECTIONXT_DATA_ROOT", r)
-        End If
-        PublicFcts.InitializeDirectories()
-        Options.Instance.Logging = True
-        Options.Instance.LoggingLevelThreshold = log4net.Core.Level.Info
+        Dim r = TestSetup.Root
         DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
         DataManager.Instance.Initialize(EnumCollectionType.Game)
         Return r

@@ -513,10 +513,10 @@ Partial Public Class MainForm
         If Me.TimerTracker.Enabled Then
             Me.TimerTracker.Stop()
             Me.ToolStripStatusTimeTracking.Image = My.Resources.stopwatch_stop_16
-            Me.pipeWrite.Close()
-            Me.pipeRead.Close()
-            Me.pipeWrite.Dispose()
-            Me.pipeRead.Dispose()
+            Me.pipeWrite?.Close()
+            Me.pipeRead?.Close()
+            Me.pipeWrite?.Dispose()
+            Me.pipeRead?.Dispose()
         Else
             Me.TimerTracker.Start()
             Me.ToolStripStatusTimeTracking.Image = My.Resources.stopwatch_run_16
