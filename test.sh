@@ -6,6 +6,7 @@ cd "$(dirname "$0")"
 dotnet build CollectionXT.sln -v:q -nologo 2>&1 | grep -E " error |Build succeeded" | sort -u
 [ "${PIPESTATUS[0]}" = 0 ] || { echo "build failed"; exit 1; }
 start_webservices tests/bin/Debug
+OUTFILE=$(mktemp)
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 set +e
 with_display mono "$RUNNER" tests/bin/Debug/CollectionXT.Tests.dll -noshadow "$@" | tee /tmp/xunit.out
