@@ -544,7 +544,7 @@ Public Class ImportForm
               If m_ImportParameters.ImportService = EnumGamesImportService.SteamAPI Then
                 selectedGame.ESD = ESD.Steam
                 selectedGame.IdSteam = CType(game.Game, SteamGame).AppID.ToString
-                selectedGame.TimePlayed = If(CType(game.Game, SteamGame).hoursOnRecord Is Nothing, New TimeSpan(), TimeSpan.FromHours(Double.Parse(CType(game.Game, SteamGame).hoursOnRecord.Replace(".", ","))))
+                selectedGame.TimePlayed = If(CType(game.Game, SteamGame).hoursOnRecord Is Nothing, New TimeSpan(), TimeSpan.FromHours(Double.Parse(CType(game.Game, SteamGame).hoursOnRecord, Globalization.CultureInfo.InvariantCulture)))
                 If CType(m_ImportParameters, SteamImportParameters).UpdateSteamTag Then
                   ' The Steam tag is added only once per game.
                   If Not selectedGame.Tags.Contains(SteamTag) Then
@@ -583,7 +583,7 @@ Public Class ImportForm
             End If
             If m_ImportParameters.ImportService = EnumGamesImportService.SteamAPI Then
               selectedGame.IdSteam = CType(game.Game, SteamGame).AppID.ToString
-              selectedGame.TimePlayed = If(CType(game.Game, SteamGame).hoursOnRecord Is Nothing, New TimeSpan(), TimeSpan.FromHours(Double.Parse(CType(game.Game, SteamGame).hoursOnRecord.Replace(".", ","))))
+              selectedGame.TimePlayed = If(CType(game.Game, SteamGame).hoursOnRecord Is Nothing, New TimeSpan(), TimeSpan.FromHours(Double.Parse(CType(game.Game, SteamGame).hoursOnRecord, Globalization.CultureInfo.InvariantCulture)))
               If CType(m_ImportParameters, SteamImportParameters).UpdateSteamTag Then
                 If Not selectedGame.Tags.Contains(SteamTag) Then
                   selectedGame.Tags.Add(SteamTag)

@@ -9,7 +9,8 @@ namespace CollectionXT.Parsers.Common
         public string Name { get; set; }
         /// <summary>The store's own record (SteamGame, XboxOneTitle).</summary>
         public object Game { get; set; }
-        public EditAddType importType { get; set; }
+        /// <summary>The program's EditAddType (ADD 0, EDIT 1); this library cannot reference it.</summary>
+        public int importType { get; set; }
 
         public static implicit operator CollectionXTImportGame(SteamGame g) =>
             new CollectionXTImportGame { Name = g.Name, Game = g };

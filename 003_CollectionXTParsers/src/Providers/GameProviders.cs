@@ -4,8 +4,6 @@ namespace CollectionXT.Parsers.Providers
     public enum GameProviders
     {
         None = 0,
-        /// <summary>Short name the Steam import wizard uses.</summary>
-        tgdb = 1,
         TheGamesDB = 1,
         GiantBomb = 2,
         IGDB = 3,
