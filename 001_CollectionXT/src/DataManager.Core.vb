@@ -272,6 +272,8 @@ Partial Public NotInheritable Class DataManager
             t.Commit()
         End Using
 
+        ' As loaded from the database: an imported game has no comments yet (Game.ToHTMLFile reads them).
+        If g.Comments Is Nothing Then g.Comments = String.Empty
         PGameList.Add(g)
         g.PurchasePriceParent = g.PurchasePrice
         g.TimePlayedParent = g.TimePlayed
