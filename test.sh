@@ -9,11 +9,11 @@ start_webservices tests/bin/Debug
 OUTFILE=$(mktemp)
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 set +e
-with_display mono "$RUNNER" tests/bin/Debug/CollectionXT.Tests.dll -noshadow "$@" | tee /tmp/xunit.out
+with_display mono "$RUNNER" tests/bin/Debug/CollectionXT.Tests.dll -noshadow "$@" | tee "$OUTFILE"
 rc=${PIPESTATUS[0]}
 set -e
 stop_webservices
-line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" /tmp/xunit.out | tail -1)
+line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$OUTFILE" | tail -1)
 total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line"); errors=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
 failed=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line"); skipped=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
 [ -n "$line" ] || { echo "0 passed, 1 failed"; exit 1; }
