@@ -183,7 +183,7 @@ Public Class UCGameNavigation
             ' "pla_12". Substring(4) skips the separator. Every node reaching here must carry a
             ' tag of at least three characters.
             If node.Tag.ToString.Substring(0, 3) = "pla" Then
-                Dim platform As Platform = DataManager.Instance.GetPlatform(node.Tag.ToString.Substring(4))
+                Dim platform As Platform = DataManager.Instance.GetPlatform(CInt(node.Tag.ToString.Substring(4)))
                 If Not platform Is Nothing Then
                     Dim fi As FilterItem = New FilterItem("IdPlatform", Filters.ComparisonOperator.Equals, platform.Id, Filters.EnumPredicateOperator.AND, False, True, False, platform.Name)
                     EventsSingleton.Instance.FiltersChanged(sender, New GamesFiltersChangedEventArgs(GamesFiltersChangedEventArgs.FiltersEvent.AddPredefinedFilter, fi))
@@ -223,7 +223,7 @@ Public Class UCGameNavigation
                 Dim fi As FilterItem = New FilterItem("Status", Filters.ComparisonOperator.Equals, id, Filters.EnumPredicateOperator.AND, False, True, False, LangManager.Instance.GetString([Enum].GetName(GetType(EnumGameStatus), id)))
                 EventsSingleton.Instance.FiltersChanged(sender, New GamesFiltersChangedEventArgs(GamesFiltersChangedEventArgs.FiltersEvent.AddPredefinedFilter, fi))
             ElseIf node.Tag.ToString.Substring(0, 3) = "tag" Then
-                Dim tag As Tag = DataManager.Instance.GetTag(node.Tag.ToString.Substring(4))
+                Dim tag As Tag = DataManager.Instance.GetTag(CInt(node.Tag.ToString.Substring(4)))
                 If Not tag Is Nothing Then
                     Dim fi As FilterItem = New FilterItem("Tags", Filters.ComparisonOperator.ContainsEx, tag.Id, Filters.EnumPredicateOperator.AND, False, True, False, tag.Name)
                     EventsSingleton.Instance.FiltersChanged(sender, New GamesFiltersChangedEventArgs(GamesFiltersChangedEventArgs.FiltersEvent.AddPredefinedFilter, fi))
