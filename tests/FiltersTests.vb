@@ -13,9 +13,7 @@ Public Class FiltersTests
     Private Shared pc As Platform
 
     Shared Sub New()
-        If String.IsNullOrEmpty(Environment.GetEnvironmentVariable("COLLECTIONXT_DATA_ROOT")) Then
-            Environment.SetEnvironmentVariable("COLLECTIONXT_DATA_ROOT", Path.Combine(Path.GetTempPath(), "cxt-filters-" & Guid.NewGuid().ToString("N")))
-        End If
+        Assert.NotNull(TestSetup.Root)
     End Sub
 
 #Region "Main window"
