@@ -48,9 +48,9 @@ Public Module Database
         ' A step that throws ends the loop with the exception. Steps already committed keep their
         ' stamps, so the next call resumes at the failed step.
         While mVersion < mDATABASE_VERSION
-            UpgradeDatabaseToVX(mVersion + 1, mConn)
-            If (mVersion = mDATABASE_VERSION) Then Exit While
             mVersion += 1
+            UpgradeDatabaseToVX(mVersion, mConn)
+            If (mVersion = mDATABASE_VERSION) Then Exit While
         End While
     End Sub
 
@@ -60,10 +60,11 @@ Public Module Database
     ''' and stamped or left out entirely. A number outside 1 to 26 matches no Case and changes
     ''' nothing.
     ''' </summary>
-    Private Sub UpgradeDatabaseToVX(version As Integer, mConn As SqliteConnection)
+    Private Sub UpgradeDatabaseToVX(ByRef version As Integer, mConn As SqliteConnection)
         Select Case version
             Case 1
                 CreateDatabase(mConn)
+                mConn.Open()
                 version = mDATABASE_VERSION
             Case 2
                 ' Existing Games rows get NULL in the added column.

@@ -139,6 +139,14 @@ namespace ComponentFactory.Krypton.Toolkit
     public partial class KryptonWrapLabel : Label
     {
         public KryptonWrapLabel() { AutoSize = true; }
+        // Wraps the text at the right edge of its parent, as a wrap label does.
+        public override Size GetPreferredSize(Size proposedSize)
+        {
+            int w = Parent == null ? 0 : Parent.ClientSize.Width - Left - Margin.Right;
+            if (w <= 0) return base.GetPreferredSize(proposedSize);
+            Size s = TextRenderer.MeasureText(Text, Font, new Size(w, int.MaxValue), TextFormatFlags.WordBreak);
+            return new Size(Math.Min(w, s.Width + Padding.Horizontal), s.Height + Padding.Vertical);
+        }
         public LabelStyle LabelStyle { get; set; }
         public PaletteLook StateCommon { get; } = new PaletteLook();
         public PaletteLook StateNormal { get; } = new PaletteLook();
