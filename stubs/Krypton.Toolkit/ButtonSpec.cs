@@ -46,7 +46,7 @@ namespace ComponentFactory.Krypton.Toolkit
             {
                 if (_button == null)
                 {
-                    _button = new Button { Width = 24, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, TabStop = false };
+                    _button = new SpecButton { Width = 24, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, TabStop = false };
                     _button.FlatAppearance.BorderSize = 0;
                     _button.Click += (s, e) => PerformClick();
                     Update();
@@ -97,6 +97,17 @@ namespace ComponentFactory.Krypton.Toolkit
                 case PaletteButtonSpecStyle.ArrowRight: case PaletteButtonSpecStyle.Next: return ">";
                 default: return "...";
             }
+        }
+    }
+
+    // Mono draws no caption on a button lower than its text plus borders (one inside a text box): it is drawn here then.
+    class SpecButton : Button
+    {
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            if (Image == null && Text.Length > 0 && ClientSize.Height - 8 < Font.Height)
+                TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, Enabled ? ForeColor : SystemColors.GrayText, TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter);
         }
     }
 

@@ -139,10 +139,10 @@ namespace ComponentFactory.Krypton.Toolkit
     public partial class KryptonWrapLabel : Label
     {
         public KryptonWrapLabel() { AutoSize = true; }
-        // Wraps the text at the right edge of its parent, as a wrap label does.
+        // Wraps the text at its maximum width, else at the right edge of a parent not sized by its content.
         public override Size GetPreferredSize(Size proposedSize)
         {
-            int w = Parent == null ? 0 : Parent.ClientSize.Width - Left - Margin.Right;
+            int w = MaximumSize.Width > 0 ? MaximumSize.Width : Parent == null || Parent.AutoSize ? 0 : Parent.ClientSize.Width - Left - Margin.Right;
             if (w <= 0) return base.GetPreferredSize(proposedSize);
             Size s = TextRenderer.MeasureText(Text, Font, new Size(w, int.MaxValue), TextFormatFlags.WordBreak);
             return new Size(Math.Min(w, s.Width + Padding.Horizontal), s.Height + Padding.Vertical);
