@@ -23,6 +23,7 @@ Partial Public Class GameEditorForm
 
     Private Sub KBtnSave_Click(sender As Object, e As EventArgs) Handles KBtnSave.Click
 
+        If KryptonNavigatorMode.SelectedPage Is KryptonPageSimple Then KTextBoxName.Text = KTextBoxTitleSimple.Text
         If String.IsNullOrEmpty(KTextBoxName.Text) Then
             KryptonMessageBox.Show(LangManager.Instance.GetString("ErrorMissingGameTitle"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub

@@ -211,12 +211,12 @@ Partial Public Class PublicFcts
         Return If((0.299 * c.R + 0.587 * c.G + 0.114 * c.B) / 255 > 0.5, Color.Black, Color.White)
     End Function
 
-    ''' <summary>Each value of the enum with its translated name, in declaration order.</summary>
-    Public Shared Function GetLocalizedEnum(Of T As Structure)() As List(Of Tuple(Of T, String))
-        Dim list As New List(Of Tuple(Of T, String))
+    ''' <summary>Each value of the enum as an Integer (the callers select items by CInt values) with its translated name.</summary>
+    Public Shared Function GetLocalizedEnum(Of T As Structure)() As List(Of Tuple(Of Integer, String))
+        Dim list As New List(Of Tuple(Of Integer, String))
         For Each v As Object In [Enum].GetValues(GetType(T))
             Dim name As String = [Enum].GetName(GetType(T), v)
-            list.Add(Tuple.Create(DirectCast(v, T), If(Localize Is Nothing, name, Localize(name))))
+            list.Add(Tuple.Create(CInt(v), If(Localize Is Nothing, name, Localize(name))))
         Next
         Return list
     End Function

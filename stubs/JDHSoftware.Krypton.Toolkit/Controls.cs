@@ -248,7 +248,7 @@ namespace JDHSoftware.Krypton.Toolkit.RatingBar
             }
         }
 
-        int IconSize => Math.Max(8, Math.Min(Height - 2, IconFull?.Width ?? 16));
+        int IconSize => Math.Max(8, Math.Min(Math.Min(Height - 2, Width / Math.Max(1, (int)_count) - Gap), IconFull?.Width ?? 16));
 
         protected override void OnMouseClick(MouseEventArgs e)
         {

@@ -64,6 +64,8 @@ namespace ComponentFactory.Krypton.Toolkit
         public void PerformClick()
         {
             if (_enabled == ButtonEnabled.False) return;
+            // A check button flips its state before the handlers read it.
+            if (_checked != ButtonCheckState.NotCheckButton) Checked = _checked == ButtonCheckState.Checked ? ButtonCheckState.Unchecked : ButtonCheckState.Checked;
             OnClick(EventArgs.Empty);
             if (KryptonContextMenu != null && _button != null)
                 KryptonContextMenu.Show(_button, _button.PointToScreen(new Point(0, _button.Height)));

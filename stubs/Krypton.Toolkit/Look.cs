@@ -28,7 +28,7 @@ namespace ComponentFactory.Krypton.Toolkit
     public enum DataGridViewStyle { List, Sheet, Custom1, Mixed }
     public enum GridStyle { List, Sheet, Custom1 }
     public enum ButtonEnabled { Container, True, False }
-    public enum ButtonCheckState { NotCheckButton, Unchecked, Checked }
+    public enum ButtonCheckState { NotCheckButton, Checked, Unchecked }
     public enum PaletteButtonSpecStyle { Generic, Close, Context, Next, Previous, ArrowLeft, ArrowRight, ArrowUp, ArrowDown, DropDown, PinVertical, PinHorizontal, FormClose, FormMin, FormMax, FormRestore, PendantClose, PendantMin, PendantRestore, WorkspaceMaximize, WorkspaceRestore, RibbonMinimize, RibbonExpand }
     public enum PaletteButtonStyle { Inherit, Standalone, Alternate, LowProfile, BreadCrumb, ListItem, ButtonSpec, Cluster, Gallery, NavigatorStack, NavigatorOverflow, NavigatorMini, InputControl, Form, FormClose, Command, Custom1, Custom2, Custom3 }
     public enum PaletteRelativeEdgeAlign { Inherit, Near, Far }
