@@ -179,7 +179,7 @@ namespace ComponentFactory.Krypton.Navigator
             get => _selected;
             set
             {
-                if (value == _selected || (value != null && !Pages.Contains(value))) return;
+                if (value == _selected || (value != null && (!Pages.Contains(value) || !value.LastVisibleSet))) return; // a hidden page cannot be selected
                 _selected = value;
                 foreach (var p in Pages) p.Show(p == value);
                 value?.BringToFront();

@@ -1,0 +1,190 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports ComponentFactory.Krypton.Navigator
+Imports ComponentFactory.Krypton.Ribbon
+Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
+
+''' <summary>
+''' The game jobs not covered by EditingTests (J6 simple page and bulk add, J7 status kept and
+''' price history, J8 copy and paste, J11 random and recent games, J12 web page URLs).
+''' </summary>
+Public Class GamesTests
+
+    Shared Sub New()
+        If String.IsNullOrEmpty(Environment.GetEnvironmentVariable("COLLECTIONXT_DATA_ROOT")) Then
+            Environment.SetEnvironmentVariable("COLLECTIONXT_DATA_ROOT", Path.Combine(Path.GetTempPath(), "cxt-games-" & Guid.NewGuid().ToString("N")))
+        End If
+        PublicFcts.InitializeDirectories()
+        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
+        Data.Database.CheckAndUpgradeDatabase(DatabaseWrapper.Instance(EnumCollectionType.Game).Connection)
+        DataManager.Instance.Initialize(EnumCollectionType.Game)
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True).Single(), T)
+    End Function
+
+    Private Shared Function FindAll(Of T As Control)(parent As Control) As IEnumerable(Of T)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) If(TypeOf c Is T, {DirectCast(c, T)}, FindAll(Of T)(c)))
+    End Function
+
+    Private Shared Function Unique(prefix As String) As String
+        Return prefix & " " & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    Private Shared Function NewGame(name As String) As Game
+        Dim g As New Game With {.Name = name, .Description = "", .Comments = "", .CDKey = "", .IdPlatform = -1}
+        DataManager.Instance.CreateGame(g)
+        Return g
+    End Function
+
+    ''' <summary>Runs the main window (as MainFormTests does) until act has run once it is shown.</summary>
+    Private Shared Sub RunMainForm(act As Action(Of MainForm))
+        Options.Instance.Initialize()
+        Options.Instance.ShowWelcomeScreen = False
+        Options.Instance.AutoCheckUpdates = False
+        Options.Instance.Save()
+        Dim failure As Exception = Nothing
+        SplashScreenManager.ShowForm(TypeOfSplash.SplashForm)
+        Dim limit = Date.Now.AddSeconds(10)
+        While Not Application.OpenForms.OfType(Of SplashScreenFormBase)().Any(Function(s) s.IsHandleCreated) AndAlso Date.Now < limit
+            Threading.Thread.Sleep(20)
+        End While
+        Dim frm As New MainForm(New String() {"CollectionXT.exe"})
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
+                                                                   Try
+                                                                       act(frm)
+                                                                   Catch ex As Exception
+                                                                       failure = ex
+                                                                   End Try
+                                                                   frm.Close()
+                                                               End Sub))
+        Application.Run(frm)
+        frm.Dispose()
+        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Private Shared Sub ClickRibbon(f As MainForm, text As String)
+        FindAll(Of Button)(FindAll(Of KryptonRibbon)(f).Single()).Single(Function(b) b.Text = text).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub J6_TheTitleTypedOnTheSimplePageIsSaved()
+        Dim name = Unique("Simple")
+        Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.ADD, GameEditorMode.Simple)
+            f.Show()
+            Find(Of TextBox)(f, "KTextBoxTitleSimple").Text = name
+            ' A refusal ("Please enter a title") is answered so that the test fails instead of waiting.
+            Using t As New Timer With {.Interval = 100}
+                AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o.Modal)?.Close()
+                t.Start()
+                Find(Of Button)(f, "KBtnSave").PerformClick()
+            End Using
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+        Assert.Single(DataManager.Instance.PGameList, Function(g) g.Name = name)
+    End Sub
+
+    <Fact>
+    Public Sub J6_BulkAddKeepsTheEditorOpenForTheNextGame()
+        Dim first = Unique("Bulk"), second = Unique("Bulk")
+        Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.ADD, GameEditorMode.Simple)
+            f.Show()
+            Find(Of KryptonNavigator)(f, "KryptonNavigatorMode").Button.ButtonSpecs(0).PerformClick()
+            Find(Of TextBox)(f, "KTextBoxTitleSimple").Text = first
+            Find(Of Button)(f, "KBtnSave").PerformClick()
+            Assert.Equal("", Find(Of TextBox)(f, "KTextBoxTitleSimple").Text)
+            Find(Of TextBox)(f, "KTextBoxTitleSimple").Text = second
+            Find(Of Button)(f, "KBtnSave").PerformClick()
+            Assert.True(f.Visible)
+        End Using
+        Assert.Single(DataManager.Instance.PGameList, Function(g) g.Name = first)
+        Assert.Single(DataManager.Instance.PGameList, Function(g) g.Name = second)
+    End Sub
+
+    <Fact>
+    Public Sub J7_SavingAnEditedGameKeepsItsStatusPriorityAndStore()
+        Dim g = NewGame(Unique("Kept"))
+        g.Status = EnumGameStatus.Finished
+        g.WishlistPriority = WishListPriority.High
+        g.ESD = ESD.Steam
+        DataManager.Instance.UpdateGame(g)
+        Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.EDIT, GameEditorMode.Detailed, g)
+            f.Show()
+            Find(Of Button)(f, "KBtnSave").PerformClick()
+        End Using
+        Assert.Equal(CInt(EnumGameStatus.Finished), g.Status)
+        Assert.Equal(WishListPriority.High, g.WishlistPriority)
+        Assert.Equal(ESD.Steam, g.ESD)
+    End Sub
+
+    <Fact>
+    Public Sub J7_APriceAddedInThePriceHistoryPageIsSaved()
+        Dim g = NewGame(Unique("Priced"))
+        Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.EDIT, GameEditorMode.Detailed, g, GameEditorDetailedPage.PriceHistory)
+            f.Show()
+            Dim add = Find(Of Control)(f, "KryptonHeader1").Controls.OfType(Of Button)().Single(Function(b) b.Text = "Add")
+            Using t As New Timer With {.Interval = 50}
+                AddHandler t.Tick, Sub()
+                                       Dim ph = Application.OpenForms.OfType(Of PriceHistoryEditorForm)().FirstOrDefault()
+                                       If ph Is Nothing Then Return
+                                       t.Stop()
+                                       Find(Of NumericUpDown)(ph, "KNumericUpDownInitPrice").Value = 12.5D
+                                       Find(Of Button)(ph, "KBtnSave").PerformClick()
+                                   End Sub
+                t.Start()
+                add.PerformClick()
+            End Using
+            Find(Of Button)(f, "KBtnSave").PerformClick()
+        End Using
+        Assert.Equal(12.5D, g.PriceHistory.Single().HistoryPrice)
+        Using db As New Microsoft.Data.Sqlite.SqliteConnection("Data Source=" & PublicFcts.GetDatabaseFilePath())
+            db.Open()
+            Using cmd As New Microsoft.Data.Sqlite.SqliteCommand("SELECT COUNT(*) FROM PriceHistory WHERE IdGame=@v", db)
+                cmd.Parameters.AddWithValue("@v", g.Id)
+                Assert.Equal(1L, CLng(cmd.ExecuteScalar()))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J8_CopyAndPasteFromTheRibbonMakesASecondGame()
+        Dim name = Unique("Copied")
+        NewGame(name)
+        RunMainForm(Sub(f)
+                        Dim grid = FindAll(Of KryptonOutlookGrid)(f).Single()
+                        grid.ClearSelection()
+                        grid.Rows.Cast(Of OutlookGridRow)().Single(Function(r) Not r.IsGroupRow AndAlso DataManager.Instance.GetGame(r.Tag)?.Name = name).Selected = True
+                        Assert.Equal(name, f.GetSelectedGame()?.Name)
+                        ClickRibbon(f, "Copy game")
+                        ClickRibbon(f, "Paste game")
+                    End Sub)
+        Assert.Equal(2, DataManager.Instance.PGameList.Where(Function(g) g.Name = name).Count())
+    End Sub
+
+    <Fact>
+    Public Sub J11_TheRandomGameGoesToTheRecentListKeptInRecentTxt()
+        NewGame(Unique("Random"))
+        Dim shown As Game = Nothing
+        RunMainForm(Sub(f)
+                        ClickRibbon(f, "Random game")
+                        shown = f.GetSelectedGame()
+                        Assert.NotNull(shown)
+                        Assert.Equal(shown.Id, CInt(FindAll(Of KryptonRibbon)(f).Single().RibbonAppButton.AppButtonRecentDocs(0).Tag))
+                    End Sub)
+        Assert.Equal(shown.Id.ToString(), File.ReadAllLines(PublicFcts.GetRecentGamesFile())(0))
+        RunMainForm(Sub(f) Assert.Contains(shown.Name, FindAll(Of KryptonRibbon)(f).Single().RibbonAppButton.AppButtonRecentDocs.Select(Function(d) d.Text)))
+    End Sub
+
+    <Fact>
+    Public Sub J12_TheWebPageUrlsAreBuiltFromTheGame()
+        Dim g As New Game With {.Name = "Half Life", .IdSteam = "70", .IdTheGamesDB = "1", .UrlIGDB = "https://igdb.example/half-life"}
+        Assert.Equal("http://store.steampowered.com/app/70/", g.ProvideUrl(Parsers.Providers.GameProviders.Steam))
+        Assert.Equal("https://thegamesdb.net/game.php?id=1", g.ProvideUrl(Parsers.Providers.GameProviders.TheGamesDB))
+        Assert.Equal(g.UrlIGDB, g.ProvideUrl(Parsers.Providers.GameProviders.IGDB))
+        Assert.Contains("keywords=Half%20Life", DataManager.Instance.GetAmazonSearchLink(g, ""))
+        Assert.Contains("keywords=Other%20Name", DataManager.Instance.GetAmazonSearchLink(g, "Other Name"))
+    End Sub
+
+End Class
