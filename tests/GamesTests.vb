@@ -11,10 +11,7 @@ Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
 Public Class GamesTests
 
     Shared Sub New()
-        If String.IsNullOrEmpty(Environment.GetEnvironmentVariable("COLLECTIONXT_DATA_ROOT")) Then
-            Environment.SetEnvironmentVariable("COLLECTIONXT_DATA_ROOT", Path.Combine(Path.GetTempPath(), "cxt-games-" & Guid.NewGuid().ToString("N")))
-        End If
-        PublicFcts.InitializeDirectories()
+        Assert.NotNull(TestSetup.Root)
         DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
         Data.Database.CheckAndUpgradeDatabase(DatabaseWrapper.Instance(EnumCollectionType.Game).Connection)
         DataManager.Instance.Initialize(EnumCollectionType.Game)
