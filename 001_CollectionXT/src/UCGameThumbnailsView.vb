@@ -52,6 +52,10 @@ Public Class UCGameThumbnailsView
 
         ' The sort and group menus below are built from Columns as they stand after this call.
         GameImageListViewSetup.Instance.LoadDefaultConfiguration(Me.ImageListView1, DataManager.Instance.CollectionType)
+        ' Tiles added while the view was not loaded yet get their sub-items (sort and group keys) now.
+        For Each item As ImageListViewItem In ImageListView1.Items
+            GameImageListViewSetup.Instance.CreateSubItems(DataManager.Instance.GetIntelligentObject(item.Tag), item.SubItems, ImageListView1.Columns, DataManager.Instance.CollectionType)
+        Next
 
         'Remplir les boutons de tri,groupe et autres..
         KCtxMenuItemsSort.Items.Add(New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem(LangManager.Instance.GetString("DoNotSort"), AddressOf OnSortColumnClick) With {.Tag = "none"})

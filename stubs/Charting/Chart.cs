@@ -187,7 +187,9 @@ namespace System.Windows.Forms.DataVisualization.Charting
         public LegendCollection Legends { get; } = new LegendCollection();
         public TitleCollection Titles { get; } = new TitleCollection();
         public ChartColorPalette Palette { get; set; }
-        public Color[] PaletteCustomColors { get; set; } = new Color[0];
+        Color[] _paletteCustomColors = new Color[0];
+        // The program restyles its series and then sets the palette: the chart is drawn again.
+        public Color[] PaletteCustomColors { get => _paletteCustomColors; set { _paletteCustomColors = value; Invalidate(); } }
         public AntiAliasingStyles AntiAliasing { get; set; }
         public TextAntiAliasingQuality TextAntiAliasingQuality { get; set; }
         public Color BorderlineColor { get; set; }

@@ -15,7 +15,11 @@ namespace JDHSoftware.Krypton.Toolkit.Utils
         public void CaptureWindowToFile(IntPtr handle, string filename, ImageFormat format)
         {
             Control c = Control.FromHandle(handle);
+            // A dialog just closed over the window: it is drawn again before its pixels are copied.
+            if (c != null) { Application.DoEvents(); c.Refresh(); }
             Rectangle bounds = c == null ? Screen.PrimaryScreen.Bounds : (c.Parent == null ? c.Bounds : c.RectangleToScreen(c.ClientRectangle));
+            // Only the part on the screen can be copied (a maximized window reaches past its edges).
+            bounds.Intersect(SystemInformation.VirtualScreen);
             using (Image img = Capture(bounds, c))
                 img.Save(filename, format);
         }
