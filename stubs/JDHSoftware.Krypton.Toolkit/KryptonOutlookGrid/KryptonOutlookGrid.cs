@@ -384,12 +384,19 @@ namespace JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
                     if (x >= sign && x <= sign + 14) { row.Collapsed = !row.Collapsed; UpdateRowsVisibility(); }
                 }
             }
-            if (e.RowIndex == -1 && e.ColumnIndex >= 0 && e.Button == MouseButtons.Left)
-            {
-                _dragColumn = e.ColumnIndex;
-                _dragStart = PointToClient(Cursor.Position);
-            }
             base.OnCellMouseDown(e);
+        }
+
+        // A column header pressed may be dragged to the group box (Mono raises no cell event for headers).
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            HitTestInfo hit = HitTest(e.X, e.Y);
+            if (hit.Type == DataGridViewHitTestType.ColumnHeader && hit.ColumnIndex >= 0 && e.Button == MouseButtons.Left)
+            {
+                _dragColumn = hit.ColumnIndex;
+                _dragStart = e.Location;
+            }
+            base.OnMouseDown(e);
         }
 
         protected override void OnCellDoubleClick(DataGridViewCellEventArgs e)
