@@ -7,7 +7,9 @@ dotnet build CollectionXT.sln -v:q -nologo 2>&1 | grep -E " error |Build succeed
 [ "${PIPESTATUS[0]}" = 0 ] || { echo "build failed"; exit 1; }
 start_webservices tests/bin/Debug
 OUTFILE=$(mktemp)
-RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+# The runner sits beside the tests, so that the program's folder (Application.StartupPath) is theirs.
+find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -maxdepth 1 -type f -exec cp {} tests/bin/Debug/ \;
+RUNNER=tests/bin/Debug/xunit.console.exe
 set +e
 with_display mono "$RUNNER" tests/bin/Debug/CollectionXT.Tests.dll -noshadow "$@" | tee "$OUTFILE"
 rc=${PIPESTATUS[0]}

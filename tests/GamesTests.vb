@@ -151,6 +151,7 @@ Public Class GamesTests
         NewGame(name)
         RunMainForm(Sub(f)
                         Dim grid = FindAll(Of KryptonOutlookGrid)(f).Single()
+                        FindAll(Of ComponentFactory.Krypton.Docking.KryptonDockableWorkspace)(f).Single().FirstCell().SelectedPage = FindAll(Of KryptonPage)(f).Single(Function(p) p.UniqueName = "dgvview")
                         grid.ClearSelection()
                         grid.Rows.Cast(Of OutlookGridRow)().Single(Function(r) Not r.IsGroupRow AndAlso DataManager.Instance.GetGame(r.Tag)?.Name = name).Selected = True
                         Assert.Equal(name, f.GetSelectedGame()?.Name)

@@ -15,12 +15,7 @@ Public Class ViewsTests
     Private Shared ReadOnly Prefix As String = "VW" & Guid.NewGuid().ToString("N").Substring(0, 6)
 
     Private Shared Function Setup() As String
-        Dim r = Environment.GetEnvironmentVariable("COLLECTIONXT_DATA_ROOT")
-        If String.IsNullOrEmpty(r) Then
-            r = Path.Combine(Path.GetTempPath(), "cxt-tests-" & Guid.NewGuid().ToString("N"))
-            Environment.SetEnvironmentVariable("COLLECTIONXT_DATA_ROOT", r)
-        End If
-        Return r
+        Return TestSetup.Root
     End Function
 
     ''' <summary>
