@@ -20,7 +20,7 @@ WEB_PID=""
 start_webservices() { # $1: the folder of the exe that the stand-in addresses are written beside
   cp stubs/WebServices/webservices.config "$1/" 2>/dev/null || true
   [ -f stubs/WebServices/bin/Debug/WebServices.exe ] || return 0
-  (cd stubs/WebServices && mono bin/Debug/WebServices.exe 18080 >/tmp/webservices.log 2>&1) & WEB_PID=$!
-  sleep 1
+  (cd stubs/WebServices && exec mono bin/Debug/WebServices.exe 18080 >/tmp/webservices.log 2>&1) & WEB_PID=$!
+  for _ in $(seq 50); do (echo > /dev/tcp/127.0.0.1/18080) 2>/dev/null && break; sleep 0.2; done
 }
 stop_webservices() { if [ -n "$WEB_PID" ]; then kill "$WEB_PID" 2>/dev/null || true; fi; WEB_PID=""; }

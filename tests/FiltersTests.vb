@@ -17,34 +17,6 @@ Public Class FiltersTests
     End Sub
 
 #Region "Main window"
-    ''' <summary>Runs the main window without the welcome wizard and update check until act has run once it is shown.</summary>
-    Private Shared Sub RunMainForm(act As Action(Of MainForm))
-        Dim failure As Exception = Nothing
-        Dim frm As New MainForm(New String() {"CollectionXT.exe"})
-        Options.Instance.ShowWelcomeScreen = False
-        Options.Instance.AutoCheckUpdates = False
-        Dim dismiss As New Timer With {.Interval = 100}
-        AddHandler dismiss.Tick, Sub()
-                                     For Each m In Application.OpenForms.Cast(Of Form)().Where(Function(x) x IsNot frm AndAlso x.Modal).ToList()
-                                         m.DialogResult = DialogResult.Cancel
-                                     Next
-                                 End Sub
-        dismiss.Start()
-        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
-                                                                   Try
-                                                                       act(frm)
-                                                                   Catch ex As Exception
-                                                                       failure = ex
-                                                                   End Try
-                                                                   frm.Close()
-                                                               End Sub))
-        Application.Run(frm)
-        dismiss.Stop()
-        frm.Dispose()
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-    End Sub
-
     ''' <summary>Four games of this class: two bought on a new platform, one wished for, one not yet released.</summary>
     Private Shared Sub AddGames()
         PublicFcts.InitializeDirectories()

@@ -19,51 +19,6 @@ Public Class MainFormTests
         Return r
     End Function
 
-    ''' <summary>
-    ''' Runs the main window until act has run once it is shown, then closes it. Dialogs that the
-    ''' start opens (welcome wizard, update question) are dismissed.
-    ''' </summary>
-    Private Shared Sub RunMainForm(act As Action(Of MainForm))
-        Dim failure As Exception = Nothing
-        ' The splash screen is up before the window is made, as a slow start gives it time to be.
-        SplashScreenManager.ShowForm(TypeOfSplash.SplashForm)
-        Dim limit = Date.Now.AddSeconds(10)
-        While Not Application.OpenForms.OfType(Of SplashScreenFormBase)().Any(Function(s) s.IsHandleCreated) AndAlso Date.Now < limit
-            Threading.Thread.Sleep(20)
-        End While
-        Dim frm As New MainForm(New String() {"CollectionXT.exe"})
-        Dim dismiss As New Timer With {.Interval = 100}
-        AddHandler dismiss.Tick, Sub()
-                                     For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x IsNot frm AndAlso x.Modal).ToList()
-                                         f.DialogResult = DialogResult.Cancel
-                                     Next
-                                 End Sub
-        dismiss.Start()
-        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
-                                                                   Try
-                                                                       act(frm)
-                                                                   Catch ex As Exception
-                                                                       failure = ex
-                                                                   End Try
-                                                                   frm.Close()
-                                                               End Sub))
-        Application.Run(frm)
-        dismiss.Stop()
-        frm.Dispose()
-        ' The window closes the database on closing; the other tests go on using it.
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-    End Sub
-
-    ''' <summary>Settings without the welcome wizard and the update check, for the tests after J1.</summary>
-    Private Shared Sub QuietStart()
-        If Not File.Exists(PublicFcts.GetSettingsFile()) Then RunMainForm(Sub(f) Return)
-        Options.Instance.Initialize()
-        Options.Instance.ShowWelcomeScreen = False
-        Options.Instance.AutoCheckUpdates = False
-        Options.Instance.Save()
-    End Sub
-
     ''' <summary>Three games of this test class on two platforms, through DataManager.</summary>
     Private Shared Sub AddGames()
         DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 
 ''' <summary>
 ''' The data folder that every test class starts from: settings saved with logging on at Info (the
@@ -22,4 +23,47 @@ Module TestSetup
         Options.Instance.Save()
         Return r
     End Function
+
+    ''' <summary>
+    ''' Runs the main window until act has run once it is shown, then closes it. The modal windows
+    ''' opened meanwhile go to answer (the top one first); without answer they are cancelled.
+    ''' </summary>
+    Public Sub RunMainForm(act As Action(Of MainForm), Optional answer As Action(Of Form) = Nothing, Optional args As String() = Nothing)
+        Dim failure As Exception = Nothing
+        SplashScreenManager.ShowForm(TypeOfSplash.SplashForm)
+        Dim limit = Date.Now.AddSeconds(10)
+        While Not Application.OpenForms.OfType(Of SplashScreenFormBase)().Any(Function(s) s.IsHandleCreated) AndAlso Date.Now < limit
+            Threading.Thread.Sleep(20)
+        End While
+        Dim frm As New MainForm(If(args, New String() {"CollectionXT.exe"}))
+        Dim dismiss As New Timer With {.Interval = 100}
+        AddHandler dismiss.Tick, Sub()
+                                     Dim top = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x IsNot frm AndAlso x.Modal)
+                                     If top Is Nothing Then Return
+                                     If answer Is Nothing Then top.DialogResult = DialogResult.Cancel Else answer(top)
+                                 End Sub
+        dismiss.Start()
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
+                                                                   Try
+                                                                       act(frm)
+                                                                   Catch ex As Exception
+                                                                       failure = ex
+                                                                   End Try
+                                                                   frm.Close()
+                                                               End Sub))
+        Application.Run(frm)
+        dismiss.Stop()
+        frm.Dispose()
+        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Settings without the welcome wizard and the update check, for the tests after J1.</summary>
+    Public Sub QuietStart()
+        If Not File.Exists(PublicFcts.GetSettingsFile()) Then RunMainForm(Sub(f) Return)
+        Options.Instance.Initialize()
+        Options.Instance.ShowWelcomeScreen = False
+        Options.Instance.AutoCheckUpdates = False
+        Options.Instance.Save()
+    End Sub
 End Module

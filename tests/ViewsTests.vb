@@ -18,47 +18,6 @@ Public Class ViewsTests
         Return TestSetup.Root
     End Function
 
-    ''' <summary>
-    ''' Runs the main window until act has run once it is shown, then closes it. The modal windows
-    ''' opened meanwhile go to answer (the top one first); without answer they are cancelled.
-    ''' </summary>
-    Private Shared Sub RunMainForm(act As Action(Of MainForm), Optional answer As Action(Of Form) = Nothing)
-        Dim failure As Exception = Nothing
-        SplashScreenManager.ShowForm(TypeOfSplash.SplashForm)
-        Dim limit = Date.Now.AddSeconds(10)
-        While Not Application.OpenForms.OfType(Of SplashScreenFormBase)().Any(Function(s) s.IsHandleCreated) AndAlso Date.Now < limit
-            Threading.Thread.Sleep(20)
-        End While
-        Dim frm As New MainForm(New String() {"CollectionXT.exe"})
-        Dim dismiss As New Timer With {.Interval = 100}
-        AddHandler dismiss.Tick, Sub()
-                                     Dim top = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x IsNot frm AndAlso x.Modal)
-                                     If top Is Nothing Then Return
-                                     If answer Is Nothing Then top.DialogResult = DialogResult.Cancel Else answer(top)
-                                 End Sub
-        dismiss.Start()
-        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
-                                                                   Try
-                                                                       act(frm)
-                                                                   Catch ex As Exception
-                                                                       failure = ex
-                                                                   End Try
-                                                                   frm.Close()
-                                                               End Sub))
-        Application.Run(frm)
-        dismiss.Stop()
-        frm.Dispose()
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-    End Sub
-
-    Private Shared Sub QuietStart()
-        If Not File.Exists(PublicFcts.GetSettingsFile()) Then RunMainForm(Sub(f) Return)
-        Options.Instance.Initialize()
-        Options.Instance.ShowWelcomeScreen = False
-        Options.Instance.AutoCheckUpdates = False
-        Options.Instance.Save()
-    End Sub
 
     ''' <summary>Three purchased games of this class on two platforms, through DataManager.</summary>
     Private Shared Sub AddGames()
