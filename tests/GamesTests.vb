@@ -5,8 +5,8 @@ Imports ComponentFactory.Krypton.Ribbon
 Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
 
 ''' <summary>
-''' The game jobs not covered by EditingTests (J6 simple page and bulk add, J7 status kept and
-''' price history, J8 copy and paste, J11 random and recent games, J12 web page URLs).
+''' The game jobs not covered by EditingTests (J6 simple page and bulk add, J7 status kept,
+''' price history and DLC parent, J8 copy and paste and group rows, J11 random and recent games, J12 web page URLs).
 ''' </summary>
 Public Class GamesTests
 
@@ -143,6 +143,47 @@ Public Class GamesTests
                 Assert.Equal(1L, CLng(cmd.ExecuteScalar()))
             End Using
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub J7_AGameMadeTheDlcOfAnotherShowsUnderItsParentInTheTreeGrid()
+        Dim parent = NewGame(Unique("Parent")), dlc = NewGame(Unique("Dlc"))
+        Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.EDIT, GameEditorMode.Detailed, dlc)
+            f.Show()
+            Find(Of CheckBox)(f, "KCheckBoxDLC").Checked = True
+            Find(Of ComboBox)(f, "KComboBoxDLCParent").SelectedValue = parent.Id
+            Find(Of Button)(f, "KBtnSave").PerformClick()
+        End Using
+        Assert.Equal(parent.Id, dlc.IdDLC)
+        Options.Instance.Initialize()
+        Options.Instance.DLCInTreeGrid = True
+        Options.Instance.Save()
+        RunMainForm(Sub(f)
+                        Dim rows = FindAll(Of KryptonOutlookGrid)(f).Single().Rows.Cast(Of OutlookGridRow)()
+                        Dim parentRow = rows.Single(Function(r) Not r.IsGroupRow AndAlso CInt(r.Tag) = parent.Id)
+                        Assert.Equal(dlc.Id, CInt(parentRow.Nodes.Cast(Of OutlookGridRow)().Single().Tag))
+                    End Sub)
+    End Sub
+
+    ''' <summary>Collapse and Expand of the grid menu call these on the selected group row.</summary>
+    <Fact>
+    Public Sub J8_AGroupRowCollapsesAndExpandsItsGames()
+        Dim name = Unique("Grouped")
+        NewGame(name)
+        RunMainForm(Sub(f)
+                        Dim grid = FindAll(Of KryptonOutlookGrid)(f).Single()
+                        grid.GroupColumn("ColumnPlatform", SortOrder.Ascending, Nothing)
+                        grid.Fill()
+                        Dim rows = grid.Rows.Cast(Of OutlookGridRow)().ToList()
+                        Dim gameRow = rows.Single(Function(r) Not r.IsGroupRow AndAlso DataManager.Instance.GetGame(r.Tag)?.Name = name)
+                        Dim groupRow = rows.Last(Function(r) r.IsGroupRow AndAlso r.Index < gameRow.Index)
+                        groupRow.CollapseGroup()
+                        Assert.False(gameRow.Visible)
+                        Assert.True(groupRow.Visible)
+                        groupRow.ExpandGroup()
+                        Assert.True(gameRow.Visible)
+                        grid.ClearGroups()
+                    End Sub)
     End Sub
 
     <Fact>
