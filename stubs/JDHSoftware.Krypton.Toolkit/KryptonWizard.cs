@@ -61,7 +61,7 @@ namespace JDHSoftware.Krypton.Toolkit.KryptonWizard
             _next.Click += (s, e) => Next();
             _finish.Click += (s, e) => Finish?.Invoke(this, EventArgs.Empty);
             // With no Cancel handler, Cancel closes the form the wizard sits on.
-            _cancel.Click += (s, e) => { if (Cancel != null) Cancel(this, new CancelEventArgs()); else FindForm()?.Close(); };
+            _cancel.Click += (s, e) => { if (Cancel != null) Cancel(this, new CancelEventArgs()); else if (FindForm() is Form f) { if (f.Modal) f.DialogResult = DialogResult.Cancel; else f.Close(); } };
         }
 
         public event EventHandler<BeforeSwitchPagesEventArgs> BeforeSwitchPages;
