@@ -4,7 +4,7 @@ set -e
 cd "$(dirname "$0")"
 . ./scripts/setup.sh
 OUT=001_CollectionXT/src/bin/Debug
-if [ ! -f "$OUT/CollectionXT.exe" ] || [ -n "$(find 00* stubs -newer "$OUT/CollectionXT.dll" -name '*.vb' -o -newer "$OUT/CollectionXT.dll" -name '*.cs' 2>/dev/null | head -1)" ]; then
+if [ ! -f "$OUT/CollectionXT.exe" ] || [ -n "$(find 00* stubs -newer "$OUT/CollectionXT.exe" -name '*.vb' -o -newer "$OUT/CollectionXT.exe" -name '*.cs' 2>/dev/null | head -1)" ]; then
   dotnet build CollectionXT.sln -v:q -nologo 2>&1 | grep -E " error |Build succeeded" | sort -u
 fi
 if [ ! -f "$OUT/CollectionXT.exe" ]; then

@@ -80,7 +80,7 @@ Public Class TrackingTests
 
     ''' <summary>
     ''' J33: the tracking tick finds the game whose executable is the foreground process, and when
-    ''' that process exits the handler writes the game and its play time. The game is a 32-bit X
+    ''' that process exits its play time grows by the time it ran. The game is a 32-bit X
     ''' program: for a 64-bit one the tick asks Monitor64.exe, which under Mono never receives its
     ''' pipes (Process.Start closes every descriptor above 2 in the child).
     ''' </summary>
@@ -94,13 +94,11 @@ Public Class TrackingTests
         Using f = ShownMainForm()
             Console.SetOut(output)
             Try
-                ' The first commit hides the Tracking group (MainForm.Designer.vb); shown here to use it.
-                Dim ribbon = f.Controls.OfType(Of KryptonRibbon)().Single()
-                ribbon.RibbonTabs.SelectMany(Function(t) t.Groups).Single(Function(g) g.TextLine1 = "Tracking").Visible = True
                 RibbonButton(f, "Automatic time tracking").PerformClick()
                 Process.Start(exe, "-timeout 7 game")
                 Pump(Function() output.ToString().Contains("Path to verify " & exe))
                 Pump(Function() output.ToString().Contains(game.Name & " " & exe & " 00:00:0"))
+                Pump(Function() DataManager.Instance.GetGameFromExe(exe).TimePlayed.TotalSeconds >= 5)
             Finally
                 Console.SetOut(console0)
             End Try

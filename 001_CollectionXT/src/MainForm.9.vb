@@ -109,6 +109,7 @@ Partial Public Class MainForm
                 p.EnableRaisingEvents = True
                 AddHandler p.Exited, AddressOf Program_Exited
                 trackingTimeGames.Add(p.Id, foundGame)
+                trackingStartTimes.Add(p.Id, p.StartTime)
             End If
         End If
         sw.Stop()
@@ -117,9 +118,18 @@ Partial Public Class MainForm
     Private Sub Program_Exited(sender As Object, e As EventArgs)
         If TimerTracker.Enabled Then
             Dim p As Process = CType(sender, Process)
-            Dim startTime As DateTime = p.StartTime
-            Dim elapsedTime As TimeSpan = p.ExitTime - startTime
+            ' Read while the process ran: Mono keeps no start or exit time of a process it did not
+            ' start once it has ended. Exited is raised as it ends.
+            Dim startTime As DateTime = trackingStartTimes(p.Id)
+            Dim elapsedTime As TimeSpan = DateTime.Now - startTime
             Console.WriteLine(DataManager.Instance.GetGameFromExe(p.MainModule.FileName).Name & " " & DataManager.Instance.GetGameFromExe(p.MainModule.FileName).ExecutablePath & " " & elapsedTime.ToString())
+            ' The game's play time grows by the time its process ran; saved and shown on the UI thread.
+            Dim g As Game = trackingTimeGames(p.Id)
+            g.TimePlayed += elapsedTime
+            BeginInvoke(Sub()
+                            DataManager.Instance.UpdateGame(g)
+                            LoadData(True, True, True, True)
+                        End Sub)
         End If
     End Sub
 

@@ -651,7 +651,6 @@ Partial Class MainForm
         Me.KRibbonGpTracking.DialogBoxLauncher = False
         Me.KRibbonGpTracking.Items.AddRange(New ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupContainer() {Me.KryptonRibbonGroupTriple30})
         resources.ApplyResources(Me.KRibbonGpTracking, "KRibbonGpTracking")
-        Me.KRibbonGpTracking.Visible = False
         '
         'KryptonRibbonGroupTriple30
         '

@@ -4,6 +4,9 @@ Imports System.IO
 Partial Public Class MainForm
     Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
 
+    ''' <summary>The start time of each tracked game's process, by process id.</summary>
+    Private trackingStartTimes As New Dictionary(Of Integer, DateTime)
+
     ''' <summary>
     ''' Whether the process is a 32-bit process on a 64-bit processor (IsWow64Process on Windows):
     ''' here the ELF class of its executable (byte 4: 1 is 32-bit) on a 64-bit system.
