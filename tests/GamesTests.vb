@@ -35,31 +35,10 @@ Public Class GamesTests
         Return g
     End Function
 
-    ''' <summary>Runs the main window (as MainFormTests does) until act has run once it is shown.</summary>
+    ''' <summary>Runs the main window quietly until act has run once it is shown.</summary>
     Private Shared Sub RunMainForm(act As Action(Of MainForm))
-        Options.Instance.Initialize()
-        Options.Instance.ShowWelcomeScreen = False
-        Options.Instance.AutoCheckUpdates = False
-        Options.Instance.Save()
-        Dim failure As Exception = Nothing
-        SplashScreenManager.ShowForm(TypeOfSplash.SplashForm)
-        Dim limit = Date.Now.AddSeconds(10)
-        While Not Application.OpenForms.OfType(Of SplashScreenFormBase)().Any(Function(s) s.IsHandleCreated) AndAlso Date.Now < limit
-            Threading.Thread.Sleep(20)
-        End While
-        Dim frm As New MainForm(New String() {"CollectionXT.exe"})
-        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
-                                                                   Try
-                                                                       act(frm)
-                                                                   Catch ex As Exception
-                                                                       failure = ex
-                                                                   End Try
-                                                                   frm.Close()
-                                                               End Sub))
-        Application.Run(frm)
-        frm.Dispose()
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        QuietStart()
+        TestSetup.RunMainForm(act)
     End Sub
 
     Private Shared Sub ClickRibbon(f As MainForm, text As String)

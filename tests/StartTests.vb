@@ -16,36 +16,10 @@ Public Class StartTests
         Return TestSetup.Root
     End Function
 
-    ''' <summary>Runs the main window with args until act has run once it is shown; modal dialogs of the start are dismissed.</summary>
+    ''' <summary>Runs the main window with args until act has run once it is shown; modal dialogs of the start but About are dismissed.</summary>
     Private Shared Sub RunMainForm(args As String(), act As Action(Of MainForm))
-        Dim failure As Exception = Nothing
-        If File.Exists(PublicFcts.GetSettingsFile()) Then
-            Options.Instance.Initialize()
-            Options.Instance.ShowWelcomeScreen = False
-            Options.Instance.AutoCheckUpdates = False
-            Options.Instance.Save()
-        End If
-        Dim frm As New MainForm(args)
-        Dim dismiss As New Timer With {.Interval = 100}
-        AddHandler dismiss.Tick, Sub()
-                                     For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x IsNot frm AndAlso x.Modal AndAlso TypeOf x IsNot AboutForm).ToList()
-                                         f.DialogResult = DialogResult.Cancel
-                                     Next
-                                 End Sub
-        dismiss.Start()
-        AddHandler frm.Shown, Sub() frm.BeginInvoke(New Action(Sub()
-                                                                   Try
-                                                                       act(frm)
-                                                                   Catch ex As Exception
-                                                                       failure = ex
-                                                                   End Try
-                                                                   frm.Close()
-                                                               End Sub))
-        Application.Run(frm)
-        dismiss.Stop()
-        frm.Dispose()
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        If File.Exists(PublicFcts.GetSettingsFile()) Then QuietStart()
+        TestSetup.RunMainForm(act, Sub(t) If TypeOf t IsNot AboutForm Then t.DialogResult = DialogResult.Cancel, args)
     End Sub
 
     Private Shared Function FindControl(Of T As Control)(parent As Control, Optional match As Func(Of T, Boolean) = Nothing) As T

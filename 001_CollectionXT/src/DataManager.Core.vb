@@ -282,15 +282,7 @@ Partial Public NotInheritable Class DataManager
         UpdateInMemoryFields(g)
         UpdateTotals(EnumCollectionType.Game)
 
-        If g.IdCoverPicture <> New Guid(StaticInfos.NOPICTUREGUID) AndAlso g.CoverPicture IsNot Nothing Then
-            SaveImageToDisk(g.CoverPicture, g.IdCoverPicture, PublicFcts.GetCoversFolder(), True, True)
-        End If
-        If g.IdCoverPicturePfDependent <> New Guid(StaticInfos.NOPICTUREGUID) AndAlso g.CoverPicturePfDependent IsNot Nothing Then
-            SaveImageToDisk(g.CoverPicturePfDependent, g.IdCoverPicturePfDependent, PublicFcts.GetCoversFolder(), True, True)
-        End If
-        If g.IdBackDropPicture <> New Guid(StaticInfos.NOPICTUREGUID) AndAlso g.BackDropPicture IsNot Nothing Then
-            SaveImageToDisk(g.BackDropPicture, g.IdBackDropPicture, PublicFcts.GetBackDropsFolder(), False, True)
-        End If
+        SaveGamePictures(g)
     End Sub
 
     ''' <summary>

@@ -108,6 +108,11 @@ Partial Public NotInheritable Class DataManager
             t.Commit()
         End Using
 
+        SaveGamePictures(g)
+    End Sub
+
+    ''' <summary>The game's pictures that are set are written to their folders.</summary>
+    Private Sub SaveGamePictures(g As Game)
         If g.IdCoverPicture <> New Guid(StaticInfos.NOPICTUREGUID) AndAlso g.CoverPicture IsNot Nothing Then
             SaveImageToDisk(g.CoverPicture, g.IdCoverPicture, PublicFcts.GetCoversFolder(), True, True)
         End If
