@@ -3,8 +3,9 @@ Imports System.Windows.Forms
 Imports ComponentFactory.Krypton.Docking
 Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
 
-' The tests share the program's singletons (options, database, data manager): one test at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+' The tests share the program's singletons (options, database, data manager): one test at a time,
+' all on one thread (Mono's WinForms posts the program's Await continuations to a single thread).
+<Assembly: CollectionBehavior(CollectionBehavior.CollectionPerAssembly, MaxParallelThreads:=1)>
 
 ''' <summary>
 ''' The main window started as Main.vb starts it (New MainForm, Application.Run) and driven

@@ -21,6 +21,9 @@ Module TestSetup
         Options.Instance.ShowWelcomeScreen = False
         Options.Instance.AutoCheckUpdates = False
         Options.Instance.Save()
+        ' Mono's WinForms posts every Await continuation to the thread where the first
+        ' WindowsFormsSynchronizationContext was made: the tests' thread, not a splash screen's.
+        Dim context As New WindowsFormsSynchronizationContext()
         Return r
     End Function
 
