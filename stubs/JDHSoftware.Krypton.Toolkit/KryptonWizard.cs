@@ -72,14 +72,10 @@ namespace JDHSoftware.Krypton.Toolkit.KryptonWizard
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public KryptonWizardPageCollection Pages { get; } = new KryptonWizardPageCollection();
 
-        public string BackText { get => _back.Text; set => _back.Text = value; }
         public string NextText { get => _next.Text; set => _next.Text = value; }
-        public string FinishText { get => _finish.Text; set => _finish.Text = value; }
         public string CancelText { get => _cancel.Text; set => _cancel.Text = value; }
         public bool BackEnabled { get => _back.Enabled; set => _back.Enabled = value; }
         public bool NextEnabled { get => _next.Enabled; set => _next.Enabled = value; }
-        public bool FinishEnabled { get => _finish.Enabled; set => _finish.Enabled = value; }
-        public bool CancelEnabled { get => _cancel.Enabled; set => _cancel.Enabled = value; }
         public Font HeaderFont { get; set; }
         public Font HeaderTitleFont { get; set; }
         public Image HeaderImage { get; set; }

@@ -70,7 +70,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public KryptonContextMenuItems() { }
         public KryptonContextMenuItems(KryptonContextMenuItemBase[] items) { Items.AddRange(items); }
         public KryptonContextMenuItemCollection Items { get; } = new KryptonContextMenuItemCollection();
-        public bool ImageColumn { get; set; } = true;
         public PaletteLook StateCommon { get; } = new PaletteLook();
         internal override void AddTo(ToolStripItemCollection target) => Fill(target, Items);
     }
@@ -95,7 +94,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public bool CheckOnClick { get; set; }
         public bool AutoClose { get; set; } = true;
         public bool SplitSubMenu { get; set; }
-        public bool LargeKryptonCommandImage { get; set; }
         public Keys ShortcutKeys { get; set; }
         public KryptonCommand KryptonCommand { get; set; }
         public KryptonContextMenuCollection Items { get; } = new KryptonContextMenuCollection();
@@ -164,7 +162,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public ImageList ImageList { get; set; }
         public int ImageIndexStart { get; set; }
         public int ImageIndexEnd { get; set; } = -1;
-        public int LineItems { get; set; } = 5;
         public int Padding { get; set; }
         public bool AutoClose { get; set; } = true;
         public event EventHandler SelectedIndexChanged;

@@ -10,17 +10,13 @@ namespace ComponentFactory.Krypton.Toolkit
     public partial class KryptonForm : Form
     {
         public bool AllowFormChrome { get; set; } = true;
-        public bool AllowStatusStripMerge { get; set; }
         public bool AllowButtonSpecToolTips { get; set; }
-        public bool UseDropShadow { get; set; }
-        public string TextExtra { get; set; }
         public PaletteMode PaletteMode { get; set; }
         public IPalette Palette { get; set; }
         public PaletteBackStyle GroupBackStyle { get; set; }
         public HeaderStyle HeaderStyle { get; set; }
         public PaletteLook StateCommon { get; } = new PaletteLook();
         public PaletteLook StateActive { get; } = new PaletteLook();
-        public PaletteLook StateInactive { get; } = new PaletteLook();
     }
 
     public partial class KryptonPanel : Panel, ISupportInitialize
@@ -54,7 +50,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public KryptonGroupBox() { Panel = new KryptonGroupPanel { Dock = DockStyle.Fill }; Controls.Add(Panel); Values = new ContentValues(this); }
         public KryptonGroupPanel Panel { get; }
         public ContentValues Values { get; }
-        public LabelStyle CaptionStyle { get; set; }
         public PaletteBackStyle GroupBackStyle { get; set; }
         public PaletteBorderStyle GroupBorderStyle { get; set; }
         public PaletteLook StateCommon { get; } = new PaletteLook();
@@ -110,7 +105,6 @@ namespace ComponentFactory.Krypton.Toolkit
         }
         public KryptonGroupPanel Panel { get; }
         public ContentValues ValuesPrimary => _header.Values;
-        public ContentValues ValuesSecondary { get; } = new ContentValues(new Control());
         public ButtonSpecCollection<ButtonSpecHeaderGroup> ButtonSpecs { get; }
         public bool HeaderVisiblePrimary { get => _header.Visible; set => _header.Visible = value; }
         public bool HeaderVisibleSecondary { get; set; }
@@ -222,7 +216,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public CheckButtonCollection CheckButtons { get; }
         public bool AllowUncheck { get; set; }
         public event EventHandler CheckedButtonChanged;
-        public int CheckedIndex { get => _checked == null ? -1 : CheckButtons.IndexOf(_checked); set => CheckedButton = value < 0 ? null : CheckButtons[value]; }
         public KryptonCheckButton CheckedButton
         {
             get => _checked;
@@ -274,7 +267,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public bool Splitter { get; set; } = true;
         public ButtonStyle ButtonStyle { get; set; }
         public VisualOrientation DropDownOrientation { get; set; }
-        public VisualOrientation DropDownPosition { get; set; }
         public ToolTipValues ToolTipValues { get; } = new ToolTipValues();
         public PaletteLook StateCommon { get; } = new PaletteLook();
         public PaletteLook StateNormal { get; } = new PaletteLook();

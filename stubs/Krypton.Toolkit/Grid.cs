@@ -10,9 +10,6 @@ namespace ComponentFactory.Krypton.Toolkit
     {
         public DataGridViewStyle Style { get; set; }
         public GridStyle StyleBackground { get; set; }
-        public GridStyle StyleColumn { get; set; }
-        public GridStyle StyleRow { get; set; }
-        public GridStyle StyleDataCells { get; set; }
     }
 
     public partial class KryptonDataGridView : DataGridView

@@ -71,7 +71,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public bool AlwaysActive { get; set; } = true;
         public KryptonContextMenu KryptonContextMenu { get; set; }
         public ButtonStyle ItemStyle { get; set; }
-        public PaletteBackStyle BackStyle { get; set; }
         public PaletteLook StateCommon { get; } = new PaletteLook();
         public PaletteLook StateNormal { get; } = new PaletteLook();
         protected override void OnMouseUp(MouseEventArgs e)

@@ -14,9 +14,6 @@ namespace ComponentFactory.Krypton.Toolkit
     public enum PaletteRelativeAlign { Inherit = -1, Near = 0, Center = 1, Far = 2 }
     public enum PaletteTextTrim { Inherit = -1, Hide, Character, Word, EllipsisCharacter, EllipsisWord, EllipsisPath }
     public enum PaletteImageStyle { Inherit = -1, Stretch, Tile, TileFlipX, TileFlipY, TileFlipXY, CenterLeft, CenterMiddle, CenterRight, TopLeft, TopMiddle, TopRight, BottomLeft, BottomMiddle, BottomRight }
-    public enum PaletteColorStyle { Inherit = -1, Solid, Sigma, HalfCut, QuarterPhase, OneNote, Rounded, Linear, Rounding2, Rounding3, Rounding4, Rounding5, GlassNormalFull, Dashed, Switch25, Switch33, Switch50, Switch90 }
-    public enum PaletteGraphicsHint { Inherit = -1, None, AntiAlias, HighQuality }
-    public enum PaletteTextHint { Inherit = -1, AntiAlias, ClearTypeGridFit, SystemDefault }
     public enum PaletteBackStyle { GridBackgroundSheet = 57, PanelClient = 1, PanelAlternate, PanelRibbonInactive, PanelCustom1, GroupForm, GroupBackground, GroupBackClassic, GroupClusterMini, ButtonButtonCheckedPressed, ControlClient, ControlAlternate, HeaderPrimary, HeaderSecondary, FormMain, InputControlStandalone }
     public enum PaletteBorderStyle { ControlClient = 1, ControlAlternate, GroupForm, InputControlStandalone, HeaderPrimary, ButtonStandalone, GridDataCellSheet = 46 }
     public enum PaletteContentStyle { LabelNormalPanel = 1, LabelBoldPanel, InputControlStandalone, ButtonStandalone, InputControlItemText = 45 }
@@ -35,15 +32,13 @@ namespace ComponentFactory.Krypton.Toolkit
     public enum PaletteButtonOrientation { Inherit, Auto, FixedTop, FixedBottom, FixedLeft, FixedRight }
     public enum RelativePositionAlign { Near, Center, Far }
     public enum VisualOrientation { Top, Bottom, Left, Right }
-    public enum SeparatorStyle { LowProfile, HighProfile, HighInternalProfile, Custom1 }
     public enum InputControlStyle { Standalone, Ribbon, Custom1 }
-    public enum GroupStyle { ControlClient, ControlAlternate, ControlGroupBox, ControlToolTip, ControlRibbon, ControlRibbonAppMenu, ContextMenuOuter, ContextMenuInner, ContextMenuHeading, ContextMenuSeparator, ContextMenuItemSplit, ContextMenuItemImage, ContextMenuItemImageColumn, InputControl, FormMain, Custom1, Custom2 }
 
     // One settable "look" used for every state and part (StateCommon.Back.Color1, StateCommon.Content.ShortText.Font, ...).
     [TypeConverter(typeof(ExpandableObjectConverter))]
     public partial class PaletteLook
     {
-        PaletteLook _back, _border, _content, _shortText, _longText, _headerPrimary, _headerSecondary, _node, _item, _tab, _header, _content2, _page, _separator, _itemSplit;
+        PaletteLook _back, _border, _content, _shortText, _longText, _headerPrimary, _headerSecondary, _node, _item, _header, _page;
         public PaletteLook Back => _back ??= new PaletteLook();
         public PaletteLook Border => _border ??= new PaletteLook();
         public PaletteLook Content => _content ??= new PaletteLook();
@@ -54,34 +49,19 @@ namespace ComponentFactory.Krypton.Toolkit
         public PaletteLook Header => _header ??= new PaletteLook();
         public PaletteLook Node => _node ??= new PaletteLook();
         public PaletteLook Item => _item ??= new PaletteLook();
-        public PaletteLook Tab => _tab ??= new PaletteLook();
         public PaletteLook Page => _page ??= new PaletteLook();
-        public PaletteLook Separator => _separator ??= new PaletteLook();
-        public PaletteLook DataCell => _content2 ??= new PaletteLook();
-        public PaletteLook HeaderColumn => _itemSplit ??= new PaletteLook();
-        public PaletteLook HeaderRow => Header;
-        public PaletteLook Background => Back;
         public Color Color { get; set; }
         public Color Color1 { get; set; }
-        public Color Color2 { get; set; }
-        public PaletteColorStyle ColorStyle { get; set; }
-        public float ColorAngle { get; set; }
         public PaletteDrawBorders DrawBorders { get; set; } = PaletteDrawBorders.Inherit;
         public InheritBool Draw { get; set; }
         public Font Font { get; set; }
         public PaletteRelativeAlign TextH { get; set; } = PaletteRelativeAlign.Inherit;
-        public PaletteRelativeAlign TextV { get; set; } = PaletteRelativeAlign.Inherit;
-        public PaletteRelativeAlign ImageH { get; set; } = PaletteRelativeAlign.Inherit;
         public PaletteTextTrim Trim { get; set; } = PaletteTextTrim.Inherit;
         public PaletteImageStyle ImageStyle { get; set; } = PaletteImageStyle.Inherit;
-        public PaletteGraphicsHint GraphicsHint { get; set; } = PaletteGraphicsHint.Inherit;
-        public PaletteTextHint Hint { get; set; } = PaletteTextHint.Inherit;
         public Image Image { get; set; }
         public int AdjacentGap { get; set; } = -1;
-        public int Rounding { get; set; } = -1;
         public int Width { get; set; } = -1;
         public Padding Padding { get; set; } = new Padding(-1);
-        public InheritBool MultiLine { get; set; }
     }
 
     public interface IPalette

@@ -11,7 +11,6 @@ namespace ComponentFactory.Krypton.Toolkit
     {
         public KryptonPalette() { }
         public KryptonPalette(IContainer container) { container?.Add(this); }
-        public PaletteMode BasePaletteMode { get; set; }
     }
 
     public partial class GlobalStrings
@@ -39,7 +38,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public static IPalette CurrentGlobalPalette => _palette ?? _system;
         public static GlobalStrings Strings { get; } = new GlobalStrings();
         public GlobalStrings GlobalStrings => Strings;
-        public bool GlobalAllowFormChrome { get; set; } = true;
         public IPalette GlobalPalette
         {
             get => _palette;

@@ -17,7 +17,6 @@ namespace ComponentFactory.Krypton.Navigator
     public enum ButtonDisplay { Hide, ShowDisabled, ShowEnabled, Logic }
     public enum ButtonDisplayLogic { None, Context, NextPrevious, ContextNextPrevious }
     public enum CloseButtonAction { None, RemovePage, RemovePageAndDispose, HidePage }
-    public enum DirectionButtonAction { None, SelectPage, MovePage, ModeAppropriateAction }
 
     public partial class KryptonPageEventArgs : EventArgs
     {
@@ -39,7 +38,6 @@ namespace ComponentFactory.Krypton.Navigator
         public string TextTitle { get => _textTitle ?? Text; set => _textTitle = value; }
         public string TextDescription { get => _textDescription ?? Text; set => _textDescription = value; }
         public Image ImageSmall { get => _imageSmall; set { _imageSmall = value; OwnerRefresh(); } }
-        public Image ImageMedium { get; set; }
         public Image ImageLarge { get; set; }
         public string UniqueName { get; set; } = Guid.NewGuid().ToString();
         public string ToolTipTitle { get; set; }
@@ -47,9 +45,7 @@ namespace ComponentFactory.Krypton.Navigator
         public LabelStyle ToolTipStyle { get; set; }
         public Size AutoHiddenSlideSize { get; set; } = new Size(200, 200);
         public int Flags { get; set; } = (int)KryptonPageFlags.All;
-        public void SetFlags(KryptonPageFlags flags) => Flags |= (int)flags;
         public void ClearFlags(KryptonPageFlags flags) => Flags &= ~(int)flags;
-        public bool AreFlagsSet(KryptonPageFlags flags) => (Flags & (int)flags) == (int)flags;
         public KryptonNavigator KryptonNavigator { get; internal set; }
         public PaletteLook StateCommon { get; } = new PaletteLook();
         public PaletteLook StateNormal { get; } = new PaletteLook();
@@ -77,7 +73,6 @@ namespace ComponentFactory.Krypton.Navigator
         public event EventHandler Cleared;
         public void AddRange(KryptonPage[] pages) { foreach (var p in pages) Add(p); }
         public KryptonPage this[string uniqueName] { get { foreach (var p in this) if (p.UniqueName == uniqueName || p.Name == uniqueName) return p; return null; } }
-        public int VisibleCount { get { int n = 0; foreach (var p in this) if (p.LastVisibleSet) n++; return n; } }
         protected override void InsertItem(int index, KryptonPage item) { base.InsertItem(index, item); Inserted?.Invoke(this, new KryptonPageEventArgs(item, index)); }
         protected override void RemoveItem(int index) { var p = this[index]; base.RemoveItem(index); Removed?.Invoke(this, new KryptonPageEventArgs(p, index)); }
         protected override void ClearItems() { var all = new List<KryptonPage>(this); base.ClearItems(); for (int i = 0; i < all.Count; i++) Removed?.Invoke(this, new KryptonPageEventArgs(all[i], i)); Cleared?.Invoke(this, EventArgs.Empty); }
@@ -89,13 +84,11 @@ namespace ComponentFactory.Krypton.Navigator
     public partial class NavigatorBar
     {
         public MapKryptonPageImage BarMapImage { get; set; }
-        public MapKryptonPageImage BarMapText { get; set; }
         public VisualOrientation BarOrientation { get; set; }
         public RelativePositionAlign ItemAlignment { get; set; }
         public BarItemSizing ItemSizing { get; set; }
         public TabBorderStyle TabBorderStyle { get; set; }
         public TabStyle TabStyle { get; set; }
-        public Size BarMinimumHeight { get; set; }
     }
 
     [TypeConverter(typeof(ExpandableObjectConverter))]
@@ -106,11 +99,6 @@ namespace ComponentFactory.Krypton.Navigator
         public ButtonDisplayLogic ButtonDisplayLogic { get; set; }
         public CloseButtonAction CloseButtonAction { get; set; }
         public ButtonDisplay CloseButtonDisplay { get; set; }
-        public ButtonDisplay ContextButtonDisplay { get; set; }
-        public ButtonDisplay NextButtonDisplay { get; set; }
-        public ButtonDisplay PreviousButtonDisplay { get; set; }
-        public DirectionButtonAction NextButtonAction { get; set; }
-        public DirectionButtonAction PreviousButtonAction { get; set; }
     }
 
     [TypeConverter(typeof(ExpandableObjectConverter))]
@@ -118,10 +106,8 @@ namespace ComponentFactory.Krypton.Navigator
     {
         public bool HeaderVisiblePrimary { get; set; } = true;
         public bool HeaderVisibleSecondary { get; set; } = true;
-        public bool HeaderVisibleBar { get; set; } = true;
         public HeaderStyle HeaderStylePrimary { get; set; }
         public HeaderStyle HeaderStyleSecondary { get; set; } = HeaderStyle.Secondary;
-        public HeaderStyle HeaderStyleBar { get; set; } = HeaderStyle.Secondary;
     }
 
     [TypeConverter(typeof(ExpandableObjectConverter))]

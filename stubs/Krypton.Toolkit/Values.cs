@@ -36,12 +36,7 @@ namespace ComponentFactory.Krypton.Toolkit
     public partial class ImageStates
     {
         public Image ImageNormal { get; set; }
-        public Image ImageDisabled { get; set; }
-        public Image ImagePressed { get; set; }
-        public Image ImageTracking { get; set; }
         public Image ImageCheckedNormal { get; set; }
-        public Image ImageCheckedPressed { get; set; }
-        public Image ImageCheckedTracking { get; set; }
     }
 
     [TypeConverter(typeof(ExpandableObjectConverter))]

@@ -16,7 +16,6 @@ namespace ComponentFactory.Krypton.Workspace
         public KryptonWorkspaceCell(string starSize) { StarSize = starSize; }
         public string UniqueName { get; set; } = Guid.NewGuid().ToString();
         public string StarSize { get; set; } = "50*,50*";
-        public bool AllowResizing { get; set; } = true;
         public KryptonWorkspaceSequence WorkspaceParent { get; internal set; }
     }
 
