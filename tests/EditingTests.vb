@@ -9,14 +9,8 @@ Public Class EditingTests
 
     Shared Sub New()
         Assert.NotNull(TestSetup.Root)
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        Data.Database.CheckAndUpgradeDatabase(DatabaseWrapper.Instance(EnumCollectionType.Game).Connection)
-        DataManager.Instance.Initialize(EnumCollectionType.Game)
+        OpenData()
     End Sub
-
-    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
-        Return CType(parent.Controls.Find(name, True).Single(), T)
-    End Function
 
     Private Shared Function Scalar(sql As String, value As Object) As Long
         Using db As New SqliteConnection("Data Source=" & PublicFcts.GetDatabaseFilePath())

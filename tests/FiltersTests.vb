@@ -36,28 +36,15 @@ Public Class FiltersTests
         Next
     End Sub
 
-    Private Shared Function FindControl(Of T As Control)(parent As Control, name As String) As T
-        Return parent.Controls.Find(name, True).OfType(Of T).Single()
-    End Function
-
-    Private Shared Function Find(Of T As Control)(parent As Control) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T Then Return DirectCast(c, T)
-            Dim found = Find(Of T)(c)
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
-    End Function
-
     ''' <summary>The names, without the prefix, of this class's games in the grid, sorted.</summary>
     Private Shared Function Shown(f As MainForm) As String()
-        Return Find(Of KryptonOutlookGrid)(f).Rows.Cast(Of OutlookGridRow)().Where(Function(r) Not r.IsGroupRow).
+        Return FindControl(Of KryptonOutlookGrid)(f).Rows.Cast(Of OutlookGridRow)().Where(Function(r) Not r.IsGroupRow).
             Select(Function(r) CStr(If(DataManager.Instance.GetGame(r.Tag)?.Name, ""))).Where(Function(n) n.StartsWith(Prefix)).
             Select(Function(n) n.Substring(Prefix.Length + 1)).OrderBy(Function(n) n).ToArray()
     End Function
 
     Private Shared Function Radio(f As MainForm, name As String) As RadioButton
-        Return FindControl(Of RadioButton)(f, name)
+        Return Find(Of RadioButton)(f, name)
     End Function
 
     <Fact>
@@ -89,8 +76,8 @@ Public Class FiltersTests
     Public Sub J16_APlatformNodeClickAndItsCreatedFilterShowOnlyThatPlatform()
         AddGames()
         RunMainForm(Sub(f)
-                        Dim nav = FindControl(Of ComboBox)(f, "KryptonComboBoxNav")
-                        Dim tree = FindControl(Of KryptonTreeView)(f, "KryptonTreeView1")
+                        Dim nav = Find(Of ComboBox)(f, "KryptonComboBoxNav")
+                        Dim tree = Find(Of KryptonTreeView)(f, "KryptonTreeView1")
                         Dim clickNode = Sub(button As MouseButtons)
                                             Dim node = tree.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) CStr(n.Tag) = "pla_" & pc.Id)
                                             GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
@@ -127,7 +114,7 @@ Public Class FiltersTests
         RunMainForm(Sub(f)
                         DataManager.Instance.ClearAllFilters()
                         EventsSingleton.Instance.FiltersChanged(Me, New GamesFiltersChangedEventArgs(GamesFiltersChangedEventArgs.FiltersEvent.AddFilter))
-                        Dim ribbon = Find(Of KryptonRibbon)(f)
+                        Dim ribbon = FindControl(Of KryptonRibbon)(f)
                         Dim group = ribbon.SelectedTab.Groups(1)
                         Dim inputs = CType(group.Items(1), KryptonRibbonGroupLines).Items
                         Dim click = Sub(b As KryptonRibbonGroupItem) AllControls(ribbon).OfType(Of Button)().First(Function(x) x.Visible AndAlso x.Text = CType(b, KryptonRibbonGroupButton).TextLine1).PerformClick()

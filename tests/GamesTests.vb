@@ -12,18 +12,8 @@ Public Class GamesTests
 
     Shared Sub New()
         Assert.NotNull(TestSetup.Root)
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        Data.Database.CheckAndUpgradeDatabase(DatabaseWrapper.Instance(EnumCollectionType.Game).Connection)
-        DataManager.Instance.Initialize(EnumCollectionType.Game)
+        OpenData()
     End Sub
-
-    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
-        Return CType(parent.Controls.Find(name, True).Single(), T)
-    End Function
-
-    Private Shared Function FindAll(Of T As Control)(parent As Control) As IEnumerable(Of T)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) If(TypeOf c Is T, {DirectCast(c, T)}, FindAll(Of T)(c)))
-    End Function
 
     Private Shared Function Unique(prefix As String) As String
         Return prefix & " " & Guid.NewGuid().ToString("N").Substring(0, 8)

@@ -11,23 +11,7 @@ Public Class LookupTests
 
     Shared Sub New()
         Assert.NotNull(TestSetup.Root)
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        Data.Database.CheckAndUpgradeDatabase(DatabaseWrapper.Instance(EnumCollectionType.Game).Connection)
-        DataManager.Instance.Initialize(EnumCollectionType.Game)
-    End Sub
-
-    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
-        Return CType(parent.Controls.Find(name, True).Single(), T)
-    End Function
-
-    ''' <summary>Pumps the window messages (the awaits resume on them) until cond holds.</summary>
-    Private Shared Sub WaitUntil(cond As Func(Of Boolean))
-        Dim limit = DateTime.Now.AddSeconds(60)
-        While Not cond() AndAlso DateTime.Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Assert.True(cond())
+        OpenData()
     End Sub
 
     ''' <summary>Runs action while a timer hands each modal window it opens, in turn, to the next answer.</summary>
@@ -58,7 +42,7 @@ Public Class LookupTests
             Dim desc = Find(Of TextBox)(f, "KTextBoxDesc")
             Answering(Sub()
                           Find(Of Button)(f, "KDropBtnWebUpdate").PerformClick()
-                          WaitUntil(Function() desc.Text <> "" AndAlso Find(Of Button)(f, "KBtnSave").Enabled)
+                          Pump(Function() desc.Text <> "" AndAlso Find(Of Button)(f, "KBtnSave").Enabled)
                       End Sub,
                       Sub(results)
                           Dim list = Find(Of ListBox)(results, "KryptonListBox1")
@@ -89,7 +73,7 @@ Public Class LookupTests
             Find(Of TextBox)(f, "KTextBoxName").Text = "Portal"
             Answering(Sub()
                           Find(Of Button)(f, "KDropBtnWebUpdate").PerformClick()
-                          WaitUntil(Function() page IsNot Nothing AndAlso Find(Of Button)(f, "KDropBtnWebUpdate").Enabled)
+                          Pump(Function() page IsNot Nothing AndAlso Find(Of Button)(f, "KDropBtnWebUpdate").Enabled)
                       End Sub,
                       Sub(box)
                           question = String.Join(" ", box.Controls.Cast(Of Control).Select(Function(c) c.Text))
@@ -111,10 +95,10 @@ Public Class LookupTests
             f.Show()
             Dim grid = Find(Of DataGridView)(f, "KryptonDataGridView1")
             Dim start = Find(Of Button)(f, "KBtnProcess")
-            WaitUntil(Function() grid.Rows.Count = rows AndAlso start.Enabled)
+            Pump(Function() grid.Rows.Count = rows AndAlso start.Enabled)
             Dim games = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.Tag, CollectionXTImportGame)).ToList()
             start.PerformClick()
-            WaitUntil(Function() start.Text = LangManager.Instance.GetString("Start"))
+            Pump(Function() start.Text = LangManager.Instance.GetString("Start"))
             f.Close()
             Return games
         End Using

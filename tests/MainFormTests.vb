@@ -35,15 +35,6 @@ Public Class MainFormTests
         Next
     End Sub
 
-    Private Shared Function FindControl(Of T As Control)(parent As Control) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T Then Return DirectCast(c, T)
-            Dim found = FindControl(Of T)(c)
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
-    End Function
-
     Private Shared Function GameRows(f As MainForm) As List(Of OutlookGridRow)
         Return FindControl(Of KryptonOutlookGrid)(f).Rows.Cast(Of OutlookGridRow)().Where(Function(r) Not r.IsGroupRow AndAlso If(DataManager.Instance.GetGame(r.Tag)?.Name, "").StartsWith(Prefix)).ToList()
     End Function

@@ -22,32 +22,11 @@ Public Class StartTests
         TestSetup.RunMainForm(act, Sub(t) If TypeOf t IsNot AboutForm Then t.DialogResult = DialogResult.Cancel, args)
     End Sub
 
-    Private Shared Function FindControl(Of T As Control)(parent As Control, Optional match As Func(Of T, Boolean) = Nothing) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T AndAlso (match Is Nothing OrElse match(DirectCast(c, T))) Then Return DirectCast(c, T)
-            Dim found = FindControl(c, match)
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
-        Return CType(parent.Controls.Find(name, True).Single(), T)
-    End Function
-
     Private Shared Function Scalar(db As SqliteConnection, sql As String) As Object
         Using cmd As New SqliteCommand(sql, db)
             Return cmd.ExecuteScalar()
         End Using
     End Function
-
-    Private Shared Sub WaitFor(condition As Func(Of Boolean))
-        Dim limit = Date.Now.AddSeconds(15)
-        While Not condition() AndAlso Date.Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
 
     <Fact>
     Public Sub J1_AnOlderDatabaseIsUpgradedOnStart()
@@ -147,7 +126,7 @@ Public Class StartTests
                 Dim code = Find(Of KryptonTextBox)(f, "KTextBoxGiantBombCode")
                 code.Text = "TESTLINK"
                 code.ButtonSpecs(0).PerformClick()
-                WaitFor(Function() Options.Instance.GiantBombApi <> "")
+                Pump(Function() Options.Instance.GiantBombApi <> "")
                 Assert.Equal("giantbomb-test-key-1", Options.Instance.GiantBombApi)
                 Find(Of Button)(f, "KBtnSave").PerformClick()
             End Using
@@ -167,7 +146,7 @@ Public Class StartTests
                 f.Show()
                 Find(Of CheckBox)(f, "KCheckBoxBetaBuilds").Checked = True
                 Find(Of KryptonTextBox)(f, "KTextBoxPrivateBuildsCode").Text = "0123456789abcdef0123456789abcdef"
-                WaitFor(Function() f.SettingsActions.Contains(ActionsAfterFormClosed.RELOADTREEVIEW))
+                Pump(Function() f.SettingsActions.Contains(ActionsAfterFormClosed.RELOADTREEVIEW))
                 Assert.Equal("0", f.ResBetaHash)
                 Assert.Equal("", Options.Instance.BetaHash)
             End Using

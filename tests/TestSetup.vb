@@ -69,4 +69,41 @@ Module TestSetup
         Options.Instance.AutoCheckUpdates = False
         Options.Instance.Save()
     End Sub
+
+    ''' <summary>The database of the data folder, opened, upgraded and loaded as the program starts it.</summary>
+    Public Sub OpenData()
+        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
+        Data.Database.CheckAndUpgradeDatabase(DatabaseWrapper.Instance(EnumCollectionType.Game).Connection)
+        DataManager.Instance.Initialize(EnumCollectionType.Game)
+    End Sub
+
+    ''' <summary>Runs the message loop (the awaits resume on it) until the condition holds; fails after the timeout.</summary>
+    Public Sub Pump(condition As Func(Of Boolean), Optional seconds As Integer = 30)
+        Dim limit = Date.Now.AddSeconds(seconds)
+        While Not condition() AndAlso Date.Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Assert.True(condition(), "timed out")
+    End Sub
+
+    ''' <summary>The control of that name below parent.</summary>
+    Public Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True).Single(), T)
+    End Function
+
+    ''' <summary>Every control of type T below parent.</summary>
+    Public Function FindAll(Of T As Control)(parent As Control) As IEnumerable(Of T)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) If(TypeOf c Is T, {DirectCast(c, T)}, {}).Concat(FindAll(Of T)(c)))
+    End Function
+
+    ''' <summary>The first control of type T below parent (that match accepts), or Nothing.</summary>
+    Public Function FindControl(Of T As Control)(parent As Control, Optional match As Func(Of T, Boolean) = Nothing) As T
+        For Each c As Control In parent.Controls
+            If TypeOf c Is T AndAlso (match Is Nothing OrElse match(DirectCast(c, T))) Then Return DirectCast(c, T)
+            Dim found = FindControl(c, match)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
 End Module

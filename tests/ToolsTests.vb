@@ -15,8 +15,7 @@ Public Class ToolsTests
 
     Private Shared Function Setup() As String
         Dim r = TestSetup.Root
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        DataManager.Instance.Initialize(EnumCollectionType.Game)
+        OpenData()
         Return r
     End Function
 
@@ -27,20 +26,6 @@ Public Class ToolsTests
     End Sub
 
 #Region "Helpers"
-    Private Shared Function Find(Of T As Control)(f As Control, name As String) As T
-        Return DirectCast(f.Controls.Find(name, True).Single(), T)
-    End Function
-
-    ''' <summary>Runs the message loop until the condition holds (fails after the timeout).</summary>
-    Private Shared Sub Pump(condition As Func(Of Boolean), Optional seconds As Integer = 30)
-        Dim limit = Date.Now.AddSeconds(seconds)
-        While Not condition() AndAlso Date.Now < limit
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-        Assert.True(condition(), "timed out")
-    End Sub
-
     ''' <summary>Answers the next modal dialogs in turn (message boxes, file dialogs) as they are shown.</summary>
     Private Shared Sub OnDialogs(ParamArray answers As Action(Of Form)())
         Dim queue As New Queue(Of Action(Of Form))(answers)

@@ -12,23 +12,12 @@ Public Class TrackingTests
 
     Private Shared Function Setup() As String
         Dim r = TestSetup.Root
-        DatabaseWrapper.Instance(EnumCollectionType.Game).OpenConnection()
-        DataManager.Instance.Initialize(EnumCollectionType.Game)
+        OpenData()
         Return r
     End Function
 
     Public Sub New()
         Assert.NotNull(Root)
-    End Sub
-
-    ''' <summary>Runs the message loop until the condition holds (fails after the timeout).</summary>
-    Private Shared Sub Pump(condition As Func(Of Boolean), Optional seconds As Integer = 20)
-        Dim limit = Date.Now.AddSeconds(seconds)
-        While Not condition() AndAlso Date.Now < limit
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-        Assert.True(condition(), "timed out")
     End Sub
 
     Private Shared Function NewGame(name As String, exe As String) As Game

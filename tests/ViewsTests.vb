@@ -35,14 +35,6 @@ Public Class ViewsTests
         Next
     End Sub
 
-    Private Shared Function FindAll(Of T As Control)(parent As Control) As IEnumerable(Of T)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) If(TypeOf c Is T, {DirectCast(c, T)}, {}).Concat(FindAll(Of T)(c)))
-    End Function
-
-    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
-        Return CType(parent.Controls.Find(name, True).First(), T)
-    End Function
-
     ''' <summary>Every item of a Krypton menu, sub-menus included.</summary>
     Private Shared Function MenuItems(items As KryptonContextMenuCollection) As IEnumerable(Of KryptonContextMenuItem)
         Dim all As New List(Of KryptonContextMenuItem)
