@@ -1,5 +1,7 @@
 # Shared by test.sh and run.sh: installs what is missing, and starts or stops the stand-in web service.
 export MONO_IOMAP=all
+# Under a C locale Mono gives the invariant culture (no HTML templates, prices in ¤): English when none is set.
+case "${LC_ALL:-${LANG:-C}}" in C|C.*|POSIX) export LANG=en_US.UTF-8; unset LC_ALL;; esac
 missing=""
 for p in mono-runtime mono-devel libmono-system-windows-forms4.0-cil libmono-system-windows-forms-datavisualization4.0a-cil libgdiplus xvfb xauth gcc libc6-dev libx11-6 libxres1; do
   dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"

@@ -87,6 +87,18 @@ Public Class FiltersTests
                             nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByPlatform)
                             clickNode(MouseButtons.Left)
                             Assert.Equal({"Portal", "Quake"}, Shown(f))
+                            ' Another mode rebuilds the tree on "My games": the node's filter goes.
+                            nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByReleaseYear)
+                            Assert.Equal(4, Shown(f).Length)
+                            ' A store added in the session has its node (and image) in "By store".
+                            Dim store As New Store(Prefix & " Shop")
+                            DataManager.Instance.CreateStore(store)
+                            Dim bought = DataManager.Instance.PGameList.Single(Function(g) g.Name = Prefix & " Portal")
+                            bought.IdStore = store.Id
+                            DataManager.Instance.UpdateGame(bought)
+                            nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByStore)
+                            Assert.Contains(tree.Nodes(0).Nodes.Cast(Of TreeNode)(), Function(n) CStr(n.Tag) = "sto_" & store.Id)
+                            nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByPlatform)
 
                             tree.SelectedNode = tree.Nodes(0)
                             EventsSingleton.Instance.GamesTreeViewNodeMouseClick(tree, New TreeNodeMouseClickEventArgs(tree.Nodes(0), MouseButtons.Left, 1, 0, 0))

@@ -70,7 +70,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J7_SavingAnEditedGameKeepsItsStatusPriorityAndStore()
+    Public Sub J7_SavingAnEditedGameKeepsItsStatusPriorityStoreAndTypedTimePlayed()
         Dim g = NewGame(Unique("Kept"))
         g.Status = EnumGameStatus.Finished
         g.WishlistPriority = WishListPriority.High
@@ -78,8 +78,11 @@ Public Class GamesTests
         DataManager.Instance.UpdateGame(g)
         Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.EDIT, GameEditorMode.Detailed, g)
             f.Show()
+            ' Typed in the number box's text, as the user types 3 over its 0.
+            Find(Of NumericUpDown)(f, "KTimePlayedHours").Controls.OfType(Of TextBox)().Single().Text = "3"
             Find(Of Button)(f, "KBtnSave").PerformClick()
         End Using
+        Assert.Equal(TimeSpan.FromHours(3), g.TimePlayed)
         Assert.Equal(CInt(EnumGameStatus.Finished), g.Status)
         Assert.Equal(WishListPriority.High, g.WishlistPriority)
         Assert.Equal(ESD.Steam, g.ESD)
@@ -158,7 +161,10 @@ Public Class GamesTests
     <Fact>
     Public Sub J8_CopyAndPasteFromTheRibbonMakesASecondGame()
         Dim name = Unique("Copied")
-        NewGame(name)
+        Dim source = NewGame(name)
+        source.IdCoverPicturePfDependent = Guid.NewGuid()
+        source.IdBackDropPicture = Guid.NewGuid()
+        DataManager.Instance.UpdateGame(source)
         RunMainForm(Sub(f)
                         Dim grid = FindAll(Of KryptonOutlookGrid)(f).Single()
                         FindAll(Of ComponentFactory.Krypton.Docking.KryptonDockableWorkspace)(f).Single().FirstCell().SelectedPage = FindAll(Of KryptonPage)(f).Single(Function(p) p.UniqueName = "dgvview")
@@ -169,6 +175,9 @@ Public Class GamesTests
                         ClickRibbon(f, "Paste game")
                     End Sub)
         Assert.Equal(2, DataManager.Instance.PGameList.Where(Function(g) g.Name = name).Count())
+        ' The copy has pictures of its own: deleting it leaves the source's files.
+        Assert.Single(DataManager.Instance.PGameList, Function(g) g.IdCoverPicturePfDependent = source.IdCoverPicturePfDependent)
+        Assert.Single(DataManager.Instance.PGameList, Function(g) g.IdBackDropPicture = source.IdBackDropPicture)
     End Sub
 
     <Fact>
@@ -182,7 +191,16 @@ Public Class GamesTests
                         Assert.Equal(shown.Id, CInt(FindAll(Of KryptonRibbon)(f).Single().RibbonAppButton.AppButtonRecentDocs(0).Tag))
                     End Sub)
         Assert.Equal(shown.Id.ToString(), File.ReadAllLines(PublicFcts.GetRecentGamesFile())(0))
-        RunMainForm(Sub(f) Assert.Contains(shown.Name, FindAll(Of KryptonRibbon)(f).Single().RibbonAppButton.AppButtonRecentDocs.Select(Function(d) d.Text)))
+        RunMainForm(Sub(f)
+                        Dim ribbon = FindAll(Of KryptonRibbon)(f).Single()
+                        ' Books, then Games again: the list is read once.
+                        For Each id In {"FB52F4FB761743F20A91BE5C7C358766", "2B180628C08A474B92B5D489A15D3108"}
+                            ribbon.ButtonSpecs.Cast(Of ComponentFactory.Krypton.Toolkit.ButtonSpecAny)().Single(Function(b) b.UniqueName = id).PerformClick()
+                        Next
+                        Dim docs = ribbon.RibbonAppButton.AppButtonRecentDocs
+                        Assert.Contains(shown.Name, docs.Select(Function(d) d.Text))
+                        Assert.Equal(docs.Count, docs.Select(Function(d) d.Tag).Distinct().Count())
+                    End Sub)
     End Sub
 
     <Fact>

@@ -34,14 +34,14 @@ Public Class LookupTests
     <Fact>
     Public Sub J9_TheChosenHitFillsTheUnlockedFieldsAndItsCoverIsSaved()
         Options.Instance.PreferredProvider = GameProviders.TheGamesDB
-        Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.ADD, GameEditorMode.Detailed)
+        Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.ADD, GameEditorMode.Simple)
             f.Show()
             Dim name = "Witcher"
-            Find(Of TextBox)(f, "KTextBoxName").Text = name
+            Find(Of TextBox)(f, "KTextBoxTitleSimple").Text = name
             Find(Of UCLock)(f, "LockName").InverseLock()
             Dim desc = Find(Of TextBox)(f, "KTextBoxDesc")
             Answering(Sub()
-                          Find(Of Button)(f, "KDropBtnWebUpdate").PerformClick()
+                          Find(Of Button)(f, "KBtnSearchSimple").PerformClick()
                           Pump(Function() desc.Text <> "" AndAlso Find(Of Button)(f, "KBtnSave").Enabled)
                       End Sub,
                       Sub(results)
@@ -50,7 +50,7 @@ Public Class LookupTests
                           list.SelectedIndex = list.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.ShortText = "The Witcher 2: Assassins of Kings (PC)")
                           Find(Of Button)(results, "KBtnOK").PerformClick()
                       End Sub)
-            Assert.Equal(name, Find(Of TextBox)(f, "KTextBoxName").Text)
+            Assert.Equal(name, Find(Of TextBox)(f, "KTextBoxTitleSimple").Text)
             Assert.StartsWith("A role-playing game of political intrigue", desc.Text)
             Assert.Equal("CD Projekt Red", Find(Of ComboBox)(f, "KComboboxDevelopers").Text)
             Find(Of Button)(f, "KBtnSave").PerformClick()

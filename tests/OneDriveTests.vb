@@ -25,7 +25,9 @@ Partial Public Class ToolsTests
         Using main = OpenMainForm()
             Dim oneDrive = RibbonButton(main, "Restore").KryptonContextMenu.Items.OfType(Of KryptonContextMenuItems)().
                 SelectMany(Function(i) i.Items.OfType(Of KryptonContextMenuItem)()).Single(Function(i) i.Text = "OneDrive")
-            OnDialogs(Sub(d) d.Close(), Sub(d) Press(d, "Yes"), Sub(d) Press(d, "OK"))
+            ' With a token kept from an earlier sign-in, no sign-in window.
+            Options.Instance.OneDriveRefreshToken = "kept"
+            OnDialogs(Sub(d) Press(d, "Yes"), Sub(d) Press(d, "OK"))
             oneDrive.PerformClick()
             Pump(Function() main.ToRestart)
         End Using

@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Windows.Forms
+Imports ComponentFactory.Krypton.Ribbon
 
 ''' <summary>
 ''' The data folder that every test class starts from: settings saved with logging on at Info (the
@@ -86,6 +87,17 @@ Module TestSetup
         End While
         Assert.True(condition(), "timed out")
     End Sub
+
+    ''' <summary>The ribbon button with that text, its tab selected so that it shows.</summary>
+    Public Function RibbonButton(main As Form, text As String) As KryptonRibbonGroupButton
+        Dim ribbon = main.Controls.OfType(Of KryptonRibbon)().Single()
+        For Each rt As KryptonRibbonTab In ribbon.RibbonTabs
+            Dim b = rt.Groups.SelectMany(Function(g) g.Items).OfType(Of KryptonRibbonGroupTriple)().
+                SelectMany(Function(t) t.Items).OfType(Of KryptonRibbonGroupButton)().SingleOrDefault(Function(x) x.TextLine1 = text)
+            If b IsNot Nothing Then ribbon.SelectedTab = rt : Return b
+        Next
+        Return Nothing
+    End Function
 
     ''' <summary>The control of that name below parent.</summary>
     Public Function Find(Of T As Control)(parent As Control, name As String) As T

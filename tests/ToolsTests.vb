@@ -267,17 +267,6 @@ Public Class ToolsTests
         Return main
     End Function
 
-    ''' <summary>The ribbon button with that text, its tab selected so that it shows.</summary>
-    Private Shared Function RibbonButton(main As Form, text As String) As KryptonRibbonGroupButton
-        Dim ribbon = main.Controls.OfType(Of KryptonRibbon)().Single()
-        For Each rt As KryptonRibbonTab In ribbon.RibbonTabs
-            Dim b = rt.Groups.SelectMany(Function(g) g.Items).OfType(Of KryptonRibbonGroupTriple)().
-                SelectMany(Function(t) t.Items).OfType(Of KryptonRibbonGroupButton)().SingleOrDefault(Function(x) x.TextLine1 = text)
-            If b IsNot Nothing Then ribbon.SelectedTab = rt : Return b
-        Next
-        Return Nothing
-    End Function
-
     ''' <summary>As at the next start (a new process holds no pooled handle): the database is opened and read again.</summary>
     Private Shared Sub Restart()
         Microsoft.Data.Sqlite.SqliteConnection.ClearAllPools()

@@ -31,7 +31,8 @@ Public Class ViewsTests
         For Each t In {Tuple.Create("Portal", pc, 1), Tuple.Create("Quake", pc, 6), Tuple.Create("Zelda", console, 6)}
             DataManager.Instance.CreateGame(New Game With {.Name = Prefix & " " & t.Item1, .IdPlatform = t.Item2.Id, .Description = "", .Comments = "", .CDKey = "",
                                                            .ReleaseDate = New Date(2010, 1, 1), .PurchaseDate = New Date(2012, 1, 1), .IsPurchased = True,
-                                                           .PurchasePrice = 10, .InitialPrice = 20, .Status = t.Item3})
+                                                           .PurchasePrice = 10, .InitialPrice = 20, .Status = t.Item3,
+                                                           .TimePlayed = If(t.Item1 = "Quake", New TimeSpan(25, 45, 0), TimeSpan.Zero)})
         Next
     End Sub
 
@@ -130,6 +131,7 @@ Public Class ViewsTests
                             depend.Checked = True
                             Assert.Equal("1", owned.Value)
                             Assert.Equal((10D).ToString("C"), Find(Of TotalUCItem)(totals, "TotalRealCost").Value)
+                            Assert.Equal(New TimeSpan(25, 45, 0).ToString(LangManager.Instance.GetString("GridFormatTimeSpan")), Find(Of TotalUCItem)(totals, "TotalHours").Value)
                             depend.Checked = False
                             Assert.Equal(DataManager.Instance.PGameList.Cast(Of Game)().Count(Function(g) g.IsPurchased).ToString(), owned.Value)
                         Finally
@@ -157,6 +159,16 @@ Public Class ViewsTests
                         header.ButtonSpecs.Cast(Of ButtonSpecAny)().Single(Function(b) b.UniqueName = "BDFDF0DA896E43B18CB3D12D3325DCA3").PerformClick()
                         Assert.Equal(DataVisualization.Charting.SeriesChartType.Column, series.ChartType)
                         stats.Chart().SaveImage(png, DataVisualization.Charting.ChartImageFormat.Png)
+
+                        ' View > Statistics > "Add a statistics window": a new page with the platform pie.
+                        Dim before = FindAll(Of UCGameStatistics)(f).ToList()
+                        Dim statsMenu = RibbonButton(f, "Statistics").KryptonContextMenu
+                        FindAll(Of Button)(f).Single(Function(b) b.Text = "Statistics " & ChrW(&H25BE)).PerformClick()
+                        statsMenu.Close()
+                        MenuItems(statsMenu.Items).Single(Function(i) i.Text = LangManager.Instance.GetString("AddStatsWindow")).PerformClick()
+                        Dim added = FindAll(Of UCGameStatistics)(f).Single(Function(s) Not before.Contains(s))
+                        Assert.Equal(LangManager.Instance.GetString("StatsTitleByPlatform"), added.Chart().Titles(0).Text)
+                        Assert.Equal(DataVisualization.Charting.SeriesChartType.Pie, added.Chart().Series(0).ChartType)
                     End Sub)
         Assert.True(Colors(png) > 2, "the saved chart is blank")
     End Sub
@@ -181,10 +193,7 @@ Public Class ViewsTests
                         Assert.True(Colors(PublicFcts.GetLayoutFolder() & name & "_game.jpg") > 2, "the layout preview is blank")
 
                         cell.SelectedPage = cell.Pages.Cast(Of KryptonPage)().Single(Function(p) p.UniqueName = "imgview")
-                        Dim change = ribbon.RibbonTabs.Cast(Of KryptonRibbonTab)().SelectMany(Function(t) t.Groups.Cast(Of KryptonRibbonGroup)()).
-                            SelectMany(Function(g) g.Items.Cast(Of KryptonRibbonGroupContainer)()).OfType(Of KryptonRibbonGroupTriple)().
-                            SelectMany(Function(c) c.Items.Cast(Of KryptonRibbonGroupItem)()).OfType(Of KryptonRibbonGroupButton)().Single(Function(b) b.TextLine1 = "Change layout")
-                        MenuItems(change.KryptonContextMenu.Items).Single(Function(i) i.Text = "Manage layouts").PerformClick()
+                        MenuItems(RibbonButton(f, "Change layout").KryptonContextMenu.Items).Single(Function(i) i.Text = "Manage layouts").PerformClick()
                         Assert.True(applied)
                         cell = FindAll(Of KryptonDockableWorkspace)(f).Single().FirstCell()
                         Assert.Equal("dgvview", cell.SelectedPage.UniqueName)
@@ -213,20 +222,23 @@ Public Class ViewsTests
     <Fact>
     Public Sub J24_ThePaletteChosenFromTheThemeMenuIsKeptInTheSettingsAndAppliedOnStart()
         QuietStart()
-        Dim chosen = PaletteModeManager.Office2013White
-        Try
-            RunMainForm(Sub(f)
-                            Dim ribbon = FindAll(Of KryptonRibbon)(f).Single()
-                            Dim theme = ribbon.ButtonSpecs.Cast(Of ButtonSpecAny)().Single(Function(b) b.UniqueName = "027F1FB4FBBA40F7ACBC9F6598B3A8A5")
+        ' The Theme menu's item of that text, once the menu was opened.
+        Dim themeItem = Function(f As MainForm, text As String)
+                            Dim theme = FindAll(Of KryptonRibbon)(f).Single().ButtonSpecs.Cast(Of ButtonSpecAny)().Single(Function(b) b.UniqueName = "027F1FB4FBBA40F7ACBC9F6598B3A8A5")
                             theme.PerformClick()
-                            MenuItems(theme.KryptonContextMenu.Items).Single(Function(i) i.Text = chosen.ToString()).PerformClick()
                             theme.KryptonContextMenu.Close()
-                        End Sub)
-            Options.Instance.Initialize()
-            Assert.Equal(CInt(chosen).ToString(), Options.Instance.SelectedPalette)
-            RunMainForm(Sub(f) Assert.Equal(chosen, New KryptonManager().GlobalPaletteMode))
+                            Return MenuItems(theme.KryptonContextMenu.Items).Single(Function(i) i.Text = text)
+                        End Function
+        Try
+            ' A built-in palette, then a custom one.
+            For Each chosen In {PaletteModeManager.Office2013White.ToString(), "Asphalt"}
+                RunMainForm(Sub(f) themeItem(f, chosen).PerformClick())
+                Options.Instance.Initialize()
+                RunMainForm(Sub(f) Assert.True(themeItem(f, chosen).Checked, chosen))
+            Next
         Finally
             Options.Instance.SelectedPalette = "5"
+            Options.Instance.CustomPaletteSelected = ""
             Options.Instance.Save()
         End Try
     End Sub

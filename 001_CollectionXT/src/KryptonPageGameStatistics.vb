@@ -26,7 +26,7 @@ Public Class KryptonPageGameStatistics
         UniqueName = StaticInfos.PAGESTATISTICS & "_" & PageIndice.ToString
         AutoHiddenSlideSize = New Size(350, 200)
 
-        Dim UCGameStatistics As New UCGameStatistics
+        Dim UCGameStatistics As New UCGameStatistics(type, statstype)
         UCGameStatistics.Dock = DockStyle.Fill
         Controls.Clear()
         Controls.Add(UCGameStatistics)

@@ -27,7 +27,7 @@ Partial Public Class MainForm
 
         Dim oneDriveApi As OneDriveGraphApi = New OneDriveGraphApi("YOUR_ONEDRIVE_CLIENT_ID")
         ' Try to access to OneDrive
-        If (String.IsNullOrEmpty(Options.Instance.OneDriveRefreshToken) OrElse DateTime.Now <= Options.Instance.OneDriveTokenValidDate) Then
+        If (String.IsNullOrEmpty(Options.Instance.OneDriveRefreshToken) OrElse DateTime.Now > Options.Instance.OneDriveTokenValidDate) Then
             ' Paused while the sign-in dialog waits on the user.
             If TaskbarManager.IsPlatformSupported Then TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Paused)
             Dim oneDrivBrowser As OneDriveWebBrowser = New OneDriveWebBrowser(oneDriveApi.GetAuthenticationUri(), oneDriveApi)

@@ -60,6 +60,8 @@ Partial Public Class MainForm
 		End If
 
 		If LoadTreeview AndAlso gameTreeView IsNot Nothing Then
+			' The rebuilt tree selects "My games", so the old node's filter goes with it.
+			LoadDataParameter = ""
 			gameTreeView.BeginUpdate()
 			gameTreeView.Nodes.Clear()
 

@@ -192,9 +192,11 @@ Partial Public Class MainForm
     Private Sub KRibbonPasteGame_Click(sender As Object, e As EventArgs) Handles KRibbonPasteGame.Click
         If mCopyGame IsNot Nothing Then
             Dim newGame As Game = CType(mCopyGame.Clone, Game)
-            ' The clone gets the no-picture id so the new game does not point at the source game's
-            ' cover picture.
+            ' The clone gets the no-picture ids so the new game does not point at the source game's
+            ' pictures.
             newGame.IdCoverPicture = New Guid(StaticInfos.NOPICTUREGUID)
+            newGame.IdCoverPicturePfDependent = New Guid(StaticInfos.NOPICTUREGUID)
+            newGame.IdBackDropPicture = New Guid(StaticInfos.NOPICTUREGUID)
             DataManager.Instance.CreateGame(newGame)
             ' The copied game is dropped after one paste, and UpdateRibbonTabs then disables
             ' Paste. A second paste needs a new copy.

@@ -292,8 +292,9 @@ Partial Public Class MainForm
 
     Private Sub InitializeRibbonRecentDoc(ByVal collectType As EnumCollectionType)
         Try
-            ' The recent list is loaded only for game collections, and only when the file exists.
-            If collectType = EnumCollectionType.Game AndAlso System.IO.File.Exists(GetRecentGamesFile()) Then
+            ' The recent list is loaded only for game collections, only while it is empty, and only
+            ' when the file exists.
+            If collectType = EnumCollectionType.Game AndAlso KryptonRibbon.RibbonAppButton.AppButtonRecentDocs.Count = 0 AndAlso System.IO.File.Exists(GetRecentGamesFile()) Then
                 Dim line As String
                 Dim recentDoc As KryptonRibbonRecentDoc
 

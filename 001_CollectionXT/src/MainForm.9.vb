@@ -309,6 +309,7 @@ Partial Public Class MainForm
         Dim mainWorkspace = KryptonDockingManager.AddToWorkspace("Workspace", New KryptonPage() {page})
         countStatsPages += 1
         mainWorkspace.DockableWorkspaceControl.ActiveCell.SelectedPage = page
+        page.UCGameStatistics.LoadDataChart()
         ' This is reached only from the menu, so group 0 already exists by this point.
         Dim contextItems As KryptonContextMenuItemCollection = DirectCast(KCtxStatistics.Items(0), KryptonContextMenuItems).Items
         Dim contextItem As KryptonContextMenuItem = New KryptonContextMenuItem(page.Text, Nothing, AddressOf OnStatsPageKCtxClick) With {.Tag = page.UniqueName}

@@ -35,6 +35,10 @@ Partial Public Class MainForm
         Dim palette As Integer
         If Integer.TryParse(Options.Instance.SelectedPalette, palette) AndAlso palette <> PaletteModeManager.Custom Then
             KryptonManager1.GlobalPaletteMode = CType(palette, PaletteModeManager)
+        ElseIf palette = PaletteModeManager.Custom Then
+            ' The custom palette chosen in the Theme menu, by its unique name.
+            Dim custom = KryptonPaletteContextMenu.CustomPalettes.Find(Function(c) c.UniqueName = Options.Instance.CustomPaletteSelected)
+            If custom IsNot Nothing Then KryptonManager1.GlobalPalette = custom.Palette
         End If
 
         If Options.Instance.LoadAndSaveLayout AndAlso IO.File.Exists(GetLayoutFile()) Then

@@ -134,11 +134,11 @@ Public Class UCGameNavigation
     End Sub
 
     Public Sub CheckAndUpdateImagelist()
-        ' ESD entries are not counted here. On a first call the list is empty, so any total is
-        ' greater than 0 - 5 and the list is always loaded. A shrinking collection never triggers
-        ' a reload.
-        Dim imageCount = DataManager.Instance.PPlatformList.Count + DataManager.Instance.PStoreList.Count + [Enum].GetValues(GetType(EnumGameStatus)).Length + DataManager.Instance.PTagsList.Count
-        If imageCount > (ImageListTreeview.Images.Count - 5) Then
+        ' Counts what TreeviewLoadImageList adds after its six fixed images. On a first call the
+        ' list is empty, so the list is always loaded. A shrinking collection never triggers a
+        ' reload.
+        Dim imageCount = DataManager.Instance.PPlatformList.Count + DataManager.Instance.PStoreList.Count + [Enum].GetValues(GetType(EnumGameStatus)).Length + DataManager.Instance.PTagsList.Count + [Enum].GetValues(GetType(ESD)).Length
+        If imageCount > (ImageListTreeview.Images.Count - 6) Then
             ' Probably a renewal
             TreeviewLoadImageList()
         End If

@@ -22,9 +22,9 @@ Public Class UCGameTotals
 
     Public Sub RefreshTotals()
 
-        ' The whole part becomes hours and the fractional part times 100 becomes minutes, e.g.
-        ' 12.30 gives 12 h 30 min.
-        TotalHours.Value = New TimeSpan(CInt(Fix(DataManager.Instance.TotalHours)), CInt((DataManager.Instance.TotalHours - Fix(DataManager.Instance.TotalHours)) * 100), 0).ToString(LangManager.Instance.GetString("GridFormatTimeSpan"))
+        ' The whole part becomes hours and the fractional part times 60 becomes minutes, e.g.
+        ' 12.5 gives 12 h 30 min.
+        TotalHours.Value = New TimeSpan(CInt(Fix(DataManager.Instance.TotalHours)), CInt((DataManager.Instance.TotalHours - Fix(DataManager.Instance.TotalHours)) * 60), 0).ToString(LangManager.Instance.GetString("GridFormatTimeSpan"))
         TotalInitalCost.Value = DataManager.Instance.TotalInitialCost.ToString("C")
         TotalRealCost.Value = DataManager.Instance.TotalRealCost.ToString("C")
         TotalAvgPrice.Value = DataManager.Instance.TotalAvgPrice.ToString("C")

@@ -12,6 +12,9 @@ namespace JDHSoftware.Krypton.Toolkit.PalettesSelector
         public string DisplayName { get; set; }
         public string PaletteXml { get; set; }
         public string UniqueName { get; set; }
+        KryptonPalette _palette;
+        /// <summary>The palette that applies this one (its looks are accepted and ignored).</summary>
+        public KryptonPalette Palette => _palette ?? (_palette = new KryptonPalette());
         public override string ToString() => DisplayName;
     }
 
@@ -55,9 +58,9 @@ namespace JDHSoftware.Krypton.Toolkit.PalettesSelector
                 CustomPalette c = p;
                 customItems.Items.Add(new KryptonContextMenuItem(c.DisplayName, (s, e) =>
                 {
-                    if (manager != null) manager.GlobalPalette = new KryptonPalette();
+                    if (manager != null) manager.GlobalPalette = c.Palette;
                     selected(new PaletteSelectedEventArgs(PaletteModeManager.Custom, c));
-                }));
+                }) { Checked = manager?.GlobalPalette == c.Palette });
             }
             items.Add(customItems);
         }

@@ -34,6 +34,9 @@ namespace ComponentFactory.Krypton.Toolkit
         public NumericUpDown NumericUpDown => this;
         public InputControlStyle InputControlStyle { get; set; }
         public PaletteLook StateCommon { get; } = new PaletteLook();
+        // Mono keeps its "text set by code" flag when the text it writes is the same as before,
+        // and then takes the user's next typing for its own: the flag ends with the write.
+        protected override void UpdateEditText() { base.UpdateEditText(); ChangingText = false; }
     }
 
     public partial class KryptonDateTimePicker : DateTimePicker
@@ -63,6 +66,29 @@ namespace ComponentFactory.Krypton.Toolkit
         public PaletteLook StateNormal { get; } = new PaletteLook();
         void ISupportInitialize.BeginInit() { }
         void ISupportInitialize.EndInit() { }
+
+        // Mono paints no window inside a combo box: its spec buttons sit over it, in its parent,
+        // left of the drop-down arrow.
+        void PlaceSpecButtons()
+        {
+            if (Parent == null) return;
+            int x = Right - SystemInformation.VerticalScrollBarWidth - 2;
+            for (int i = ButtonSpecs.Count - 1; i >= 0; i--)
+            {
+                Button b = ButtonSpecs[i].Button;
+                if (b.Parent != Parent) { b.Dock = DockStyle.None; Parent.Controls.Add(b); }
+                b.Visible = Visible && ButtonSpecs[i].Visible;
+                if (!b.Visible) continue;
+                x -= b.Width;
+                b.SetBounds(x, Top + 2, b.Width, Height - 4);
+                b.BringToFront();
+            }
+        }
+        protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); PlaceSpecButtons(); }
+        protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); PlaceSpecButtons(); }
+        protected override void OnLocationChanged(EventArgs e) { base.OnLocationChanged(e); PlaceSpecButtons(); }
+        protected override void OnSizeChanged(EventArgs e) { base.OnSizeChanged(e); PlaceSpecButtons(); }
+        protected override void OnVisibleChanged(EventArgs e) { base.OnVisibleChanged(e); PlaceSpecButtons(); }
     }
 
     public partial class KryptonListBox : ListBox

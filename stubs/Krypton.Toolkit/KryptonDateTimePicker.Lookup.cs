@@ -1,4 +1,5 @@
-// Stand-in for ComponentFactory.Krypton.Toolkit (not served): a value set by code on a shown picker ticks its check box, as the Windows picker does.
+// Stand-in for ComponentFactory.Krypton.Toolkit (not served): a value set by code ticks the picker's check box, as the Windows picker does
+// once shown; here also before, so that a date set on a page not yet shown is kept.
 using System;
 
 namespace ComponentFactory.Krypton.Toolkit
@@ -8,7 +9,7 @@ namespace ComponentFactory.Krypton.Toolkit
         public new DateTime Value
         {
             get => base.Value;
-            set { base.Value = value; if (IsHandleCreated) Checked = true; }
+            set { base.Value = value; Checked = true; }
         }
     }
 }

@@ -31,7 +31,7 @@
           <tr><td>Genre</td><td><xsl:value-of select="Genre"/></td></tr>
           <tr><td>Format</td><td><xsl:value-of select="Format"/></td></tr>
           <tr><td>Time played</td><td><xsl:value-of select="TimePlayed"/></td></tr>
-          <tr><td>Rating</td><td><xsl:value-of select="Rating"/>/5</td></tr>
+          <tr><td>Rating</td><td><xsl:value-of select="Rating"/>/10</td></tr>
         </table>
         <p><xsl:value-of select="Description" disable-output-escaping="yes"/></p>
         <xsl:if test="DLCs/DLC">

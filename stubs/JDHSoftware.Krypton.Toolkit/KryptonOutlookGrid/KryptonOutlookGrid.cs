@@ -119,6 +119,19 @@ namespace JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
             }
         }
 
+        /// <summary>
+        /// Mono sizes a column to its header's text alone, and the sort glyph drawn beside the text
+        /// then hides it: a column showing a glyph gets the glyph's room too, as on Windows.
+        /// </summary>
+        public new void AutoResizeColumns(DataGridViewAutoSizeColumnsMode mode)
+        {
+            base.AutoResizeColumns(mode);
+            if (mode != DataGridViewAutoSizeColumnsMode.AllCells && mode != DataGridViewAutoSizeColumnsMode.ColumnHeader) return;
+            foreach (DataGridViewColumn c in Columns)
+                if (c.Visible && c.HeaderCell.SortGlyphDirection != SortOrder.None)
+                    c.Width = Math.Max(c.Width, TextRenderer.MeasureText(c.HeaderText, ColumnHeadersDefaultCellStyle.Font).Width + 20);
+        }
+
         static void SetGlyph(DataGridViewColumn c, SortOrder direction)
         {
             if (c.DataGridView != null && (direction == SortOrder.None || c.SortMode != DataGridViewColumnSortMode.NotSortable))
