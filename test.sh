@@ -11,9 +11,10 @@ OUTFILE=$(mktemp)
 find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -maxdepth 1 -type f -exec cp {} tests/bin/Debug/ \;
 RUNNER=tests/bin/Debug/xunit.console.exe
 set +e
-# Mono itself sometimes aborts in native code (no summary then): such a run is made once more.
+# Mono itself sometimes aborts in native code (no summary then), and its crash report may hang
+# (killed after the time limit): such a run is made once more.
 for attempt in 1 2; do
-  with_display timeout 1500 mono "$RUNNER" tests/bin/Debug/CollectionXT.Tests.dll -noshadow "$@" | tee "$OUTFILE"
+  with_display timeout -k 10 600 mono "$RUNNER" tests/bin/Debug/CollectionXT.Tests.dll -noshadow "$@" | tee "$OUTFILE"
   rc=${PIPESTATUS[0]}
   grep -qE "Total: [0-9]+, Errors" "$OUTFILE" && break
 done
