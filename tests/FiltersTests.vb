@@ -78,17 +78,18 @@ Public Class FiltersTests
         RunMainForm(Sub(f)
                         Dim nav = Find(Of ComboBox)(f, "KryptonComboBoxNav")
                         Dim tree = Find(Of KryptonTreeView)(f, "KryptonTreeView1")
+                        Dim mode = Sub(m As GamesNavigation) nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = m)
                         Dim clickNode = Sub(button As MouseButtons)
                                             Dim node = tree.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) CStr(n.Tag) = "pla_" & pc.Id)
                                             GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
                                                 Invoke(tree, {New TreeNodeMouseClickEventArgs(node, button, 1, 0, 0)})
                                         End Sub
                         Try
-                            nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByPlatform)
+                            mode(GamesNavigation.ByPlatform)
                             clickNode(MouseButtons.Left)
                             Assert.Equal({"Portal", "Quake"}, Shown(f))
                             ' Another mode rebuilds the tree on "My games": the node's filter goes.
-                            nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByReleaseYear)
+                            mode(GamesNavigation.ByReleaseYear)
                             Assert.Equal(4, Shown(f).Length)
                             ' A store added in the session has its node (and image) in "By store".
                             Dim store As New Store(Prefix & " Shop")
@@ -96,9 +97,9 @@ Public Class FiltersTests
                             Dim bought = DataManager.Instance.PGameList.Single(Function(g) g.Name = Prefix & " Portal")
                             bought.IdStore = store.Id
                             DataManager.Instance.UpdateGame(bought)
-                            nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByStore)
+                            mode(GamesNavigation.ByStore)
                             Assert.Contains(tree.Nodes(0).Nodes.Cast(Of TreeNode)(), Function(n) CStr(n.Tag) = "sto_" & store.Id)
-                            nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByPlatform)
+                            mode(GamesNavigation.ByPlatform)
 
                             tree.SelectedNode = tree.Nodes(0)
                             EventsSingleton.Instance.GamesTreeViewNodeMouseClick(tree, New TreeNodeMouseClickEventArgs(tree.Nodes(0), MouseButtons.Left, 1, 0, 0))
@@ -110,7 +111,7 @@ Public Class FiltersTests
                             Assert.Equal(pc.Id, CInt(DataManager.Instance.PCurrentFilterItemsList.Single(Function(x) x.Active).Value))
                         Finally
                             DataManager.Instance.ClearAllFilters()
-                            nav.SelectedItem = nav.Items.Cast(Of KryptonListItem)().Single(Function(i) CType(i.Tag, GamesNavigation) = GamesNavigation.ByTitle)
+                            mode(GamesNavigation.ByTitle)
                         End Try
                     End Sub)
     End Sub

@@ -126,7 +126,7 @@ namespace JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
         public new void AutoResizeColumns(DataGridViewAutoSizeColumnsMode mode)
         {
             base.AutoResizeColumns(mode);
-            if (mode != DataGridViewAutoSizeColumnsMode.AllCells && mode != DataGridViewAutoSizeColumnsMode.ColumnHeader) return;
+            if (mode != DataGridViewAutoSizeColumnsMode.AllCells) return;
             foreach (DataGridViewColumn c in Columns)
                 if (c.Visible && c.HeaderCell.SortGlyphDirection != SortOrder.None)
                     c.Width = Math.Max(c.Width, TextRenderer.MeasureText(c.HeaderText, ColumnHeadersDefaultCellStyle.Font).Width + 20);
