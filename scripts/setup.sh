@@ -9,12 +9,14 @@ done
 if [ -n "$missing" ]; then
   apt-get update -qq >/dev/null && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $missing >/dev/null
 fi
-# A 32-bit X program for the play-time tracking test (its path is read directly, without Monitor64).
+# A 32-bit X program for the play-time tracking test (its path is read directly, without Monitor64),
+# from the machine's own 32-bit architecture (i386 on amd64, armhf on arm64).
 XMESSAGE32=/opt/xmessage32/usr/bin/xmessage
 if [ ! -x "$XMESSAGE32" ]; then
-  dpkg --add-architecture i386 && apt-get update -qq >/dev/null &&
-  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq libxaw7:i386 libxmu6:i386 libxt6:i386 >/dev/null &&
-  (cd /tmp && apt-get download -qq x11-utils:i386 && dpkg -x x11-utils_*_i386.deb /opt/xmessage32)
+  case "$(dpkg --print-architecture)" in arm64) arch32=armhf;; *) arch32=i386;; esac
+  dpkg --add-architecture $arch32 && apt-get update -qq >/dev/null &&
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq libxaw7:$arch32 libxmu6:$arch32 libxt6:$arch32 >/dev/null &&
+  (cd /tmp && apt-get download -qq x11-utils:$arch32 && dpkg -x x11-utils_*_$arch32.deb /opt/xmessage32)
 fi
 export XMESSAGE32
 with_display() { if [ -n "$DISPLAY" ]; then "$@"; else xvfb-run -a -s "-screen 0 1600x1000x24" "$@"; fi; }

@@ -11,6 +11,8 @@ namespace ComponentFactory.Krypton.Toolkit
     {
         Button _button;
         string _text = "";
+        string _toolTipTitle;
+        static readonly ToolTip ToolTips = new ToolTip();
         Image _image;
         bool _visible = true;
         ButtonEnabled _enabled = ButtonEnabled.True;
@@ -19,7 +21,7 @@ namespace ComponentFactory.Krypton.Toolkit
 
         public string UniqueName { get; set; } = Guid.NewGuid().ToString();
         public string ExtraText { get; set; }
-        public string ToolTipTitle { get; set; }
+        public string ToolTipTitle { get => _toolTipTitle; set { _toolTipTitle = value; Update(); } }
         public string ToolTipBody { get; set; }
         public LabelStyle ToolTipStyle { get; set; }
         public PaletteRelativeEdgeAlign Edge { get; set; }
@@ -84,6 +86,7 @@ namespace ComponentFactory.Krypton.Toolkit
             _button.Text = _image != null ? "" : _text.Length > 0 ? _text : Glyph();
             if (_image == null && _text.Length > 0) _button.Width = TextRenderer.MeasureText(_text, _button.Font).Width + 10;
             _button.Visible = _visible;
+            ToolTips.SetToolTip(_button, _toolTipTitle);
             _button.Enabled = _enabled != ButtonEnabled.False;
             _button.BackColor = _checked == ButtonCheckState.Checked ? SystemColors.Highlight : SystemColors.Control;
         }

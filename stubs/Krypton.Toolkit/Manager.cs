@@ -2,6 +2,7 @@
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
+using System.Linq;
 using System.Drawing;
 using System.Windows.Forms;
 
@@ -111,7 +112,9 @@ namespace ComponentFactory.Krypton.Toolkit
                 }
                 f.KeyPreview = Array.IndexOf(results, DialogResult.Cancel) >= 0 || results.Length == 1;
                 f.KeyDown += (s, e) => { if (e.KeyCode == Keys.Escape && f.KeyPreview) f.DialogResult = results.Length == 1 ? results[0] : DialogResult.Cancel; };
-                return f.ShowDialog(owner);
+                // Like a system message box, one without an owner belongs to the active window and opens over it
+                // (under Mono none is active after a dialog closes: then the last window shown by this thread).
+                return f.ShowDialog(owner ?? Form.ActiveForm ?? Application.OpenForms.Cast<Form>().LastOrDefault(o => o.Visible && !o.InvokeRequired));
             }
         }
     }
