@@ -20,9 +20,7 @@ namespace ComponentFactory.Krypton.Toolkit
         PaletteButtonSpecStyle _type = PaletteButtonSpecStyle.Generic;
 
         public string UniqueName { get; set; } = Guid.NewGuid().ToString();
-        public string ExtraText { get; set; }
         public string ToolTipTitle { get => _toolTipTitle; set { _toolTipTitle = value; Update(); } }
-        public string ToolTipBody { get; set; }
         public LabelStyle ToolTipStyle { get; set; }
         public PaletteRelativeEdgeAlign Edge { get; set; }
         public PaletteButtonStyle Style { get; set; }

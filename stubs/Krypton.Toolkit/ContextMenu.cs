@@ -87,7 +87,6 @@ namespace ComponentFactory.Krypton.Toolkit
             if (clickHandler != null) Click += clickHandler;
         }
         public string Text { get; set; }
-        public string ExtraText { get; set; }
         public Image Image { get; set; }
         public Color ImageTransparentColor { get; set; }
         public bool Enabled { get; set; } = true;
@@ -125,7 +124,6 @@ namespace ComponentFactory.Krypton.Toolkit
         internal override void AddTo(ToolStripItemCollection target)
         {
             var m = new ToolStripMenuItem(Text, Image) { Enabled = Enabled, CheckState = _checkState, ShortcutKeys = ShortcutKeys, ToolTipText = ToolTipText };
-            if (!string.IsNullOrEmpty(ExtraText)) m.ShortcutKeyDisplayString = ExtraText;
             if (Items.Count > 0) Fill(m.DropDownItems, Items);
             if (Items.Count == 0 || SplitSubMenu) m.Click += (s, e) => PerformClick();
             target.Add(m);
@@ -137,7 +135,6 @@ namespace ComponentFactory.Krypton.Toolkit
         public KryptonContextMenuHeading() : this("Heading") { }
         public KryptonContextMenuHeading(string initialText) { Text = initialText; }
         public string Text { get; set; }
-        public string ExtraText { get; set; }
         public Image Image { get; set; }
         public Color ImageTransparentColor { get; set; }
         public PaletteLook StateCommon { get; } = new PaletteLook();

@@ -2,8 +2,8 @@
 using System;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
-using System.Linq;
 using System.Drawing;
+using System.Linq;
 using System.Windows.Forms;
 
 namespace ComponentFactory.Krypton.Toolkit
@@ -59,7 +59,6 @@ namespace ComponentFactory.Krypton.Toolkit
     public partial class KryptonCommand : Component
     {
         public string Text { get; set; }
-        public string ExtraText { get; set; }
         public Image ImageSmall { get; set; }
         public bool Enabled { get; set; } = true;
         public bool Checked { get; set; }
