@@ -33,7 +33,7 @@ namespace Monitor64
                             // Lines before SYNC are discarded.
                             temp = sr.ReadLine();
                         }
-                        while (temp == null || !temp.StartsWith("SYNC"));
+                        while (temp != null && !temp.StartsWith("SYNC"));
                         // Wait for the parent process pid.
                         while ((temp = sr.ReadLine()) != null && !temp.StartsWith("END"))
                         {
