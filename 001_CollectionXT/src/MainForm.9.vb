@@ -82,7 +82,7 @@ Partial Public Class MainForm
                     Dim temp As String
                     Do
                         temp = sr.ReadLine()
-                    Loop While temp Is Nothing OrElse Not temp.StartsWith("SYNC")
+                    Loop While temp IsNot Nothing AndAlso Not temp.StartsWith("SYNC")
                     While (InlineAssignHelper(temp, sr.ReadLine())) IsNot Nothing AndAlso
                         Not temp.StartsWith("END")
                         pidPath = temp
