@@ -3,12 +3,12 @@
 set -e
 cd "$(dirname "$0")"
 . ./scripts/setup.sh
-OUT=001_CollectionXT/src/bin/Debug
-if [ ! -f "$OUT/CollectionXT.exe" ] || [ -n "$(find 00* stubs -newer "$OUT/CollectionXT.exe" -name '*.vb' -o -newer "$OUT/CollectionXT.exe" -name '*.cs' 2>/dev/null | head -1)" ]; then
+OUT=CollectionXT/src/bin/Debug
+if [ ! -f "$OUT/CollectionXT.exe" ] || [ -n "$(find CollectionXT CollectionXTData CollectionXTParsers ImageListViewCustomRenderers Monitor64 stubs -newer "$OUT/CollectionXT.exe" -name '*.vb' -o -newer "$OUT/CollectionXT.exe" -name '*.cs' 2>/dev/null | head -1)" ]; then
   dotnet build CollectionXT.sln -v:q -nologo 2>&1 | grep -E " error |Build succeeded" | sort -u
 fi
 if [ ! -f "$OUT/CollectionXT.exe" ]; then
-  echo "CollectionXT is still incomplete: 001 builds only as a library while files stay in the Compile Remove list of its .vbproj (see README)."
+  echo "CollectionXT.exe was not built (see the build errors above)."
   exit 1
 fi
 start_webservices "$OUT"
