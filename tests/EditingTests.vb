@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Microsoft.Data.Sqlite
 
 ''' <summary>
-''' The editing jobs (J6-J8, J13, J25) driven through the forms' own controls, on a database in a
+''' Adding, editing and deleting games, platforms and settings, driven through the forms' own controls, on a database in a
 ''' temporary data root.
 ''' </summary>
 Public Class EditingTests
@@ -54,7 +54,7 @@ Public Class EditingTests
     End Function
 
     <Fact>
-    Public Sub J6_AddingAGameCreatesItAndItsNewPlatform()
+    Public Sub AddingAGameCreatesItAndItsNewPlatform()
         Dim name = Unique("Game"), pfName = Unique("Platform")
         Assert.Equal(DialogResult.OK, SaveNewGame(name, pfName))
         Dim pf = DataManager.Instance.PPlatformList.Single(Function(p) p.Name = pfName)
@@ -63,7 +63,7 @@ Public Class EditingTests
     End Sub
 
     <Fact>
-    Public Sub J6_EmptyNameAndDeclinedDuplicateSaveNothing()
+    Public Sub EmptyNameAndDeclinedDuplicateSaveNothing()
         Dim count = DataManager.Instance.PGameList.Count
         Dim text = Answering(Sub() SaveNewGame("", "x"), Sub(b) b.DialogResult = DialogResult.OK)
         Assert.Contains(LangManager.Instance.GetString("ErrorMissingGameTitle"), text)
@@ -75,7 +75,7 @@ Public Class EditingTests
     End Sub
 
     <Fact>
-    Public Sub J7_EditingAGameSavesTheChangedName()
+    Public Sub EditingAGameSavesTheChangedName()
         Dim name = Unique("Before")
         SaveNewGame(name, "")
         Dim g = DataManager.Instance.PGameList.Single(Function(x) x.Name = name)
@@ -92,7 +92,7 @@ Public Class EditingTests
     End Sub
 
     <Fact>
-    Public Sub J8_DeletingAGameRemovesItFromListAndDatabase()
+    Public Sub DeletingAGameRemovesItFromListAndDatabase()
         Dim name = Unique("Deleted")
         SaveNewGame(name, "")
         Dim g = DataManager.Instance.PGameList.Single(Function(x) x.Name = name)
@@ -106,7 +106,7 @@ Public Class EditingTests
     ''' delete, edit, add.
     ''' </summary>
     <Fact>
-    Public Sub J13_PlatformInUseIsNotDeletedAndTwoPlatformsMerge()
+    Public Sub PlatformInUseIsNotDeletedAndTwoPlatformsMerge()
         Dim keep = Unique("Keep"), gone = Unique("Gone"), game2 = Unique("Moved")
         SaveNewGame(Unique("Kept game"), keep)
         SaveNewGame(game2, gone)
@@ -143,7 +143,7 @@ Public Class EditingTests
     End Sub
 
     <Fact>
-    Public Sub J25_SettingChangedInTheFormIsSavedToSettingsJson()
+    Public Sub SettingChangedInTheFormIsSavedToSettingsJson()
         Dim wanted = Not Options.Instance.FolderCounter
         Using f As New SettingsForm()
             f.Show()

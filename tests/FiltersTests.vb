@@ -5,7 +5,7 @@ Imports ComponentFactory.Krypton.Toolkit
 Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
 
 ''' <summary>
-''' The display choices (J15), the navigation tree (J16) and the advanced filters (J18) in the
+''' The display choices, the navigation tree and the advanced filters in the
 ''' running main window, and the filter predicates they rest on.
 ''' </summary>
 Public Class FiltersTests
@@ -48,7 +48,7 @@ Public Class FiltersTests
     End Function
 
     <Fact>
-    Public Sub J15_WishListAndReleaseChoicesOfTheDisplayPageFilterTheGrid()
+    Public Sub WishListAndReleaseChoicesOfTheDisplayPageFilterTheGrid()
         AddGames()
         RunMainForm(Sub(f)
                         Radio(f, "KRadioBtnColAll").Checked = True
@@ -73,7 +73,7 @@ Public Class FiltersTests
     ''' "create filter" is the tree's context menu item after a right click on the node.
     ''' </summary>
     <Fact>
-    Public Sub J16_APlatformNodeClickAndItsCreatedFilterShowOnlyThatPlatform()
+    Public Sub APlatformNodeClickAndItsCreatedFilterShowOnlyThatPlatform()
         AddGames()
         RunMainForm(Sub(f)
                         Dim nav = Find(Of ComboBox)(f, "KryptonComboBoxNav")
@@ -121,7 +121,7 @@ Public Class FiltersTests
     ''' buttons and the add button; a ribbon button is clicked through the button the ribbon shows.
     ''' </summary>
     <Fact>
-    Public Sub J18_AFilterBuiltInTheSearchTabFiltersAndComesBackWithTheLayout()
+    Public Sub AFilterBuiltInTheSearchTabFiltersAndComesBackWithTheLayout()
         AddGames()
         Options.Instance.LoadAndSaveFilters = True
         RunMainForm(Sub(f)

@@ -5,8 +5,8 @@ Imports ComponentFactory.Krypton.Ribbon
 Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
 
 ''' <summary>
-''' The game jobs not covered by EditingTests (J6 simple page and bulk add, J7 status kept,
-''' price history and DLC parent, J8 copy and paste and group rows, J11 random and recent games, J12 web page URLs).
+''' The game features not covered by EditingTests (simple page and bulk add, status kept,
+''' price history and DLC parent, copy and paste and group rows, random and recent games, web page URLs).
 ''' </summary>
 Public Class GamesTests
 
@@ -36,7 +36,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J6_TheTitleTypedOnTheSimplePageIsSaved()
+    Public Sub TheTitleTypedOnTheSimplePageIsSaved()
         Dim name = Unique("Simple")
         Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.ADD, GameEditorMode.Simple)
             f.Show()
@@ -53,7 +53,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J6_BulkAddKeepsTheEditorOpenForTheNextGame()
+    Public Sub BulkAddKeepsTheEditorOpenForTheNextGame()
         Dim first = Unique("Bulk"), second = Unique("Bulk")
         Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.ADD, GameEditorMode.Simple)
             f.Show()
@@ -70,7 +70,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J7_SavingAnEditedGameKeepsItsStatusPriorityStoreAndTypedTimePlayed()
+    Public Sub SavingAnEditedGameKeepsItsStatusPriorityStoreAndTypedTimePlayed()
         Dim g = NewGame(Unique("Kept"))
         g.Status = EnumGameStatus.Finished
         g.WishlistPriority = WishListPriority.High
@@ -89,7 +89,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J7_APriceAddedInThePriceHistoryPageIsSaved()
+    Public Sub APriceAddedInThePriceHistoryPageIsSaved()
         Dim g = NewGame(Unique("Priced"))
         Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.EDIT, GameEditorMode.Detailed, g, GameEditorDetailedPage.PriceHistory)
             f.Show()
@@ -118,7 +118,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J7_AGameMadeTheDlcOfAnotherShowsUnderItsParentInTheTreeGrid()
+    Public Sub AGameMadeTheDlcOfAnotherShowsUnderItsParentInTheTreeGrid()
         Dim parent = NewGame(Unique("Parent")), dlc = NewGame(Unique("Dlc"))
         Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.EDIT, GameEditorMode.Detailed, dlc)
             f.Show()
@@ -139,7 +139,7 @@ Public Class GamesTests
 
     ''' <summary>Collapse and Expand of the grid menu call these on the selected group row.</summary>
     <Fact>
-    Public Sub J8_AGroupRowCollapsesAndExpandsItsGames()
+    Public Sub AGroupRowCollapsesAndExpandsItsGames()
         Dim name = Unique("Grouped")
         NewGame(name)
         RunMainForm(Sub(f)
@@ -159,7 +159,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J8_CopyAndPasteFromTheRibbonMakesASecondGame()
+    Public Sub CopyAndPasteFromTheRibbonMakesASecondGame()
         Dim name = Unique("Copied")
         Dim source = NewGame(name)
         source.IdCoverPicturePfDependent = Guid.NewGuid()
@@ -181,7 +181,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J11_TheRandomGameGoesToTheRecentListKeptInRecentTxt()
+    Public Sub TheRandomGameGoesToTheRecentListKeptInRecentTxt()
         NewGame(Unique("Random"))
         Dim shown As Game = Nothing
         RunMainForm(Sub(f)
@@ -204,7 +204,7 @@ Public Class GamesTests
     End Sub
 
     <Fact>
-    Public Sub J12_TheWebPageUrlsAreBuiltFromTheGame()
+    Public Sub TheWebPageUrlsAreBuiltFromTheGame()
         Dim g As New Game With {.Name = "Half Life", .IdSteam = "70", .IdTheGamesDB = "1", .UrlIGDB = "https://igdb.example/half-life"}
         Assert.Equal("http://store.steampowered.com/app/70/", g.ProvideUrl(Parsers.Providers.GameProviders.Steam))
         Assert.Equal("https://thegamesdb.net/game.php?id=1", g.ProvideUrl(Parsers.Providers.GameProviders.TheGamesDB))

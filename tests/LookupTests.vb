@@ -4,7 +4,7 @@ Imports CollectionXT.Parsers.Common
 Imports CollectionXT.Parsers.Providers
 
 ''' <summary>
-''' The web look-up from the editor (J9) and the Steam and Xbox imports (J31, J32), against the
+''' The web look-up from the editor and the Steam and Xbox imports, against the
 ''' stand-in web service that test.sh starts (test keys of stubs/WebServices/data/keys.json).
 ''' </summary>
 Public Class LookupTests
@@ -32,7 +32,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J9_TheChosenHitFillsTheUnlockedFieldsAndItsCoverIsSaved()
+    Public Sub TheChosenHitFillsTheUnlockedFieldsAndItsCoverIsSaved()
         Options.Instance.PreferredProvider = GameProviders.TheGamesDB
         Using f As New GameEditorForm(EnumCollectionType.Game, EditAddType.ADD, GameEditorMode.Simple)
             f.Show()
@@ -64,7 +64,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J9_AMissingGiantBombKeyOpensTheSettingsOnTheParsersPage()
+    Public Sub AMissingGiantBombKeyOpensTheSettingsOnTheParsersPage()
         Options.Instance.PreferredProvider = GameProviders.GiantBomb
         Options.Instance.GiantBombApi = ""
         Dim question As String = Nothing, page As String = Nothing
@@ -105,7 +105,7 @@ Public Class LookupTests
     End Function
 
     <Fact>
-    Public Sub J31_SteamImportAddsNewGamesUpdatesKnownOnesWithPlayTimeAndTag()
+    Public Sub SteamImportAddsNewGamesUpdatesKnownOnesWithPlayTimeAndTag()
         DataManager.Instance.CreateGame(New Game With {.Name = "Stardew Valley", .Description = ""})
         Dim p = Options.Instance.SteamImportParameters
         p.SteamProfileId = "testgamer"
@@ -126,7 +126,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J32_XboxImportAddsGamesWithProviderDataAndMinutesPlayed()
+    Public Sub XboxImportAddsGamesWithProviderDataAndMinutesPlayed()
         Options.Instance.XboxApi = "xbox-test-key-1"
         Options.Instance.XboxApiXuid = "2533274800000001"
         Options.Instance.GiantBombApi = "giantbomb-test-key-1"

@@ -9,15 +9,14 @@ Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
 
 ''' <summary>
 ''' The main window started as Main.vb starts it (New MainForm, Application.Run) and driven
-''' through the program's own joins (J1, J10, J14, J17, J19).
+''' through the program's own joins.
 ''' </summary>
 Public Class MainFormTests
     Private Shared ReadOnly Root As String = Setup()
     Private Shared ReadOnly Prefix As String = "MF" & Guid.NewGuid().ToString("N").Substring(0, 6)
 
     Private Shared Function Setup() As String
-        Dim r = TestSetup.Root
-        Return r
+        Return TestSetup.Root
     End Function
 
     ''' <summary>Three games of this test class on two platforms, through DataManager.</summary>
@@ -40,7 +39,7 @@ Public Class MainFormTests
     End Function
 
     <Fact>
-    Public Sub J1_StartCreatesTheDataAndTheLayoutSavedOnClosingLoadsBack()
+    Public Sub StartCreatesTheDataAndTheLayoutSavedOnClosingLoadsBack()
         RunMainForm(Sub(f)
                         Assert.True(f.Visible)
                         Dim cell = FindControl(Of KryptonDockableWorkspace)(f).FirstCell()
@@ -55,7 +54,7 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub J10_AClickedGridRowShowsTheGameInTheDetails()
+    Public Sub AClickedGridRowShowsTheGameInTheDetails()
         QuietStart()
         AddGames()
         RunMainForm(Sub(f)
@@ -75,7 +74,7 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub J14_TheBooksButtonSwitchesTheCollection()
+    Public Sub TheBooksButtonSwitchesTheCollection()
         QuietStart()
         AddGames()
         RunMainForm(Sub(f)
@@ -92,7 +91,7 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub J17_QuickSearchFiltersTheGridAndClearingItShowsAllAgain()
+    Public Sub QuickSearchFiltersTheGridAndClearingItShowsAllAgain()
         QuietStart()
         AddGames()
         RunMainForm(Sub(f)
@@ -105,7 +104,7 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub J19_NavigationByPlatformGroupsTheGridByPlatform()
+    Public Sub NavigationByPlatformGroupsTheGridByPlatform()
         QuietStart()
         AddGames()
         Try

@@ -2,11 +2,11 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports ComponentFactory.Krypton.Toolkit
 
-''' <summary>Backup to OneDrive and restore from it (J28, J29 online); the stand-in's app folder is a temp folder.
+''' <summary>Backup to OneDrive and restore from it; the stand-in's app folder is a temp folder.
 ''' A part of ToolsTests, so that it shares its setup and helpers.</summary>
 Partial Public Class ToolsTests
     <Fact>
-    Public Sub J28_J29_BackupToOneDriveAndRestoreFromIt()
+    Public Sub BackupToOneDriveAndRestoreFromIt()
         Environment.SetEnvironmentVariable("ONEDRIVE_STANDIN_FOLDER", NewFolder())
         DataManager.Instance.CreatePlatform(New Platform("InOneDrive"))
         Using f As New BackupForm()

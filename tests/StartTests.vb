@@ -6,7 +6,7 @@ Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
 Imports Microsoft.Data.Sqlite
 
 ''' <summary>
-''' Start and command line (J1, J3), the Books collection (J14), Settings (J25) and About (J35),
+''' Start and command line, the Books collection, Settings and About,
 ''' through the main window and the forms as the program opens them.
 ''' </summary>
 Public Class StartTests
@@ -29,7 +29,7 @@ Public Class StartTests
     End Function
 
     <Fact>
-    Public Sub J1_AnOlderDatabaseIsUpgradedOnStart()
+    Public Sub AnOlderDatabaseIsUpgradedOnStart()
         PublicFcts.InitializeDirectories()
         Dim dbFile = PublicFcts.GetDatabaseFilePath()
         Dim kept = dbFile & ".kept"
@@ -73,7 +73,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub J1_AnEmptyDatabaseFileIsCreatedOnceAndStaysOpen()
+    Public Sub AnEmptyDatabaseFileIsCreatedOnceAndStaysOpen()
         Dim file = Path.Combine(Path.GetTempPath(), "cxt-empty-" & Guid.NewGuid().ToString("N") & ".db")
         IO.File.WriteAllBytes(file, New Byte() {})
         Using db As New SqliteConnection("Data Source=" & file)
@@ -86,7 +86,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub J3_NocoverArgumentForcesThePlaceholderCover()
+    Public Sub NocoverArgumentForcesThePlaceholderCover()
         Try
             RunMainForm({"CollectionXT.exe", "nocover"}, Sub(f)
                                                              Assert.True(DataManager.Instance.ForceNoCover)
@@ -99,7 +99,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub J14_TheBooksCollectionListsTheBooks()
+    Public Sub TheBooksCollectionListsTheBooks()
         If Not File.Exists(PublicFcts.GetSettingsFile()) Then RunMainForm({"CollectionXT.exe"}, Sub(f) Return)
         Dim title = "Zbook " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Dim book As New Data.Book With {.Name = title, .Summary = "A book"}
@@ -118,7 +118,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub J25_AGiantBombLinkCodeBecomesTheSavedKey()
+    Public Sub AGiantBombLinkCodeBecomesTheSavedKey()
         Options.Instance.GiantBombApi = ""
         Try
             Using f As New SettingsForm("KryptonPageParsers")
@@ -138,7 +138,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub J25_APrivateBuildCodeIsRefused()
+    Public Sub APrivateBuildCodeIsRefused()
         Dim channel = Options.Instance.CheckUpdates
         Options.Instance.BetaHash = ""
         Try
@@ -157,7 +157,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub J35_TheAboutButtonShowsTheVersion()
+    Public Sub TheAboutButtonShowsTheVersion()
         Dim seen As String = Nothing
         RunMainForm({"CollectionXT.exe"}, Sub(f)
                                               Dim ribbon = FindControl(Of KryptonRibbon)(f)

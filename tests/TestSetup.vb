@@ -62,7 +62,7 @@ Module TestSetup
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
-    ''' <summary>Settings without the welcome wizard and the update check, for the tests after J1.</summary>
+    ''' <summary>Settings without the welcome wizard and the update check, for the tests after the first start.</summary>
     Public Sub QuietStart()
         If Not File.Exists(PublicFcts.GetSettingsFile()) Then RunMainForm(Sub(f) Return)
         Options.Instance.Initialize()

@@ -7,8 +7,8 @@ Imports ComponentFactory.Krypton.Toolkit
 Imports Microsoft.Data.Sqlite
 
 ''' <summary>
-''' Database tools, erase, backup and restore, cloud account, crash reports, updates and logging
-''' (J5, J26-J30, J35, J36), driven through the program's windows as a user would.
+''' Database tools, erase, backup and restore, cloud account, crash reports, updates and logging,
+''' driven through the program's windows as a user would.
 ''' </summary>
 Public Class ToolsTests
     Private Shared ReadOnly Root As String = Setup()
@@ -59,7 +59,7 @@ Public Class ToolsTests
 #End Region
 
     <Fact>
-    Public Sub J26_DatabaseFormCompactsTheDatabase()
+    Public Sub DatabaseFormCompactsTheDatabase()
         ' Free pages in the file: long platforms added and deleted again.
         Dim added = Enumerable.Range(0, 50).Select(Function(i) New Platform("Compact" & i, New String("x"c, 4000))).ToList()
         added.ForEach(AddressOf DataManager.Instance.CreatePlatform)
@@ -79,7 +79,7 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
-    Public Sub J28_BackupOfDatabaseAndImagesToALocalZip()
+    Public Sub BackupOfDatabaseAndImagesToALocalZip()
         DataManager.Instance.CreatePlatform(New Platform("BackedUp"))
         File.WriteAllBytes(PublicFcts.GetCoversFolder() & "cover1.png", {1, 2, 3})
         File.WriteAllBytes(PublicFcts.GetCoversFolder() & "cover1.thumb", {1, 2, 3})
@@ -116,7 +116,7 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
-    Public Sub J30_CloudAccountRegisterLoginAndPlatforms()
+    Public Sub CloudAccountRegisterLoginAndPlatforms()
         ' Off the forms' message loop, which no one pumps while the test waits.
         Task.Run(AddressOf CloudCalls).Wait()
     End Sub
@@ -147,7 +147,7 @@ Public Class ToolsTests
     End Function
 
     <Fact>
-    Public Sub J5_CrashReportIsSent()
+    Public Sub CrashReportIsSent()
         Dim reports = Path.Combine(RepoRoot(), "stubs", "WebServices", "bin", "Debug", "crashreports")
         Dim before = If(Directory.Exists(reports), Directory.GetFiles(reports).Length, 0)
         Dim tag = Guid.NewGuid().ToString("N")
@@ -182,7 +182,7 @@ Public Class ToolsTests
     End Function
 
     <Fact>
-    Public Sub J35_UpdateFoundAndInstallerDownloaded()
+    Public Sub UpdateFoundAndInstallerDownloaded()
         Dim personal = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         Dim target = Path.Combine(personal, "cxt-update-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(target)
@@ -210,7 +210,7 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
-    Public Sub J36_LoggingWritesItsFileAtTheChosenLevel()
+    Public Sub LoggingWritesItsFileAtTheChosenLevel()
         Dim tag = Guid.NewGuid().ToString("N")
         Logging.Instance.Log("info " & tag, log4net.Core.Level.Info)
         Logging.Instance.Log("debug " & tag, log4net.Core.Level.Debug)
@@ -224,7 +224,7 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
-    Public Sub J30_LogInAndFullPlatformSync()
+    Public Sub LogInAndFullPlatformSync()
         Dim email = Guid.NewGuid().ToString("N") & "@example.org"
         Dim key = Task.Run(Function() New CloudAPI().Register(email, "secret")).Result.APIKey
         Using login As New CloudLogInForm()
@@ -277,7 +277,7 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
-    Public Sub J29_RestoreFromALocalZip()
+    Public Sub RestoreFromALocalZip()
         DataManager.Instance.CreatePlatform(New Platform("Restored"))
         Dim zip = Path.Combine(NewFolder(), "backup.zip")
         BackUp(zip, 0)
@@ -295,7 +295,7 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
-    Public Sub J27_EraseAllData()
+    Public Sub EraseAllData()
         DataManager.Instance.CreatePlatform(New Platform("Erased"))
         File.WriteAllBytes(PublicFcts.GetCoversFolder() & "erased.png", {1, 2, 3})
         Using main = OpenMainForm()

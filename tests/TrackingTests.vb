@@ -4,8 +4,8 @@ Imports System.Windows.Forms
 Imports ComponentFactory.Krypton.Ribbon
 
 ''' <summary>
-''' Play-time tracking (J33), the messages a second instance sends (J4) and the version argument
-''' (J2), through MainForm and the program's executable.
+''' Play-time tracking, the messages a second instance sends and the version argument,
+''' through MainForm and the program's executable.
 ''' </summary>
 Public Class TrackingTests
     Private Shared ReadOnly Root As String = Setup()
@@ -68,7 +68,7 @@ Public Class TrackingTests
     End Function
 
     ''' <summary>
-    ''' J33: the tracking tick finds the game whose executable is the foreground process, and when
+    ''' The tracking tick finds the game whose executable is the foreground process, and when
     ''' that process exits its play time grows by the time it ran. The game is a 32-bit X
     ''' program: for a 64-bit one the tick asks Monitor64.exe, which under Mono never receives its
     ''' pipes (Process.Start closes every descriptor above 2 in the child).
@@ -79,7 +79,7 @@ Public Class TrackingTests
         Assert.True(File.Exists(exe), "XMESSAGE32 names a 32-bit xmessage (test.sh)")
         Dim game = NewGame("Tracked " & Guid.NewGuid().ToString("N"), exe)
         Dim output As New StringWriter()
-        Dim console0 = Console.Out
+        Dim originalOut = Console.Out
         Using f = ShownMainForm()
             Console.SetOut(output)
             Try
@@ -89,12 +89,12 @@ Public Class TrackingTests
                 Pump(Function() output.ToString().Contains(game.Name & " " & exe & " 00:00:0"))
                 Pump(Function() DataManager.Instance.GetGameFromExe(exe).TimePlayed.TotalSeconds >= 5)
             Finally
-                Console.SetOut(console0)
+                Console.SetOut(originalOut)
             End Try
         End Using
     End Sub
 
-    ''' <summary>J4: each of the three messages runs its ribbon action.</summary>
+    ''' <summary>Each of the three messages runs its ribbon action.</summary>
     <Fact>
     Public Sub SecondInstanceMessagesRunTheirActions()
         NewGame("Random " & Guid.NewGuid().ToString("N"), "")
@@ -116,7 +116,7 @@ Public Class TrackingTests
         End Using
     End Sub
 
-    ''' <summary>J2: "CollectionXT.exe version" writes the six version keys to application.info.</summary>
+    ''' <summary>"CollectionXT.exe version" writes the six version keys to application.info.</summary>
     <Fact>
     Public Sub VersionArgumentWritesApplicationInfo()
         Dim dir = AppDomain.CurrentDomain.BaseDirectory

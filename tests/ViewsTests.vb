@@ -7,7 +7,7 @@ Imports ComponentFactory.Krypton.Toolkit
 Imports JDHSoftware.Krypton.Toolkit.KryptonOutlookGrid
 
 ''' <summary>
-''' The views of the main window (J19-J24) used through the window's own controls, menus and
+''' The views of the main window used through the window's own controls, menus and
 ''' ribbon, as its user uses them.
 ''' </summary>
 Public Class ViewsTests
@@ -71,7 +71,7 @@ Public Class ViewsTests
     End Function
 
     <Fact>
-    Public Sub J19_GroupingAndSortingAreSavedInTheGridFileOnClosingAndLoadedOnStart()
+    Public Sub GroupingAndSortingAreSavedInTheGridFileOnClosingAndLoadedOnStart()
         QuietStart()
         AddGames()
         RunMainForm(Sub(f)
@@ -96,7 +96,7 @@ Public Class ViewsTests
     End Sub
 
     <Fact>
-    Public Sub J20_ThumbnailsShownLateAreGroupedByPlatformAndSortedByTitleFromTheirMenus()
+    Public Sub ThumbnailsShownLateAreGroupedByPlatformAndSortedByTitleFromTheirMenus()
         QuietStart()
         AddGames()
         RunMainForm(Sub(f)
@@ -119,7 +119,7 @@ Public Class ViewsTests
     End Sub
 
     <Fact>
-    Public Sub J21_TotalsFollowTheSearchOnlyWhenTheyDependOnFilters()
+    Public Sub TotalsFollowTheSearchOnlyWhenTheyDependOnFilters()
         QuietStart()
         AddGames()
         RunMainForm(Sub(f)
@@ -142,7 +142,7 @@ Public Class ViewsTests
     End Sub
 
     <Fact>
-    Public Sub J22_TheStatusChartFillsFromTheTypeMenuTurnsIntoAHistogramAndSavesAsPng()
+    Public Sub TheStatusChartFillsFromTheTypeMenuTurnsIntoAHistogramAndSavesAsPng()
         QuietStart()
         AddGames()
         Dim png = Path.Combine(Root, Prefix & "-chart.png")
@@ -174,7 +174,7 @@ Public Class ViewsTests
     End Sub
 
     <Fact>
-    Public Sub J23_ASavedLayoutIsAppliedAgainFromTheLayoutsWindow()
+    Public Sub ASavedLayoutIsAppliedAgainFromTheLayoutsWindow()
         QuietStart()
         AddGames()
         Dim name = "L" & Prefix
@@ -220,7 +220,7 @@ Public Class ViewsTests
     End Sub
 
     <Fact>
-    Public Sub J24_ThePaletteChosenFromTheThemeMenuIsKeptInTheSettingsAndAppliedOnStart()
+    Public Sub ThePaletteChosenFromTheThemeMenuIsKeptInTheSettingsAndAppliedOnStart()
         QuietStart()
         ' The Theme menu's item of that text, once the menu was opened.
         Dim themeItem = Function(f As MainForm, text As String)
