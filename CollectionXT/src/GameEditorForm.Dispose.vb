@@ -1,4 +1,4 @@
-' Stands in for GameEditorForm's missing Dispose (the designer part that held it is not in the first commit).
+' GameEditorForm's Dispose, kept apart from its designer parts.
 Partial Public Class GameEditorForm
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try

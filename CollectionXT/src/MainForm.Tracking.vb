@@ -1,4 +1,4 @@
-' MainForm's members for play-time tracking and for the messages of a second instance (missing from the first commit).
+' MainForm's members for play-time tracking and for the messages of a second instance.
 Imports System.IO
 
 Partial Public Class MainForm
