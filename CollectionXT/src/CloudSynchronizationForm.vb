@@ -74,11 +74,11 @@ Public Class CloudSynchronizationForm
         End Select
     End Function
 
-    Private Sub SyncForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub CloudSynchronizationForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.AllowFormChrome = Options.Instance.UseFormChrome
     End Sub
 
-    Private Sub KryptonCheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles KCheckBoxFullSync.CheckedChanged
+    Private Sub KCheckBoxFullSync_CheckedChanged(sender As Object, e As EventArgs) Handles KCheckBoxFullSync.CheckedChanged
     End Sub
 
     ''' <summary>

@@ -120,7 +120,7 @@ Public Class CrashForm
         Return report.ToString()
     End Function
 
-    Private Sub Download_Completed(ByVal sender As Object, ByVal e As UploadValuesCompletedEventArgs)
+    Private Sub UploadValues_Completed(ByVal sender As Object, ByVal e As UploadValuesCompletedEventArgs)
         Dim result As String = System.Text.Encoding.ASCII.GetString(e.Result)
     End Sub
 
@@ -139,7 +139,7 @@ Public Class CrashForm
     Private Sub KDropBtnSendBug_Click(sender As Object, e As EventArgs) Handles KDropBtnSendBug.Click
         Dim ws As New WebClient()
         ws.Proxy = WebRequest.GetSystemWebProxy
-        AddHandler ws.UploadValuesCompleted, AddressOf Download_Completed
+        AddHandler ws.UploadValuesCompleted, AddressOf UploadValues_Completed
 
         Dim uriString = System.Configuration.ConfigurationManager.AppSettings("CrashReportsUrl")
 

@@ -76,7 +76,7 @@ Public Class DatabaseForm
         End If
     End Sub
 
-    Private Sub KryptonButton1_Click(sender As Object, e As EventArgs) Handles KBtnCompress.Click
+    Private Sub KBtnCompress_Click(sender As Object, e As EventArgs) Handles KBtnCompress.Click
         waitForm = New WaitingForm()
 
         ' The wait form is shown only after the worker has started. Both workers share the
@@ -118,7 +118,7 @@ Public Class DatabaseForm
         waitForm.Dispose()
     End Sub
 
-    Private Sub KryptonButton4_Click(sender As Object, e As EventArgs) Handles KBtnExplore.Click
+    Private Sub KBtnExplore_Click(sender As Object, e As EventArgs) Handles KBtnExplore.Click
         Process.Start("explorer.exe", GetApplicationDataFolder)
     End Sub
 

@@ -460,7 +460,7 @@ Partial Public Class GameEditorForm
     ''' <summary>
     ''' Only file drops are accepted, and only as a copy.
     ''' </summary>
-    Private Sub KryptonPage1_DragEnter(sender As Object, e As DragEventArgs) Handles KDetailsPageMain.DragEnter
+    Private Sub KDetailsPageMain_DragEnter(sender As Object, e As DragEventArgs) Handles KDetailsPageMain.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.Copy
         Else
@@ -472,7 +472,7 @@ Partial Public Class GameEditorForm
     ''' Only the first dropped file is used. CoverPicture is set before decoding, so it already
     ''' holds the file bytes if decoding then throws; every exception is caught and ignored.
     ''' </summary>
-    Private Sub KryptonPage1_DragDrop(sender As Object, e As DragEventArgs) Handles KDetailsPageMain.DragDrop
+    Private Sub KDetailsPageMain_DragDrop(sender As Object, e As DragEventArgs) Handles KDetailsPageMain.DragDrop
         Try
             Dim array() As String = e.Data.GetData(DataFormats.FileDrop)
             ' get file drop

@@ -29,7 +29,7 @@ Partial Public Class GameEditorForm
     ''' the lists to exist. In edit mode the fields come from localGame; in add mode localGame is
     ''' replaced by a new Game.
     ''' </summary>
-    Private Sub AddGameForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub GameEditorForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         KlblSimpleTitle.Text = ""
         KLblSimpleRelDate.Text = ""

@@ -20,7 +20,7 @@ Public Class IconSelectorForm
         ImageType = type
     End Sub
 
-    Private Sub SelectImageForm_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub IconSelectorForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         AllowFormChrome = Options.Instance.UseFormChrome
 
         Select Case ImageType

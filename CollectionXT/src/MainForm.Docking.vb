@@ -325,7 +325,7 @@ Partial Public Class MainForm
         System.Diagnostics.Process.Start("https://www.vendor.example/forums/viewforum.php?f=60")
     End Sub
 
-    Private Sub KRibbonContactUs_Click(sender As Object, e As EventArgs) Handles KRibbonFeatures.Click
+    Private Sub KRibbonFeatures_Click(sender As Object, e As EventArgs) Handles KRibbonFeatures.Click
         System.Diagnostics.Process.Start("https://www.vendor.example/forums/viewforum.php?f=62")
     End Sub
 

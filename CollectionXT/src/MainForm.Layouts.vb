@@ -288,7 +288,7 @@ Partial Public Class MainForm
     End Function
 
 
-    Private Sub KryptonRibbonGroupButton6_Click(sender As Object, e As EventArgs) Handles KRibbonCellsPagesAsGrid.Click
+    Private Sub KRibbonCellsPagesAsGrid_Click(sender As Object, e As EventArgs) Handles KRibbonCellsPagesAsGrid.Click
         KryptonDockableWorkspaceMain.ApplyGridPages()
     End Sub
 
@@ -327,7 +327,7 @@ Partial Public Class MainForm
     End Sub
 #End Region 'Custom cells
 
-    Private Sub KRibbonContactUs_Click_1(sender As Object, e As EventArgs) Handles KRibbonContactUs.Click
+    Private Sub KRibbonContactUs_Click(sender As Object, e As EventArgs) Handles KRibbonContactUs.Click
         ' French UI cultures get the French support site, and every other language gets the
         ' international one.
         System.Diagnostics.Process.Start("https://www.vendor-" & If(System.Threading.Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName = "fr", "fr", "com") & ".example/support/contactus/")

@@ -358,7 +358,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub BtnSpecColTypeGamess_Click(sender As Object, e As EventArgs) Handles BtnSpecColTypeGames.Click
+    Private Sub BtnSpecColTypeGames_Click(sender As Object, e As EventArgs) Handles BtnSpecColTypeGames.Click
         BtnSpecColTypeBooks.Checked = ButtonCheckState.Unchecked
         If DataManager.Instance.CollectionType <> EnumCollectionType.Game Then
             UpdateInterfaceFromColType(EnumCollectionType.Game)

@@ -12,7 +12,7 @@ Public Class OneDriveWebBrowser
         oneDriveAPI = api
     End Sub
 
-    Private Sub WebBrowser_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub OneDriveWebBrowser_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not url Is Nothing Then
             WebBrowser1.Navigate(url)
         End If

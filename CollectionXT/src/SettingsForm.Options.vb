@@ -103,7 +103,7 @@ Partial Public Class SettingsForm
         End If
     End Sub
 
-    Private Sub KryptonTextBoxEmailsCrash_TextChanged(sender As Object, e As EventArgs) Handles KTextBoxErrorsEmail.TextChanged
+    Private Sub KTextBoxErrorsEmail_TextChanged(sender As Object, e As EventArgs) Handles KTextBoxErrorsEmail.TextChanged
         If IsFormLoaded = True Then
             Options.Instance.EmailCrash = KTextBoxErrorsEmail.Text
             _somethingToSave = True

@@ -222,7 +222,7 @@ Partial Public Class SettingsForm
         End If
     End Sub
 
-    Private Sub KBtnClose_Click(sender As Object, e As EventArgs) Handles KBtnSave.Click
+    Private Sub KBtnSave_Click(sender As Object, e As EventArgs) Handles KBtnSave.Click
         ' The handlers write into Options.Instance as soon as a box changes. This call only
         ' persists those values, and it is skipped when no handler set _somethingToSave.
         If _somethingToSave Then Options.Instance.Save()

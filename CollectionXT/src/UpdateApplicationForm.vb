@@ -24,7 +24,7 @@ Public Class UpdateApplicationForm
         End If
     End Sub
 
-    Private Sub UpdateApp_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub UpdateApplicationForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         StatusLblSoftInfo.ProgressForeColor = KryptonManager.CurrentGlobalPalette.GetContentShortTextColor1(CType(45, PaletteContentStyle), CType(2, PaletteState))
         StatusLblCheckUpdt.ProgressForeColor = StatusLblSoftInfo.ProgressForeColor
         StatusLblDownload.ProgressForeColor = StatusLblSoftInfo.ProgressForeColor
@@ -40,7 +40,7 @@ Public Class UpdateApplicationForm
         Microsoft.AppCenter.Analytics.Analytics.TrackEvent("UpdateApplicationForm")
     End Sub
 
-    Private Sub UpdateApp_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub UpdateApplicationForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 
         ' Required for repaiting the form before the process ends
         Application.DoEvents()
