@@ -214,7 +214,7 @@ Public Class BackupForm
         Dim itemsToSave As List(Of WhatToSave) = e.Argument(2)
 
         'variables '
-        Dim walker As Integer = 0
+        Dim progressPercent As Integer = 0
         ' The online archive is written to a second folder so that backup.zip is not inside the
         ' folder being zipped. RunWorkerCompleted rebuilds the same "TmpBackup2\" path, so both
         ' names must stay in sync.
@@ -242,7 +242,7 @@ Public Class BackupForm
         'save parts'
         'save images
         If itemsToSave.Contains(WhatToSave.IMAGES) Then
-            BackgroundWorkerSave.ReportProgress(walker, String.Format(LangManager.Instance.GetString("BackupSaving"), LangManager.Instance.GetString("Images")))
+            BackgroundWorkerSave.ReportProgress(progressPercent, String.Format(LangManager.Instance.GetString("BackupSaving"), LangManager.Instance.GetString("Images")))
 
             DirectoryCopy(GetImagesFolder, tmpSaveFolder & "Images", True)
             'remove thumbs'
@@ -252,10 +252,10 @@ Public Class BackupForm
                     System.IO.File.Delete(_file)
                 End If
             Next
-            ' walker is an Integer, so each share is rounded. The +1 leaves one share for
+            ' progressPercent is an Integer, so each share is rounded. The +1 leaves one share for
             ' compacting, which keeps the value under 100. Example: 2 items give 100/3 = 33.33, so
-            ' walker reads 33, then 66, and compacting is reported at 66.
-            walker += 100 / (itemsToSave.Count + 1)
+            ' progressPercent reads 33, then 66, and compacting is reported at 66.
+            progressPercent += 100 / (itemsToSave.Count + 1)
         End If
 
         'check if canceled
@@ -265,11 +265,11 @@ Public Class BackupForm
 
         'save database
         If itemsToSave.Contains(WhatToSave.DATABASE) Then
-            BackgroundWorkerSave.ReportProgress(walker, String.Format(LangManager.Instance.GetString("BackupSaving"), LangManager.Instance.GetString("Database")))
+            BackgroundWorkerSave.ReportProgress(progressPercent, String.Format(LangManager.Instance.GetString("BackupSaving"), LangManager.Instance.GetString("Database")))
 
             'backup the db '
             DatabaseWrapper.Instance(EnumCollectionType.Game).Backup(tmpSaveFolder & "database.db", True)
-            walker += 100 / (itemsToSave.Count + 1)
+            progressPercent += 100 / (itemsToSave.Count + 1)
         End If
 
         'check if canceled
@@ -279,14 +279,14 @@ Public Class BackupForm
 
         'save layout
         If itemsToSave.Contains(WhatToSave.LAYOUT) Then
-            BackgroundWorkerSave.ReportProgress(walker, String.Format(LangManager.Instance.GetString("BackupSaving"), LangManager.Instance.GetString("Layout")))
+            BackgroundWorkerSave.ReportProgress(progressPercent, String.Format(LangManager.Instance.GetString("BackupSaving"), LangManager.Instance.GetString("Layout")))
 
             'copy layout file
             DirectoryCopy(GetLayoutFolder, tmpSaveFolder & "Layouts", True)
             File.Copy(GetLayoutFile, tmpSaveFolder & "layout.xml", True)
             File.Copy(GetGridConfigFile(EnumCollectionType.Game), tmpSaveFolder & "game_grid.xml", True)
 
-            walker += 100 / (itemsToSave.Count + 1)
+            progressPercent += 100 / (itemsToSave.Count + 1)
         End If
 
         'check if canceled
@@ -296,12 +296,12 @@ Public Class BackupForm
 
         'save settings
         If itemsToSave.Contains(WhatToSave.SETTINGS) Then
-            BackgroundWorkerSave.ReportProgress(walker, String.Format(LangManager.Instance.GetString("BackupSaving"), LangManager.Instance.GetString("Settings")))
+            BackgroundWorkerSave.ReportProgress(progressPercent, String.Format(LangManager.Instance.GetString("BackupSaving"), LangManager.Instance.GetString("Settings")))
 
             'copy settings file
             File.Copy(GetSettingsFile, tmpSaveFolder & "settings.json", True)
 
-            walker += 100 / (itemsToSave.Count + 1)
+            progressPercent += 100 / (itemsToSave.Count + 1)
         End If
 
         'check if canceled
@@ -310,7 +310,7 @@ Public Class BackupForm
         End If
 
         ' This status is reported at the value left after the item shares, e.g. 80 for four items.
-        BackgroundWorkerSave.ReportProgress(walker, LangManager.Instance.GetString("BackupCompacting"))
+        BackgroundWorkerSave.ReportProgress(progressPercent, LangManager.Instance.GetString("BackupCompacting"))
         '' compact files '
         If where = HowToSave.LOCAL Then
             ' CreateFromDirectory does not overwrite. An existing file at destPath makes it throw,
@@ -375,7 +375,7 @@ Public Class BackupForm
         ' Every ReportProgress call in DoWork passes a message string as UserState.
         KLblProgress.Text = String.Format(LangManager.Instance.GetString("BackupStatusProgress"), e.UserState.ToString)
         ' Value must stay within the bar's 0 to 100 range or the setter throws. The +1 share in
-        ' DoWork keeps walker below 100.
+        ' DoWork keeps progressPercent below 100.
         ProgressBar1.Value = e.ProgressPercentage
     End Sub
 
@@ -565,9 +565,9 @@ Public Class BackupForm
                                     Directory.Delete(folder, True)
 
                                     'report to crashform'
-                                    Dim tmpF As Form = New CrashForm(ex, True)
-                                    tmpF.ShowDialog()
-                                    tmpF.Close()
+                                    Dim crashReport As Form = New CrashForm(ex, True)
+                                    crashReport.ShowDialog()
+                                    crashReport.Close()
                                 End Try
                             Else
                                 Logging.Instance.Log("No access token retrieved from OneDrive !", log4net.Core.Level.Error, Nothing)

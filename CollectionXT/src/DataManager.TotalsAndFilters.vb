@@ -123,7 +123,7 @@ Partial Public NotInheritable Class DataManager
     Public Function BuildPredicate(conditions As List(Of FilterItem)) As Linq.Expressions.Expression(Of Func(Of Game, Boolean))
         Dim predicate As Linq.Expressions.Expression(Of Func(Of Game, Boolean))
         Dim tmpPredicate As Linq.Expressions.Expression(Of Func(Of Game, Boolean))
-        Dim pcheApi = Linq.Expressions.Expression.Parameter(GetType(Game), "g")
+        Dim gameParameter = Linq.Expressions.Expression.Parameter(GetType(Game), "g")
 
         Dim activeConditions = conditions.Where(Function(x) x.Active)
 
@@ -154,7 +154,7 @@ Partial Public NotInheritable Class DataManager
 
 
                         Case Else
-                            tmpPredicate = BuildLambda(Of Game)(BuildExpression(Of Game)(pcheApi, c), pcheApi)
+                            tmpPredicate = BuildLambda(Of Game)(BuildExpression(Of Game)(gameParameter, c), gameParameter)
                     End Select
 
                     ' A condition whose operator is neither AND nor OR is dropped.
@@ -191,17 +191,15 @@ Partial Public NotInheritable Class DataManager
 
 
     Private Function GetLambdaListContains(Of T, T2)(value As T2, memberId As String) As Linq.Expressions.Expression(Of Func(Of T, Boolean))
-        Dim parameterp = Linq.Expressions.Expression.Parameter(GetType(T), "x")
-        Dim Property_ = Linq.Expressions.Expression.Property(parameterp, memberId)
+        Dim parameter = Linq.Expressions.Expression.Parameter(GetType(T), "x")
+        Dim listProperty = Linq.Expressions.Expression.Property(parameter, memberId)
 
         Dim MethodList As System.Reflection.MethodInfo() = GetType(List(Of T2)).GetMethods()
         ' Single requires List(Of T2) to expose exactly one public method named Contains,
         ' otherwise it throws here.
         Dim containsMethod = MethodList.Where(Function(m) m.Name = "Contains").Single()
-        Dim CallExpr = Linq.Expressions.Expression.Call(Property_, containsMethod, Linq.Expressions.Expression.Constant(value))
-        Dim lambda = BuildLambda(Of T)(CallExpr, parameterp)
-
-        Return lambda
+        Dim CallExpr = Linq.Expressions.Expression.Call(listProperty, containsMethod, Linq.Expressions.Expression.Constant(value))
+        Return BuildLambda(Of T)(CallExpr, parameter)
     End Function
 
     Private Function BuildLambda(Of T)(exp As Linq.Expressions.Expression, dbTypeParameter As Linq.Expressions.ParameterExpression) As Linq.Expressions.Expression(Of Func(Of T, Boolean))
@@ -210,7 +208,6 @@ Partial Public NotInheritable Class DataManager
 
     Private Function BuildExpression(Of T)(dbTypeParameter As Linq.Expressions.ParameterExpression, filter As FilterItem) As Linq.Expressions.Expression
         Dim predicate As Linq.Expressions.Expression
-        Dim dbType = GetType(T)
         Dim member = Linq.Expressions.Expression.Property(dbTypeParameter, filter.Field)
 
         ' Enum members are compared through their underlying type, and the filter value is

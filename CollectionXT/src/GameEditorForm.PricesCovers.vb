@@ -130,9 +130,9 @@ Partial Public Class GameEditorForm
         If e.Button = MouseButtons.Right Then
             ' All three items get the same tag before the shared menu opens. The opening, paste,
             ' clear and copy handlers branch on it.
-            KCtxMenuCoverPaste.Tag = MAINVCOVER
-            KCtxMenuCoverClear.Tag = MAINVCOVER
-            KCtxMenuCoverCopy.Tag = MAINVCOVER
+            KCtxMenuCoverPaste.Tag = MAINCOVER
+            KCtxMenuCoverClear.Tag = MAINCOVER
+            KCtxMenuCoverCopy.Tag = MAINCOVER
             KCtxMenuCover.Show(KPictureBoxFrontCover)
         ElseIf e.Button = MouseButtons.Left Then
             Dim openFileDialogCoverPicture As New OpenFileDialog()
@@ -169,7 +169,7 @@ Partial Public Class GameEditorForm
         ' this, because it uses Clipboard.GetImage without checking the result.
         KCtxMenuCoverPaste.Enabled = Clipboard.ContainsImage
         ' Clear and copy are enabled only when the target box shows a picture.
-        If KCtxMenuCoverClear.Tag = MAINVCOVER Then
+        If KCtxMenuCoverClear.Tag = MAINCOVER Then
             KCtxMenuCoverClear.Enabled = KPictureBoxFrontCover.Image IsNot Nothing
             KCtxMenuCoverCopy.Enabled = KPictureBoxFrontCover.Image IsNot Nothing
         ElseIf KCtxMenuCoverClear.Tag = PLATFORMDEPENDANTCOVER Then
@@ -182,7 +182,7 @@ Partial Public Class GameEditorForm
     End Sub
     Private Sub KCtxMenuCoverPaste_Click(sender As Object, e As EventArgs) Handles KCtxMenuCoverPaste.Click
         Dim img As Drawing.Image = Clipboard.GetImage
-        If KCtxMenuCoverPaste.Tag = MAINVCOVER Then
+        If KCtxMenuCoverPaste.Tag = MAINCOVER Then
             Using ms As New IO.MemoryStream
                 ' Pasted images are stored as PNG bytes, whatever format the clipboard held.
                 img.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
@@ -207,7 +207,7 @@ Partial Public Class GameEditorForm
     Private Sub KCtxMenuCoverClear_Click(sender As Object, e As EventArgs) Handles KCtxMenuCoverClear.Click
         ' This reads the paste item's tag. A right click sets all three item tags together, so
         ' they always name the same picture.
-        If KCtxMenuCoverPaste.Tag = MAINVCOVER Then
+        If KCtxMenuCoverPaste.Tag = MAINCOVER Then
             KPictureBoxFrontCover.Image = Nothing
             localGame.CoverPicture = Nothing
         ElseIf KCtxMenuCoverPaste.Tag = PLATFORMDEPENDANTCOVER Then
@@ -219,7 +219,7 @@ Partial Public Class GameEditorForm
         End If
     End Sub
     Private Sub KCtxMenuCoverCopy_Click(sender As Object, e As EventArgs) Handles KCtxMenuCoverCopy.Click
-        If KCtxMenuCoverCopy.Tag = MAINVCOVER Then
+        If KCtxMenuCoverCopy.Tag = MAINCOVER Then
             ' The copy is decoded from the stored bytes, not from the resized image on screen, so
             ' the clipboard gets the full-size picture.
             Using ms As New IO.MemoryStream(localGame.CoverPicture)

@@ -86,9 +86,9 @@ Partial Public Class GameEditorForm
                         If TaskbarManager.IsPlatformSupported Then
                             TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.NoProgress)
                         End If
-                        Dim ow As New SettingsForm("KryptonPageParsers")
-                        ow.ShowDialog()
-                        ow.Dispose()
+                        Dim settingsWindow As New SettingsForm("KryptonPageParsers")
+                        settingsWindow.ShowDialog()
+                        settingsWindow.Dispose()
                     End If
                 Catch ex As Exception
                     KryptonMessageBox.Show(ex.Message, LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -26,7 +26,7 @@ Partial Public Class GameEditorForm
     ''' Being Private Const, these strings are fixed at compile time and visible only inside this
     ''' class. Changing one value changes every use of that name in the class at once.
     ''' </summary>
-    Private Const MAINVCOVER As String = "MainCover"
+    Private Const MAINCOVER As String = "MainCover"
     Private Const PLATFORMDEPENDANTCOVER As String = "PlatformDependantCover"
     Private Const BACKDROP As String = "Backdrop"
     Private localGame As Game

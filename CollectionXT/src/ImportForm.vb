@@ -32,7 +32,7 @@ Public Class ImportForm
   End Enum
   Private SteamTag As Tag
   Private nextOperation As SyncOperation
-  Private smthngHaveSynced As Boolean
+  Private somethingHasSynced As Boolean
   Private m_ImportParameters As ImportParameters
   Private cts As CancellationTokenSource
   Private tasksInProgress As Boolean
@@ -44,7 +44,7 @@ Public Class ImportForm
     InitializeComponent()
     m_ImportParameters = import
     m_lastRowIndex = -1
-    smthngHaveSynced = False
+    somethingHasSynced = False
     KLblStatus.Text = ""
     tasksInProgress = False
     isFormShown = False
@@ -88,9 +88,9 @@ Public Class ImportForm
     If find IsNot Nothing Then
       SteamTag = find
     Else
-      Dim find2 As Tag = DataManager.Instance.GetTag("steam")
-      If find2 IsNot Nothing Then
-        SteamTag = find2
+      Dim foundSteamTag As Tag = DataManager.Instance.GetTag("steam")
+      If foundSteamTag IsNot Nothing Then
+        SteamTag = foundSteamTag
       Else
         find = New Tag() With {.BackColor = Color.DarkGray, .ForeColor = Color.WhiteSmoke, .Name = "Steam"}
         DataManager.Instance.CreateTag(find)
@@ -166,7 +166,7 @@ Public Class ImportForm
   End Sub
   Private Sub ImportForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
     ' Yes tells the caller that a refresh ran, even if it was cancelled or failed.
-    If smthngHaveSynced Then
+    If somethingHasSynced Then
       Me.DialogResult = DialogResult.Yes
     End If
   End Sub
@@ -312,7 +312,6 @@ Public Class ImportForm
         End If
 
         Try
-          Dim glist As New List(Of CollectionXTImportGame)
           Dim count As Integer = 0
           Dim countUpdate As Integer = 0
 
@@ -403,7 +402,7 @@ Public Class ImportForm
 
   Private Async Function RefreshGamesAsync(ByVal list As IEnumerable(Of DataGridViewRow), ByVal ct As CancellationToken) As Task
     ' Set before any row is handled, so even a cancelled run reports a change on close.
-    smthngHaveSynced = True
+    somethingHasSynced = True
     Dim game As CollectionXTImportGame
     Dim selectedGame As Game = Nothing
     Dim total As Integer = list.Count
@@ -516,15 +515,15 @@ Public Class ImportForm
               ' A null genre text makes Split throw, which sends the row to the outer Catch and
               ' skips CreateGame. Each comma-separated name is matched to an existing genre or
               ' created.
-              Dim ges() As String = selectedGame.GenreText.Split(","c)
-              For Each ge As String In ges
-                Dim ftmp As Integer = DataManager.Instance.ExistsGenre(New Genre(ge))
-                If ftmp = -1 Then
+              Dim genreNames() As String = selectedGame.GenreText.Split(","c)
+              For Each ge As String In genreNames
+                Dim idGenre As Integer = DataManager.Instance.ExistsGenre(New Genre(ge))
+                If idGenre = -1 Then
                   Dim found As New Genre(ge)
                   DataManager.Instance.CreateGenre(found)
                   selectedGame.Genres.Add(found)
                 Else
-                  selectedGame.Genres.Add(DataManager.Instance.GetGenre(ftmp))
+                  selectedGame.Genres.Add(DataManager.Instance.GetGenre(idGenre))
                 End If
               Next
 

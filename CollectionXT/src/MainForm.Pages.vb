@@ -446,9 +446,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub KRibbonAddPlatform_Click(sender As Object, e As EventArgs) Handles KRibbonAddPlatform.Click
-        Dim eirf As New GenericItemEditorForm(EnumDataList.Platforms, EditAddType.ADD, Nothing)
-        eirf.ShowDialog()
-        eirf.Dispose()
+        Dim platformEditor As New GenericItemEditorForm(EnumDataList.Platforms, EditAddType.ADD, Nothing)
+        platformEditor.ShowDialog()
+        platformEditor.Dispose()
     End Sub
 
     Private Sub KRibbonEditGame_Click(sender As Object, e As EventArgs) Handles KRibbonEditGame.Click

@@ -120,11 +120,11 @@ Partial Public Class MainForm
     ''' decides whether edit, delete and copy are enabled.
     ''' </summary>
     Private Sub UpdateRibbonTabs(Optional g As Game = Nothing)
-        Dim gg As Game = g
-        If gg Is Nothing Then
-            gg = GetSelectedGame()
+        Dim selectedGame As Game = g
+        If selectedGame Is Nothing Then
+            selectedGame = GetSelectedGame()
         End If
-        If gg IsNot Nothing Then
+        If selectedGame IsNot Nothing Then
             KRibbonEditGame.Enabled = True
             KRibbonDeleteGame.Enabled = True
             KRibbonCopyGame.Enabled = True

@@ -72,20 +72,20 @@ Public Class OutlookGridESDGroup
     Public Overrides Function CompareTo(ByVal obj As Object) As Integer
 
         Dim mult As Integer = If((Me.Column.SortDirection = SortOrder.Ascending), 1, -1)
-        Dim otherState As ESD
+        Dim otherEsd As ESD
 
         If (TypeOf obj Is ESD) Then
-            otherState = CInt(obj)
+            otherEsd = CInt(obj)
         ElseIf (TypeOf obj Is OutlookGridESDGroup) Then
-            otherState = CType(CType(obj, OutlookGridESDGroup).Value, ESD)
+            otherEsd = CType(CType(obj, OutlookGridESDGroup).Value, ESD)
         Else
             ' Unlike the format group, an unrecognised type ranks as ESD.None and follows the sort
             ' direction.
-            otherState = ESD.None
+            otherEsd = ESD.None
         End If
 
         ' Orders by ESD name as text, not numeric value; mult reverses it for descending columns.
-        Return (Me.Value.ToString().CompareTo(otherState.ToString()) * mult)
+        Return (Me.Value.ToString().CompareTo(otherEsd.ToString()) * mult)
     End Function
 
 

@@ -73,23 +73,23 @@ Public Class OutlookGridPriorityGroup
 
     Public Overrides Function CompareTo(ByVal obj As Object) As Integer
         Dim ascending As Integer = If(Column.SortDirection = SortOrder.Ascending, 1, -1)
-        Dim otherPrioropity As WishListPriority
+        Dim otherPriority As WishListPriority
         If TypeOf obj Is WishListPriority Then
-            otherPrioropity = CType(obj, WishListPriority)
+            otherPriority = CType(obj, WishListPriority)
         ElseIf TypeOf obj Is OutlookGridPriorityGroup Then
             ' The localized "AlreadyPurchased" group sorts first when ascending and last when
             ' descending. It applies only against another group, not a raw priority.
             If Value.Equals(LangManager.Instance.GetString("AlreadyPurchased")) Then
                 Return (-1 * ascending)
             End If
-            otherPrioropity = CType(obj, OutlookGridPriorityGroup).valPriority
+            otherPriority = CType(obj, OutlookGridPriorityGroup).valPriority
         Else
-            otherPrioropity = WishListPriority.Unknown
+            otherPriority = WishListPriority.Unknown
         End If
 
         ' Orders by the enum's integer values. Anything other than a priority or a priority group
         ' counts as Unknown.
-        Return (CType(valPriority, Integer).CompareTo(CType(otherPrioropity, Integer)) * ascending)
+        Return (CType(valPriority, Integer).CompareTo(CType(otherPriority, Integer)) * ascending)
     End Function
 
 End Class

@@ -75,12 +75,12 @@ Public Class OutlookGridTypeFormatGroup
 
             ' Descending columns reverse every comparison.
             Dim mult As Integer = If((Me.Column.SortDirection = SortOrder.Ascending), 1, -1)
-        Dim otherState As EnumGameFormatType
+        Dim otherFormatType As EnumGameFormatType
 
         If (TypeOf obj Is EnumGameFormatType) Then
-            otherState = CInt(obj)
+            otherFormatType = CInt(obj)
         ElseIf (TypeOf obj Is OutlookGridTypeFormatGroup) Then
-            otherState = CType(CType(obj, OutlookGridTypeFormatGroup).Value, EnumGameFormatType)
+            otherFormatType = CType(CType(obj, OutlookGridTypeFormatGroup).Value, EnumGameFormatType)
         Else
                 ' An unrecognised type sorts this group after it in both directions, since mult is
                 ' not applied here.
@@ -89,7 +89,7 @@ Public Class OutlookGridTypeFormatGroup
 
             ' Compares enum names as text, so groups sort alphabetically by name, not by numeric
             ' value.
-            Return (Me.Value.ToString().CompareTo(otherState.ToString()) * mult)
+            Return (Me.Value.ToString().CompareTo(otherFormatType.ToString()) * mult)
         End Function
 
 

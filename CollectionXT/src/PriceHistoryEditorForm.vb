@@ -63,13 +63,13 @@ Public Class PriceHistoryEditorForm
         If Not String.IsNullOrEmpty(KComboBoxStore.Text) Then
             ' ExistsStore returns -1 when no store has this name; a typed new name is then created
             ' as a store and its Id used.
-            Dim TTsore As Integer = DataManager.Instance.ExistsStore(New Store(KComboBoxStore.Text))
-            If TTsore = -1 Then
+            Dim idStore As Integer = DataManager.Instance.ExistsStore(New Store(KComboBoxStore.Text))
+            If idStore = -1 Then
                 Dim store As New Store(KComboBoxStore.Text)
                 DataManager.Instance.CreateStore(store)
                 mPriceHistory.IdStore = store.Id
             Else
-                mPriceHistory.IdStore = TTsore
+                mPriceHistory.IdStore = idStore
             End If
         Else
             ' An empty store box saves -1 as the store id.
