@@ -24,31 +24,31 @@ Partial Public NotInheritable Class DataManager
     ''' </summary>
     Public Function GetESDImage(x As Integer) As Image
         Select Case x
-            Case 1
+            Case ESD.Steam
                 Return My.Resources.Steam_16_202012
-            Case 2
+            Case ESD.Origin
                 Return My.Resources.origin16
-            Case 3
+            Case ESD.Uplay
                 Return My.Resources.Uplay_16
-            Case 4
+            Case ESD.XboxStore
                 Return My.Resources.xbox_store_16
-            Case 5
+            Case ESD.PSN
                 Return My.Resources.psn_16
-            Case 6
+            Case ESD.BattleNet
                 Return My.Resources.battlenet_16
-            Case 7
+            Case ESD.GOG
                 Return My.Resources.gog_2_16
-            Case 9
+            Case ESD.Desura
                 Return My.Resources.Desura_icon_16
-            Case 8
+            Case ESD.NintendoEShop
                 Return My.Resources.nintendoeshop_16
-            Case 10
+            Case ESD.IndieRoyale
                 Return My.Resources.IndieRoyale_16
-            Case 11
+            Case ESD.IndieGameStand
                 Return My.Resources.indiegamestand_16
-            Case 12
+            Case ESD.HumbleBundle
                 Return My.Resources.humblebundle_16
-            Case 13
+            Case ESD.EpicGames
                 Return My.Resources.epicgames_16
             Case Else
                 Return My.Resources.empty_16
@@ -60,29 +60,29 @@ Partial Public NotInheritable Class DataManager
     ''' </summary>
     Private Function GetESDColor(x As Integer) As Color
         Select Case x
-            Case 1
+            Case ESD.Steam
                 Return Color.FromArgb(88, 84, 79)
-            Case 2
+            Case ESD.Origin
                 Return Color.FromArgb(236, 106, 56)
-            Case 3
+            Case ESD.Uplay
                 Return Color.FromArgb(31, 148, 226)
-            Case 4
+            Case ESD.XboxStore
                 Return Color.FromArgb(16, 124, 16)
-            Case 5
+            Case ESD.PSN
                 Return Color.FromArgb(92, 90, 196)
-            Case 6
+            Case ESD.BattleNet
                 Return Color.FromArgb(19, 73, 107)
-            Case 7
+            Case ESD.GOG
                 Return Color.FromArgb(226, 226, 226)
-            Case 8
+            Case ESD.NintendoEShop
                 Return Color.FromArgb(255, 124, 0)
-            Case 9
+            Case ESD.Desura
                 Return Color.FromArgb(225, 40, 68)
-            Case 10
+            Case ESD.IndieRoyale
                 Return Color.FromArgb(240, 225, 147)
-            Case 11
+            Case ESD.IndieGameStand
                 Return Color.FromArgb(39, 42, 55)
-            Case 12
+            Case ESD.HumbleBundle
                 Return Color.FromArgb(215, 61, 52)
             Case Else
                 Return Color.Gray

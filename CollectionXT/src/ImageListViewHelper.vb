@@ -160,9 +160,7 @@ Public Class GameImageListViewSetup
 
                 If colType = EnumCollectionType.Game Then
                     Select Case activeColumns.Item(iloop1)
-                        ' Select Case takes the first match, so if a named GamesColumn member
-                        ' equals 0 it gets an empty cell here and never reaches its own case.
-                        Case 0 : col.Add(cols(iloop1).Key)
+                        Case GamesColumn.ColumnCollectionStatus : col.Add(cols(iloop1).Key)
                         Case GamesColumn.ColumnName : col.Add(cols(iloop1).Key, o.Name)
                         ' Date.MinValue marks an unset date and is shown as an empty cell instead
                         ' of 01/01/0001.

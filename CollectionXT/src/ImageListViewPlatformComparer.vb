@@ -15,8 +15,8 @@ Public Class ImageListViewPlatformComparer
         ElseIf x IsNot Nothing AndAlso y Is Nothing Then
             Return -1
         Else
-            Dim vx As String = CStr(x.SubItems.Item(GamesColumn.ColumnPlatform.ToString).Text)
-            Dim vy As String = CStr(y.SubItems.Item(GamesColumn.ColumnPlatform.ToString).Text)
+            Dim vx As String = x.SubItems.Item(GamesColumn.ColumnPlatform.ToString).Text
+            Dim vy As String = y.SubItems.Item(GamesColumn.ColumnPlatform.ToString).Text
             ' Both platform texts must be non-null here; the comparison is culture-sensitive and
             ' case-aware.
             Return vx.CompareTo(vy)

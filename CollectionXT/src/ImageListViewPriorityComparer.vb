@@ -15,8 +15,8 @@ Public Class ImageListViewPriorityComparer
         ElseIf x IsNot Nothing AndAlso y Is Nothing Then
             Return -1
         Else
-            Dim vx As String = CStr(x.SubItems.Item(GamesColumn.ColumnPriority.ToString).Text)
-            Dim vy As String = CStr(y.SubItems.Item(GamesColumn.ColumnPriority.ToString).Text)
+            Dim vx As String = x.SubItems.Item(GamesColumn.ColumnPriority.ToString).Text
+            Dim vy As String = y.SubItems.Item(GamesColumn.ColumnPriority.ToString).Text
 
             ' Both texts go through the same translation, so ordering follows the numeric priority
             ' value.

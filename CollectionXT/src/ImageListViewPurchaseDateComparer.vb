@@ -15,8 +15,8 @@ Public Class ImageListViewPurchaseDateComparer
         ElseIf x IsNot Nothing AndAlso y Is Nothing Then
             Return -1
         Else
-            Dim vx As String = CStr(x.SubItems.Item(GamesColumn.ColumnPurchaseDate.ToString).Text)
-            Dim vy As String = CStr(y.SubItems.Item(GamesColumn.ColumnPurchaseDate.ToString).Text)
+            Dim vx As String = x.SubItems.Item(GamesColumn.ColumnPurchaseDate.ToString).Text
+            Dim vy As String = y.SubItems.Item(GamesColumn.ColumnPurchaseDate.ToString).Text
             Dim vxx As DateTime
             ' An empty or missing date becomes DateTime.MinValue, so unpurchased titles sort
             ' before every dated one in ascending order.

@@ -15,8 +15,8 @@ Public Class ImageListViewRatingComparer
         ElseIf x IsNot Nothing AndAlso y Is Nothing Then
             Return -1
         Else
-            Dim vx As String = CStr(x.SubItems.Item(GamesColumn.ColumnRating.ToString).Text)
-            Dim vy As String = CStr(y.SubItems.Item(GamesColumn.ColumnRating.ToString).Text)
+            Dim vx As String = x.SubItems.Item(GamesColumn.ColumnRating.ToString).Text
+            Dim vy As String = y.SubItems.Item(GamesColumn.ColumnRating.ToString).Text
             ' Both ratings must parse as integers; Integer.Parse throws otherwise.
             Return Integer.Parse(vx).CompareTo(Integer.Parse(vy))
         End If

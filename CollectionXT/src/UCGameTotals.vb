@@ -35,7 +35,7 @@ Public Class UCGameTotals
         Dim count = DataManager.Instance.IntelligentList(EnumCollectionType.Game).Cast(Of Game).Count()
 
         ' VB "/" yields a Double, so 3 unplayed of 12 gives 0.25, shown as a percentage.
-        TotalGamesNotPlayed.Value = String.Format("{0} ({1})", notPlayed.ToString(), CStr((notPlayed / count).ToString("P")))
+        TotalGamesNotPlayed.Value = String.Format("{0} ({1})", notPlayed.ToString(), (notPlayed / count).ToString("P"))
 
         TotalDigital.Value = (DataManager.Instance.TotalDigital / count).ToString("P")
 
