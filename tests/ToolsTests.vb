@@ -81,8 +81,11 @@ Public Class ToolsTests
     <Fact>
     Public Sub BackupOfDatabaseAndImagesToALocalZip()
         DataManager.Instance.CreatePlatform(New Platform("BackedUp"))
-        File.WriteAllBytes(PublicFcts.GetCoversFolder() & "cover1.png", {1, 2, 3})
-        File.WriteAllBytes(PublicFcts.GetCoversFolder() & "cover1.thumb", {1, 2, 3})
+        ' Real pictures: a restore in a later test rebuilds the thumbnails of every cover.
+        Using cover As New Bitmap(1, 1)
+            cover.Save(PublicFcts.GetCoversFolder() & "cover1.png", Imaging.ImageFormat.Png)
+            cover.Save(PublicFcts.GetCoversFolder() & "cover1.thumb", Imaging.ImageFormat.Png)
+        End Using
         Dim zip = Path.Combine(NewFolder(), "backup.zip")
         BackUp(zip, 1) ' database and images
 
