@@ -602,12 +602,12 @@ Partial Public NotInheritable Class DataManager
         End If
     End Function
 
-    Public Function GetDeveloper(p1 As Integer) As Developer
+    Public Function GetDeveloper(id As Integer) As Developer
         If PDevelopersList.Count = 0 Then
             Return Nothing
         End If
         Return (From d As Developer In PDevelopersList
-                Where d.Id = p1).FirstOrDefault
+                Where d.Id = id).FirstOrDefault
 
     End Function
 
@@ -621,12 +621,12 @@ Partial Public NotInheritable Class DataManager
         End If
     End Function
 
-    Public Function GetPublisher(p1 As Integer) As Publisher
+    Public Function GetPublisher(id As Integer) As Publisher
         If PPublisherList.Count = 0 Then
             Return Nothing
         End If
         Return (From p As Publisher In PPublisherList
-                Where p.Id = p1).FirstOrDefault
+                Where p.Id = id).FirstOrDefault
 
     End Function
 

@@ -88,7 +88,6 @@ Partial Public Class SettingsForm
     End Sub
 
     Private Sub KBtnCloudLogIn_Click(sender As Object, e As EventArgs) Handles KBtnCloudLogIn.Click
-        Dim tmp = New CloudAPI
         Dim frm = New CloudLogInForm()
         frm.ShowDialog()
         If String.IsNullOrEmpty(frm.APIKey) = False Then
