@@ -101,16 +101,22 @@ Public Class ToolsTests
                 Assert.Equal(1L, CLng(New SqliteCommand("SELECT COUNT(*) FROM Platform WHERE Name = 'BackedUp';", conn).ExecuteScalar()))
             End Using
         End Using
+
+        ' Again to the same file, database only, the overwrite confirmed: the file is replaced.
+        BackUp(zip, 0, Sub(d) Press(d, "OK"))
+        Using archive = ZipFile.OpenRead(zip)
+            Assert.Equal({"database.db"}, archive.Entries.Select(Function(e) e.FullName))
+        End Using
     End Sub
 
     ''' <summary>Runs the backup wizard to a local zip (mode: 0 database only, 1 database and images).</summary>
-    Private Shared Sub BackUp(zip As String, mode As Integer)
+    Private Shared Sub BackUp(zip As String, mode As Integer, ParamArray more As Action(Of Form)())
         Using f As New BackupForm()
             f.Show()
             Dim wizard = Find(Of JDHSoftware.Krypton.Toolkit.KryptonWizard.KryptonWizard)(f, "KWizard")
             Find(Of ComboBox)(f, "KComboBoxBackupMode").SelectedIndex = mode
             wizard.Next()
-            OnDialogs(Sub(d) ChooseFile(d, zip))
+            OnDialogs(New Action(Of Form)() {Sub(d) d.BeginInvoke(New Action(Sub() ChooseFile(d, zip)))}.Concat(more).ToArray())
             Find(Of Button)(f, "KBtnBrowse").PerformClick()
             wizard.Next() ' confirm
             wizard.Next() ' progress: the backup runs

@@ -55,7 +55,7 @@ Public Class BackupForm
     ''' <param name="e">e</param>
     Private Sub BackupForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.AllowFormChrome = Options.Instance.UseFormChrome
-        If (Not Me.AllowFormChrome) AndAlso Environment.OSVersion.Version.Major >= 8 Then
+        If (Not Me.AllowFormChrome) AndAlso Environment.OSVersion.Version >= New Version(6, 2) Then
             'windows 8 or higher 
             KryptonGroup1.StateCommon.Border.DrawBorders = PaletteDrawBorders.None
         End If
@@ -237,6 +237,7 @@ Public Class BackupForm
             ' Once e.Cancel is set, RunWorkerCompleted sees Cancelled and skips both the upload
             ' and the result page.
             e.Cancel = True
+            Return
         End If
 
         'save parts'
@@ -261,6 +262,7 @@ Public Class BackupForm
         'check if canceled
         If BackgroundWorkerSave.CancellationPending Then
             e.Cancel = True
+            Return
         End If
 
         'save database
@@ -275,6 +277,7 @@ Public Class BackupForm
         'check if canceled
         If BackgroundWorkerSave.CancellationPending Then
             e.Cancel = True
+            Return
         End If
 
         'save layout
@@ -292,6 +295,7 @@ Public Class BackupForm
         'check if canceled
         If BackgroundWorkerSave.CancellationPending Then
             e.Cancel = True
+            Return
         End If
 
         'save settings
@@ -307,15 +311,17 @@ Public Class BackupForm
         'check if canceled
         If BackgroundWorkerSave.CancellationPending Then
             e.Cancel = True
+            Return
         End If
 
         ' This status is reported at the value left after the item shares, e.g. 80 for four items.
         BackgroundWorkerSave.ReportProgress(progressPercent, LangManager.Instance.GetString("BackupCompacting"))
         '' compact files '
         If where = HowToSave.LOCAL Then
-            ' CreateFromDirectory does not overwrite. An existing file at destPath makes it throw,
-            ' even if the save dialog already asked about overwriting. With includeBaseDirectory
+            ' CreateFromDirectory does not overwrite, so a file already at destPath, which the save
+            ' dialog asked about overwriting, is deleted first. With includeBaseDirectory
             ' False, entries sit at the archive root, e.g. "database.db" and "Images/...".
+            File.Delete(destPath)
             ZipFile.CreateFromDirectory(tmpSaveFolder, destPath, CompressionLevel.Optimal, False)
         Else
             Directory.CreateDirectory(tmpZipFolder)
@@ -512,6 +518,11 @@ Public Class BackupForm
                         Else
                             approvUpload = True
                         End If
+                    End If
+
+                    If Not approvUpload Then
+                        DialogResult = DialogResult.Cancel
+                        Return
                     End If
 
                     'upload file'
