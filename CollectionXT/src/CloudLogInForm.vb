@@ -53,6 +53,7 @@ Public Class CloudLogInForm
                 Options.Instance.CloudAccount = KTextBoxEmail.Text
                 Options.Instance.CloudAPIKey = Result.APIKey
                 Options.Instance.Save()
+                mAPIKey = Result.APIKey
                 KryptonMessageBox.Show("You have successfully registered. An email has been sent to you with all information. The API Key is stored in GameXT.", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 KryptonMessageBox.Show(Result.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -86,6 +87,7 @@ Public Class CloudLogInForm
                 Options.Instance.CloudAccount = KTextBoxEmail.Text
                 Options.Instance.CloudAPIKey = Result.APIKey
                 Options.Instance.Save()
+                mAPIKey = Result.APIKey
                 KryptonMessageBox.Show("You have successfully logged in. The API Key is stored in GameXT.", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Close()
                 DialogResult = DialogResult.OK
