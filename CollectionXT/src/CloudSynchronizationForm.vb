@@ -254,6 +254,8 @@ Public Class CloudSynchronizationForm
                 ElseIf cloudPlatform.USN > localPlatform.USN AndAlso localPlatform.IsDirty Then
                     'conflict
                     conflicts.Add(New Tuple(Of Platform, Platform)(localPlatform, cloudPlatform))
+                    Logging.Instance.Log("Conflict on platform " + localPlatform.Name + " " + localPlatform.RemoteGuid.ToString, log4net.Core.Level.Warn, Nothing)
+                    Me.AddRow(DataGridImg.Warning, Me.ObjPlatform, "Conflict on platform " + localPlatform.Name + " " + localPlatform.RemoteGuid.ToString)
                 Else
                     ' The local USN is higher than the cloud one; the platform is left unchanged.
                     Continue For
