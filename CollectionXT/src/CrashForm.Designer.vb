@@ -170,7 +170,6 @@ Partial Class CrashForm
         '
         resources.ApplyResources(Me.KTextBoxEmail, "KTextBoxEmail")
         Me.KTextBoxEmail.Name = "KTextBoxEmail"
-        Me.KTextBoxEmail.ReadOnly = True
         Me.KTextBoxEmail.StateCommon.Back.Color1 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(245, Byte), Integer), CType(CType(209, Byte), Integer))
         '
         'KryptonLabel6
