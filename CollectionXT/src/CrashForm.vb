@@ -91,37 +91,43 @@ Public Class CrashForm
         report.Append("<br/>" & "Type         : " & KryptonTextBoxExType.Text)
         report.Append("<br/>" & "Error        : " & KryptonTextBoxExMessage.Text)
         report.Append("<br/>" & "Stack Trace  : " & KryptonTextBoxExStackTrace.Text)
-        report.Append("------------------------------------------------------------------------------")
-        report.Append("Application Information")
-        report.Append("------------------------------------------------------------------------------")
+        report.Append("<br/>------------------------------------------------------------------------------")
+        report.Append("<br/>Application Information")
+        report.Append("<br/>------------------------------------------------------------------------------")
         ' This timestamp is taken each time the report is built, so it marks when the report was
         ' copied or sent, not when the dialog opened.
-        report.Append("Time         : " & DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss"))
-        report.Append("OS           : " & Environment.OSVersion.ToString())
-        report.Append("Culture      : " & KryptonTextBoxRegion.Text)
-        report.Append("Processors   : " & Environment.ProcessorCount.ToString())
-        report.Append("Working Set  : " & Environment.WorkingSet.ToString())
-        report.Append("Framework    : " & Environment.Version.ToString())
+        report.Append("<br/>Time         : " & DateTime.Now.ToString("dd/MM/yyyy HH:mm:ss"))
+        report.Append("<br/>OS           : " & Environment.OSVersion.ToString())
+        report.Append("<br/>Culture      : " & KryptonTextBoxRegion.Text)
+        report.Append("<br/>Processors   : " & Environment.ProcessorCount.ToString())
+        report.Append("<br/>Working Set  : " & Environment.WorkingSet.ToString())
+        report.Append("<br/>Framework    : " & Environment.Version.ToString())
 
         ' Time since the process started, e.g. start 10:00:00 and copy at 10:05:30 gives 00:05:30
         ' plus fractional seconds.
-        report.Append("Run Time     : " & (DateTime.Now - Process.GetCurrentProcess.StartTime).ToString)
-        report.Append("------------------------------------------------------------------------------")
-        report.Append("Loaded Assemblies")
-        report.Append("------------------------------------------------------------------------------")
+        report.Append("<br/>Run Time     : " & (DateTime.Now - Process.GetCurrentProcess.StartTime).ToString)
+        report.Append("<br/>------------------------------------------------------------------------------")
+        report.Append("<br/>Loaded Assemblies")
+        report.Append("<br/>------------------------------------------------------------------------------")
 
         ' The report reuses the rows filled in Load, so it follows their sorted order and lists
         ' only name and version, without the build date.
         For Each item As ListViewItem In ListView1.Items
-            report.Append(item.SubItems(0).Text & " - " & item.SubItems(1).Text)
+            report.Append("<br/>" & item.SubItems(0).Text & " - " & item.SubItems(1).Text)
         Next
 
-        report.Append("==============================================================================")
+        report.Append("<br/>==============================================================================")
         Return report.ToString()
     End Function
 
     Private Sub UploadValues_Completed(ByVal sender As Object, ByVal e As UploadValuesCompletedEventArgs)
+        DirectCast(sender, WebClient).Dispose()
+        If e.Cancelled OrElse e.Error IsNot Nothing Then
+            ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Error report could not be sent", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
         Dim result As String = System.Text.Encoding.ASCII.GetString(e.Result)
+        ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Error report successfully sent", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub KryptonButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -153,9 +159,6 @@ Public Class CrashForm
 
         ' Every field goes as form values in one POST, and the user's note is sent as typed.
         ws.UploadValuesAsync(New Uri(uriString), "POST", postData)
-
-        ws.Dispose()
-        ComponentFactory.Krypton.Toolkit.KryptonMessageBox.Show("Error report successfully sent", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub CrashForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
