@@ -933,7 +933,7 @@ Public Class DataGridViewSetup
         Dim index As Integer
 
         For i As Integer = 1 To 8
-            index = random.Next(0, 35)
+            index = random.Next(0, chars.Length)
             stringChars.Append(chars.Substring(index, 1))
         Next
 
