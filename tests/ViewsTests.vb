@@ -133,7 +133,10 @@ Public Class ViewsTests
                             Assert.Equal((10D).ToString("C"), Find(Of TotalUCItem)(totals, "TotalRealCost").Value)
                             Assert.Equal(New TimeSpan(25, 45, 0).ToString(LangManager.Instance.GetString("GridFormatTimeSpan")), Find(Of TotalUCItem)(totals, "TotalHours").Value)
                             depend.Checked = False
-                            Assert.Equal(DataManager.Instance.PGameList.Cast(Of Game)().Count(Function(g) g.IsPurchased).ToString(), owned.Value)
+                            Dim all = DataManager.Instance.PGameList.Cast(Of Game)()
+                            Assert.Equal(all.Count(Function(g) g.IsPurchased).ToString(), owned.Value)
+                            ' The average is over the same games as the cost: all of them.
+                            Assert.Equal((all.Where(Function(g) g.IsPurchased).Sum(Function(g) g.PurchasePrice) / all.Count()).ToString("C"), Find(Of TotalUCItem)(totals, "TotalAvgPrice").Value)
                         Finally
                             depend.Checked = False
                             EventsSingleton.Instance.Search(Me, New SearchEventArgs(""))

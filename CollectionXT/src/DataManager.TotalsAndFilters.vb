@@ -104,15 +104,15 @@ Partial Public NotInheritable Class DataManager
             ' The running totals accumulate, so they must be reset before the loop.
             ResetTotals()
 
-            ' The source list depends on TotalDependFilters, but the average below always divides
-            ' by the current list's count.
+            ' The source list depends on TotalDependFilters, and the average below divides by
+            ' that same list's count.
             For Each g As Game In If(TotalDependFilters, IntelligentList(EnumCollectionType.Game).Cast(Of Game), PGameList)
                 AddIncrementalTotal(g)
             Next
 
             ' This repeats the arithmetic in FinishIncrementalTotal, so a change to either must be
             ' made in both.
-            TotalAvgPrice = CDec(If(IntelligentList(EnumCollectionType.Game).Cast(Of Game).Count() = 0, 0, CDbl(TotalRealCost / CDec(IntelligentList(EnumCollectionType.Game).Cast(Of Game).Count))))
+            TotalAvgPrice = CDec(If(If(TotalDependFilters, IntelligentList(EnumCollectionType.Game).Cast(Of Game).Count(), PGameList.Count) = 0, 0, CDbl(TotalRealCost / CDec(If(TotalDependFilters, IntelligentList(EnumCollectionType.Game).Cast(Of Game).Count(), PGameList.Count)))))
             TotalAvgPricePerHour = CDec(If(TotalHours = 0, CDbl(TotalRealCost), CDbl(TotalRealCost) / TotalHours))
             EventsSingleton.Instance.NeedRefreshTotals(Me, EventArgs.Empty)
         End If
