@@ -70,6 +70,11 @@ Public Class MainFormTests
                             Application.DoEvents()
                         End While
                         Assert.Contains(g.Name, browser.Text)
+                        ' A game just added without a description, as an import without a look-up adds it, has its page too.
+                        Dim bare As New Game With {.Name = "Bare " & Guid.NewGuid().ToString("N")}
+                        DataManager.Instance.CreateGame(bare)
+                        FindControl(Of UCGameDetails)(f).LoadLocalHTML(bare)
+                        Assert.True(File.Exists(PublicFcts.GetHTMLFolder(EnumCollectionType.Game) & bare.Id & ".html"))
                     End Sub)
     End Sub
 

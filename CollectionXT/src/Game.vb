@@ -202,7 +202,7 @@ Public Class Game
             pricePerHourText = If(PricePerHour IsNot Nothing, PricePerHour.Value.ToString("C2"), 0.ToString("C2"))
         End If
 
-        ' Description and Comments must not be Nothing, since Replace is called on them. Line
+        ' Description and Comments that are Nothing are exported as empty text. Line
         ' feeds become <br> for the page. A default ReleaseDate is shown as not announced. DLCs
         ' are found by scanning the whole game list for IdDLC equal to this Id. Link entries built
         ' as Nothing are skipped by XElement, so only providers with a non-empty id appear.
@@ -211,7 +211,7 @@ Public Class Game
                         New XElement("Name", Name),
                         New XElement("IsDLC", If(IsDlc(), 1, 0)),
                         New XElement("IsPurchased", If(IsPurchased, 1, 0)),
-                        New XElement("Description", Description.Replace(vbLf, "<br>")),
+                        New XElement("Description", If(Description, "").Replace(vbLf, "<br>")),
                         New XElement("CollectionState", If(IsWishList, LangManager.Instance.GetString("InWishlist"), LangManager.Instance.GetString("InCollection"))),
                         New XElement("ReleaseDate", If(ReleaseDate = Nothing, LangManager.Instance.GetString("UCGridColNotAnnounced"),
                                                        ReleaseDate.ToLongDateString())),
@@ -220,7 +220,7 @@ Public Class Game
                         New XElement("LowestPrice", LowestPrice.ToString("C2")),
                         New XElement("InitialPrice", InitialPrice.ToString("C2")),
                         New XElement("PicturePath", String.Concat("../../Images/Covers/", DataManager.Instance.GetIdCoverPicture(Me), ".png")),
-                        New XElement("BackdropPath", If(Options.Instance.DisplayBackDropOnHTML AndAlso DataManager.Instance.GetIdBackDropPicture(Me).Equals(New Guid(StaticInfos.NOPICTUREGUID)), "", "../../Images/Backdrops/" & DataManager.Instance.GetIdBackDropPicture(Me).ToString() & ".png")),
+                        New XElement("BackdropPath", If(Not Options.Instance.DisplayBackDropOnHTML OrElse DataManager.Instance.GetIdBackDropPicture(Me).Equals(New Guid(StaticInfos.NOPICTUREGUID)), "", "../../Images/Backdrops/" & DataManager.Instance.GetIdBackDropPicture(Me).ToString() & ".png")),
                         New XElement("BackgroundColor", ColorTranslator.ToHtml(bgColor)),
                         New XElement("PublisherName", DataManager.Instance.GetPublisherName(IdPublisher)),
                         New XElement("DeveloperName", DataManager.Instance.GetDeveloperName(IdDeveloper)),
@@ -241,7 +241,7 @@ Public Class Game
                         New XElement("DisplayWishlistPriority", If(Not IsPurchased Or (IsPurchased AndAlso Not Options.Instance.HideWishListOncePurchased), True, False).ToString.ToLower),
                         New XElement("WishlistPriorityImg", "..\..\Images\Lists\WishlistPriority\" & CInt(WishlistPriority).ToString() & ".png"),
                         New XElement("AmazonLink", If(Not IsPurchased, DataManager.Instance.GetAmazonSearchLink(Me, ""), "")),
-                        New XElement("Comments", Comments.Replace(vbLf, "<br>")),
+                        New XElement("Comments", If(Comments, "").Replace(vbLf, "<br>")),
                         New XElement("CDKey", CDKey),
                         New XElement("ESD", LangManager.Instance.GetString(ESD.ToString())),
                         New XElement("ESDValue", (CInt(ESD)).ToString()),
@@ -287,9 +287,10 @@ Public Class Game
         Dim transform As XslCompiledTransform = New XslCompiledTransform()
         transform.Load(PublicFcts.GetHTMLTemplatesFolder & Options.Instance.HTMLTemplate)
         Dim stringBuilder As New Text.StringBuilder
-        Dim writer As XmlWriter = XmlWriter.Create(stringBuilder)
+        Using writer As XmlWriter = XmlWriter.Create(stringBuilder)
 
-        transform.Transform(xDoc.CreateReader(), Nothing, writer)
+            transform.Transform(xDoc.CreateReader(), Nothing, writer)
+        End Using
 
         Return stringBuilder.ToString
     End Function
