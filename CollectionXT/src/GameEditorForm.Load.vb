@@ -216,6 +216,7 @@ Partial Public Class GameEditorForm
                         localGame.CoverPicture = File.ReadAllBytes(PublicFcts.GetCoversFolder() & localGame.IdCoverPicture.ToString & ".png")
                         Using ms = New MemoryStream(localGame.CoverPicture)
                             KPictureBoxFrontCover.Image = PublicFcts.GetResizedImage(DirectCast(Image.FromStream(ms), Bitmap), KPictureBoxFrontCover.Width, KPictureBoxFrontCover.Height)
+                            ms.Position = 0
                             KSimpleCover.Image = PublicFcts.GetResizedImage(DirectCast(Image.FromStream(ms), Bitmap), KSimpleCover.Width, KSimpleCover.Height)
                         End Using
 
