@@ -139,11 +139,18 @@ Partial Public Class GameEditorForm
             If openFileDialogCoverPicture.ShowDialog() = DialogResult.OK Then
                 ' The file's bytes are stored unchanged. The picture box only shows a copy resized
                 ' to its own width and height.
-                localGame.CoverPicture = System.IO.File.ReadAllBytes(openFileDialogCoverPicture.FileName)
+                Dim fileBytes As Byte() = System.IO.File.ReadAllBytes(openFileDialogCoverPicture.FileName)
 
-                Using ms As New IO.MemoryStream(localGame.CoverPicture)
-                    KPictureBoxFrontCover.Image = PublicFcts.GetResizedImage(CType(Drawing.Image.FromStream(ms), Bitmap), KPictureBoxFrontCover.Width, KPictureBoxFrontCover.Height)
-                End Using
+                Try
+                    Using ms As New IO.MemoryStream(fileBytes)
+                        Using fullImg As Drawing.Image = Drawing.Image.FromStream(ms)
+                            KPictureBoxFrontCover.Image = PublicFcts.GetResizedImage(CType(fullImg, Bitmap), KPictureBoxFrontCover.Width, KPictureBoxFrontCover.Height)
+                        End Using
+                    End Using
+                    localGame.CoverPicture = fileBytes
+                Catch ex As Exception
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("UnexpectedError") & " : " & ex.Message, LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
             End If
         End If
     End Sub
@@ -156,11 +163,18 @@ Partial Public Class GameEditorForm
         ElseIf e.Button = MouseButtons.Left Then
             Dim openFileDialogCoverPicture As New OpenFileDialog()
             If openFileDialogCoverPicture.ShowDialog() = DialogResult.OK Then
-                localGame.CoverPicturePfDependent = System.IO.File.ReadAllBytes(openFileDialogCoverPicture.FileName)
+                Dim fileBytes As Byte() = System.IO.File.ReadAllBytes(openFileDialogCoverPicture.FileName)
 
-                Using ms As New IO.MemoryStream(localGame.CoverPicturePfDependent)
-                    KPictureBoxPfDep.Image = PublicFcts.GetResizedImage(CType(Drawing.Image.FromStream(ms), Bitmap), KPictureBoxPfDep.Width, KPictureBoxPfDep.Height)
-                End Using
+                Try
+                    Using ms As New IO.MemoryStream(fileBytes)
+                        Using fullImg As Drawing.Image = Drawing.Image.FromStream(ms)
+                            KPictureBoxPfDep.Image = PublicFcts.GetResizedImage(CType(fullImg, Bitmap), KPictureBoxPfDep.Width, KPictureBoxPfDep.Height)
+                        End Using
+                    End Using
+                    localGame.CoverPicturePfDependent = fileBytes
+                Catch ex As Exception
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("UnexpectedError") & " : " & ex.Message, LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
             End If
         End If
     End Sub
@@ -263,11 +277,18 @@ Partial Public Class GameEditorForm
         ElseIf e.Button = MouseButtons.Left Then
             Dim openFileDialogCoverPicture As New OpenFileDialog()
             If openFileDialogCoverPicture.ShowDialog() = DialogResult.OK Then
-                localGame.BackDropPicture = System.IO.File.ReadAllBytes(openFileDialogCoverPicture.FileName)
+                Dim fileBytes As Byte() = System.IO.File.ReadAllBytes(openFileDialogCoverPicture.FileName)
 
-                Using ms As New IO.MemoryStream(localGame.BackDropPicture)
-                    KPictBoxBackdrop.Image = PublicFcts.GetResizedImage(CType(Drawing.Image.FromStream(ms), Bitmap), KPictBoxBackdrop.Width, KPictBoxBackdrop.Height)
-                End Using
+                Try
+                    Using ms As New IO.MemoryStream(fileBytes)
+                        Using fullImg As Drawing.Image = Drawing.Image.FromStream(ms)
+                            KPictBoxBackdrop.Image = PublicFcts.GetResizedImage(CType(fullImg, Bitmap), KPictBoxBackdrop.Width, KPictBoxBackdrop.Height)
+                        End Using
+                    End Using
+                    localGame.BackDropPicture = fileBytes
+                Catch ex As Exception
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("UnexpectedError") & " : " & ex.Message, LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
             End If
         End If
     End Sub
