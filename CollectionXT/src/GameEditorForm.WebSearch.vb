@@ -340,6 +340,7 @@ Partial Public Class GameEditorForm
                 Else
                     Using mstream As New MemoryStream(localGame.CoverPicture)
                         KPictureBoxFrontCover.Image = PublicFcts.GetResizedImage(Bitmap.FromStream(mstream), KPictureBoxFrontCover.Width, KPictureBoxFrontCover.Height)
+                        mstream.Position = 0
                         KSimpleCover.Image = PublicFcts.GetResizedImage(Bitmap.FromStream(mstream), KSimpleCover.Width, KSimpleCover.Height)
                     End Using
 
