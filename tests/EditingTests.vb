@@ -140,6 +140,16 @@ Public Class EditingTests
         Assert.Equal(keepPf.Id, DataManager.Instance.PGameList.Single(Function(g) g.Name = game2).IdPlatform)
         Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM Platform WHERE Name=@v", gone))
         Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM Game WHERE Name=@v AND IdPlatform=" & keepPf.Id, game2))
+
+        ' A new platform of a taken name is refused, and its editor stays open for another name.
+        Using ed As New GenericItemEditorForm(EnumDataList.Platforms, EditAddType.ADD)
+            ed.Show()
+            Find(Of TextBox)(ed, "KTextBoxName").Text = keep
+            Dim taken = Answering(Sub() Find(Of Button)(ed, "KBtnSave").PerformClick(), Sub(b) b.DialogResult = DialogResult.OK)
+            Assert.Contains(LangManager.Instance.GetString("PlatformAlreadyExists"), taken)
+            Assert.Equal(DialogResult.None, ed.DialogResult)
+        End Using
+        Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM Platform WHERE Name=@v", keep))
     End Sub
 
     <Fact>

@@ -292,12 +292,13 @@ Public Class GenericItemEditorForm
 
                 If Not String.IsNullOrEmpty(mDeveloper.Name) Then
                     If mTypeBehaviour = EditAddType.ADD Then
-                        If DataManager.Instance.ExistsDeveloper(mDeveloper) = -1 Then DataManager.Instance.CreateDeveloper(mDeveloper) Else KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("DeveloperAlreadyExists"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                        If DataManager.Instance.ExistsDeveloper(mDeveloper) = -1 Then DataManager.Instance.CreateDeveloper(mDeveloper) Else KryptonMessageBox.Show(LangManager.Instance.GetString("DeveloperAlreadyExists"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub ' already exists
                     Else
                         DataManager.Instance.UpdateDeveloper(mDeveloper) ' update
                     End If
                 Else
-                    KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("DeveloperMissingTitle"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("DeveloperMissingTitle"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    Exit Sub
                 End If
 
             Case EnumDataList.Publishers
@@ -307,12 +308,13 @@ Public Class GenericItemEditorForm
 
                 If Not String.IsNullOrEmpty(mPublisher.Name) Then
                     If mTypeBehaviour = EditAddType.ADD Then
-                        If DataManager.Instance.ExistsPublisher(mPublisher) = -1 Then DataManager.Instance.CreatePublisher(mPublisher) Else KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("PublisherAlreadyExists"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                        If DataManager.Instance.ExistsPublisher(mPublisher) = -1 Then DataManager.Instance.CreatePublisher(mPublisher) Else KryptonMessageBox.Show(LangManager.Instance.GetString("PublisherAlreadyExists"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub ' already exists
                     Else
                         DataManager.Instance.UpdatePublisher(mPublisher) ' update
                     End If
                 Else
-                    KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("PublisherMissingTitle"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("PublisherMissingTitle"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    Exit Sub
                 End If
 
             Case EnumDataList.Stores
@@ -335,7 +337,8 @@ Public Class GenericItemEditorForm
                             End If
 
                         Else
-                            KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("StoreAlreadyExists"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                            KryptonMessageBox.Show(LangManager.Instance.GetString("StoreAlreadyExists"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                            Exit Sub
                         End If
 
                     Else
@@ -350,7 +353,8 @@ Public Class GenericItemEditorForm
                         If mImage IsNot Nothing Then mImage.Save(PublicFcts.GetImagesListStoreFolder() & mStore.Id.ToString & ".png", System.Drawing.Imaging.ImageFormat.Png)
                     End If
                 Else
-                    KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("StoreMissingTitle"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("StoreMissingTitle"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    Exit Sub
                 End If
 
             Case EnumDataList.Genres
@@ -368,12 +372,13 @@ Public Class GenericItemEditorForm
 
                 If Not String.IsNullOrEmpty(mGenre.Title) Then
                     If mTypeBehaviour = EditAddType.ADD Then
-                        If DataManager.Instance.ExistsGenre(mGenre) = -1 Then DataManager.Instance.CreateGenre(mGenre) Else KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("GenreAlreadyExists"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                        If DataManager.Instance.ExistsGenre(mGenre) = -1 Then DataManager.Instance.CreateGenre(mGenre) Else KryptonMessageBox.Show(LangManager.Instance.GetString("GenreAlreadyExists"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub ' already exists
                     Else
                         DataManager.Instance.UpdateGenre(mGenre) ' update
                     End If
                 Else
-                    KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("GenreMissingTitle"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("GenreMissingTitle"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    Exit Sub
                 End If
 
             Case EnumDataList.Platforms
@@ -407,7 +412,8 @@ Public Class GenericItemEditorForm
                                 mImage.Save(PublicFcts.GetImagesListPlatformFolder() & mPlatform.Id.ToString & ".png", System.Drawing.Imaging.ImageFormat.Png)
                             End If
                         Else
-                            KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("PlatformAlreadyExists"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                            KryptonMessageBox.Show(LangManager.Instance.GetString("PlatformAlreadyExists"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                            Exit Sub
                         End If
 
                     Else
@@ -424,7 +430,8 @@ Public Class GenericItemEditorForm
                         End If
                     End If
                 Else
-                    KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("PlatformMissingTitle"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("PlatformMissingTitle"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    Exit Sub
                 End If
 
             Case EnumDataList.Formats
@@ -437,12 +444,13 @@ Public Class GenericItemEditorForm
                 If Not String.IsNullOrEmpty(mFormat.Name) Then
 
                     If mTypeBehaviour = EditAddType.ADD Then
-                        If DataManager.Instance.ExistsFormat(mFormat) = -1 Then DataManager.Instance.CreateFormat(mFormat) Else KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("FormatAlreadyExists"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                        If DataManager.Instance.ExistsFormat(mFormat) = -1 Then DataManager.Instance.CreateFormat(mFormat) Else KryptonMessageBox.Show(LangManager.Instance.GetString("FormatAlreadyExists"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub ' already exists
                     Else
                         DataManager.Instance.UpdateFormat(mFormat) ' update
                     End If
                 Else
-                    KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("PlatformMissingTitle"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("PlatformMissingTitle"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    Exit Sub
                 End If
 
             Case EnumDataList.Tags
@@ -463,7 +471,8 @@ Public Class GenericItemEditorForm
                             DataManager.Instance.CreateTag(mTag)
 
                         Else
-                            KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("TagAlreadyExists"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                            KryptonMessageBox.Show(LangManager.Instance.GetString("TagAlreadyExists"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' already exists
+                            Exit Sub
                         End If
 
                     Else
@@ -471,7 +480,8 @@ Public Class GenericItemEditorForm
 
                     End If
                 Else
-                    KryptonMessageBox.Show(LangManager.Instance.GetString("Error"), LangManager.Instance.GetString("TagMissingTitle"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    KryptonMessageBox.Show(LangManager.Instance.GetString("TagMissingTitle"), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error) ' empty field
+                    Exit Sub
                 End If
 
 
@@ -498,7 +508,9 @@ Public Class GenericItemEditorForm
         If o.ShowDialog = DialogResult.OK Then
 
             Using fs As New IO.FileStream(o.FileName, IO.FileMode.Open, IO.FileAccess.Read)
-                mImage = Image.FromStream(o.OpenFile)
+                Using img As Image = Image.FromStream(fs)
+                    mImage = New Bitmap(img)
+                End Using
             End Using
 
             ' The display copy is resized from the full image before mImage is shrunk. The other
@@ -534,8 +546,10 @@ Public Class GenericItemEditorForm
     Private Sub KCtxMenuKeywordsDelete_Click(sender As Object, e As EventArgs) Handles KCtxMenuKeywordsDelete.Click
         ' Removes whichever item is selected. The right-click handler sets the selection to the
         ' item under the cursor first.
-        KListBoxKeywords.Items.RemoveAt(KListBoxKeywords.SelectedIndex)
-        isKeywordChanged = True
+        If KListBoxKeywords.SelectedIndex >= 0 Then
+            KListBoxKeywords.Items.RemoveAt(KListBoxKeywords.SelectedIndex)
+            isKeywordChanged = True
+        End If
     End Sub
 
     Private Sub BtnSpecKeywordsAdd_Click(sender As Object, e As EventArgs) Handles BtnSpecKeywordsAdd.Click
