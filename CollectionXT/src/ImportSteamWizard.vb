@@ -97,7 +97,7 @@ Public Class ImportSteamWizard
                 steamParams.IdPlatform = -1
             End If
 
-            If KCheckBoxSeekData.Checked Then
+            If KCheckBoxSeekData.Checked AndAlso KComboGamesProvider.SelectedIndex >= 0 Then
                 steamParams.UpdateDataFromProvider = True
                 steamParams.Provider = KComboGamesProvider.Items(KComboGamesProvider.SelectedIndex).Tag
             Else
