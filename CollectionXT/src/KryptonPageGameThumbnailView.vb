@@ -8,7 +8,7 @@ Public Class KryptonPageGameThumbnailView : Inherits KryptonPage
     Public Sub New()
         ImageSmall = My.Resources.photos
         Text = LangManager.Instance.GetString("KPThumbnailsText")
-        TextTitle = LangManager.Instance.GetString("KPDataGridTextTitle")
+        TextTitle = LangManager.Instance.GetString("KPThumbnailsText")
         TextDescription = "Display the games inside thumbnails"
         ToolTipTitle = "Images View"
         UniqueName = StaticInfos.PAGEIMAGEVIEW
