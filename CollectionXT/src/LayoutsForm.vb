@@ -88,6 +88,10 @@ Public Class LayoutsForm
     End Sub
 
     Private Sub KryptonListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles KryptonListBox1.SelectedIndexChanged
+        If KryptonListBox1.SelectedIndex < 0 Then
+            Return
+        End If
+
         Dim file As LayoutFile = CType(CType(KryptonListBox1.Items(KryptonListBox1.SelectedIndex), KryptonListItem).Tag, LayoutFile)
 
         ' Only user-defined layouts can be renamed or deleted. Delete follows the Rename button's
@@ -108,12 +112,20 @@ Public Class LayoutsForm
                 fullPathImage = file.Directory + file.Name + ".jpg"
         End Select
 
+        Dim oldImage As Image = Me.PictureBox1.Image
+        Me.PictureBox1.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        If Me.imagePreviewFull IsNot Nothing Then Me.imagePreviewFull.Dispose()
+        Me.imagePreviewFull = Nothing
+
         If System.IO.File.Exists(fullPathImage) Then
             ' The file handle is released at End Using, so rename and delete can move or remove
             ' the jpg while its preview is shown. The full image is kept for the click preview,
             ' and a copy resized to the box is displayed.
             Using fs As New System.IO.FileStream(fullPathImage, IO.FileMode.Open, IO.FileAccess.Read)
-                Me.imagePreviewFull = Image.FromStream(fs)
+                Using loaded As Image = Image.FromStream(fs)
+                    Me.imagePreviewFull = New Bitmap(loaded)
+                End Using
                 Me.PictureBox1.Image = PublicFcts.GetResizedImage(Me.imagePreviewFull, PictureBox1.Width, PictureBox1.Height)
             End Using
         Else
@@ -121,8 +133,8 @@ Public Class LayoutsForm
             Me.imagePreviewFull = Nothing
         End If
 
-        If (System.IO.File.Exists(file.Directory + file.Name + ".xml")) Then
-            Dim fileInfo As New System.IO.FileInfo(file.Directory + file.Name + ".xml")
+        If (System.IO.File.Exists(System.IO.Path.ChangeExtension(fullPathImage, Nothing) + "_layout.xml")) Then
+            Dim fileInfo As New System.IO.FileInfo(System.IO.Path.ChangeExtension(fullPathImage, Nothing) + "_layout.xml")
             Me.KlblValue.Text = fileInfo.LastWriteTime.ToString
         End If
     End Sub
@@ -155,15 +167,15 @@ Public Class LayoutsForm
                 Else
                     Dim newLayout As String
 
-                    ' The new name takes its suffix from the active collection type, not the
-                    ' selected file's. Any other type throws before any file is moved.
-                    Select Case DataManager.Instance.CollectionType
+                    ' The new name takes its suffix from the selected file's collection type.
+                    ' Any other type throws before any file is moved.
+                    Select Case file.CollectionType
                         Case EnumCollectionType.Game
                             newLayout = PublicFcts.GetLayoutFolder() + name + "_game"
                         Case EnumCollectionType.Book
                             newLayout = PublicFcts.GetLayoutFolder() + name + "_book"
                         Case Else
-                            Throw New Exception("Type not supported: " + DataManager.Instance.CollectionType.ToString)
+                            Throw New Exception("Type not supported: " + file.CollectionType.ToString)
                     End Select
 
                     ' Each of the three files is moved only if it exists, so a layout without a
