@@ -344,6 +344,7 @@ Public Class ListEditorForm
                         selFormat.Delete()
                 End Select
                 LoadGrid(list)
+                If Not ListEditorActions.Contains(ActionsAfterFormClosed.RELOADALL) Then ListEditorActions.Add(ActionsAfterFormClosed.RELOADALL)
             Catch ex As StillUsedGamesException
                 Dim msg As String = ""
                 Select Case list
@@ -458,6 +459,7 @@ Public Class ListEditorForm
         Else
             BtnSpecEdit.Enabled = ButtonEnabled.False
             BtnSpecDelete.Enabled = ButtonEnabled.False
+            BtnSpecListGames.Enabled = ButtonEnabled.False
         End If
 
         If KryptonDataGridView1.SelectedRows.Count > 1 Then
