@@ -463,8 +463,8 @@ Partial Public Class MainForm
 				gameOutlookGrid.AssignRows(gameListRows)
 				gameOutlookGrid.ForceRefreshGroupBox()
 				gameOutlookGrid.Fill()
-				gameOutlookGrid.ResumeLayout()
 			End If
+			gameOutlookGrid.ResumeLayout()
 		End If
 
 		If LoadImagesList AndAlso gameImageListView IsNot Nothing Then
