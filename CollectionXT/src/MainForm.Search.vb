@@ -93,8 +93,8 @@ Partial Public Class MainForm
             End If
             If DataManager.Instance.FilterGames() Then
                 LoadData(True, True, True, True)
-                FindUCGameDisplay().UpdateFilterItemsList()
-                CType(FindOutlookGrid(), KryptonDataGridView).HighlightSearch(s, lColumns)
+                FindUCGameDisplay()?.UpdateFilterItemsList()
+                CType(FindOutlookGrid(), KryptonDataGridView)?.HighlightSearch(s, lColumns)
             End If
         End If
     End Sub
@@ -392,7 +392,7 @@ Partial Public Class MainForm
                 KRibbonComboBoxFilterValue.Enabled = False
             ElseIf KRibbonDateTimeFilterValue.Visible Then
                 KRibbonDateTimeFilterValue.Enabled = False
-                KRibbonDateTimeFilterValue.Value = Date.MinValue
+                KRibbonDateTimeFilterValue.Value = DateTimePicker.MinimumDateTime
             End If
             KRibbonBtnAddEditFilter.Enabled = False
         End If
