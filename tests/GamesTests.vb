@@ -183,6 +183,8 @@ Public Class GamesTests
     <Fact>
     Public Sub TheRandomGameGoesToTheRecentListKeptInRecentTxt()
         NewGame(Unique("Random"))
+        Dim twinName = Unique("Twin")
+        Dim twins = {NewGame(twinName), NewGame(twinName)}
         Dim shown As Game = Nothing
         RunMainForm(Sub(f)
                         ClickRibbon(f, "Random game")
@@ -200,6 +202,12 @@ Public Class GamesTests
                         Dim docs = ribbon.RibbonAppButton.AppButtonRecentDocs
                         Assert.Contains(shown.Name, docs.Select(Function(d) d.Text))
                         Assert.Equal(docs.Count, docs.Select(Function(d) d.Tag).Distinct().Count())
+                        ' Two games of one name, clicked in turn in the grid: each keeps its own entry.
+                        Dim rows = FindAll(Of KryptonOutlookGrid)(f).Single().Rows.Cast(Of OutlookGridRow)()
+                        For Each twin In twins
+                            EventsSingleton.Instance.GridCellClick(Me, New DataGridViewCellEventArgs(1, rows.Single(Function(r) twin.Id.Equals(r.Tag)).Index))
+                        Next
+                        Assert.Equal({twins(1).Id, twins(0).Id}, docs.Take(2).Select(Function(d) CInt(d.Tag)))
                     End Sub)
     End Sub
 

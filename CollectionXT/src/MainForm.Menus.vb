@@ -75,6 +75,8 @@ Partial Public Class MainForm
 
                 Else
                     'No selected row
+                    KCtxGridMenuHeadingGroupRow.Visible = False
+                    KCtxGridMenuIGroupRowItems.Visible = False
                     KCtxGridMenuSepAddEdit.Visible = False
                     KCtxGridMenuItemEdit.Visible = False
                     KCtxGridMenuItemDelete.Visible = False
@@ -237,10 +239,10 @@ Partial Public Class MainForm
     Private Sub AddRecentGame(ByVal g As Game)
         Dim recentDoc As KryptonRibbonRecentDoc = Nothing
 
-        ' Existing entries are matched by game name, not by Id. Two games with the same name share
-        ' one entry, which keeps the Id of the first one added.
+        ' Existing entries are matched by game Id, so games with the same name keep separate
+        ' entries.
         For Each item In KryptonRibbon.RibbonAppButton.AppButtonRecentDocs
-            If CType(item, KryptonRibbonRecentDoc).Text.Equals(g.Name) Then
+            If CInt(CType(item, KryptonRibbonRecentDoc).Tag) = g.Id Then
                 recentDoc = item
                 Exit For
             End If
