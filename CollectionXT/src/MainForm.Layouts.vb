@@ -89,17 +89,20 @@ Partial Public Class MainForm
             ' handlers do not react to a half-applied layout. Data is reloaded only after events
             ' are enabled again.
             DisableEventsTemp = True
-            'applique la disposition chargée
-            If File.Exists(LayoutFile) Then
-                KryptonDockingManager.LoadConfigFromFile(LayoutFile)
-            End If
-            ''grille
-            If File.Exists(gridFile) Then
-                DataGridViewSetup.Instance.LoadConfigFromFile(gridFile, FindOutlookGrid(), DataManager.Instance.CollectionType)
-            Else
-                DataGridViewSetup.Instance.LoadDefaultConfiguration(FindOutlookGrid(), DataManager.Instance.CollectionType)
-            End If
-            DisableEventsTemp = False
+            Try
+                'applique la disposition chargée
+                If File.Exists(LayoutFile) Then
+                    KryptonDockingManager.LoadConfigFromFile(LayoutFile)
+                End If
+                ''grille
+                If File.Exists(gridFile) Then
+                    DataGridViewSetup.Instance.LoadConfigFromFile(gridFile, FindOutlookGrid(), DataManager.Instance.CollectionType)
+                Else
+                    DataGridViewSetup.Instance.LoadDefaultConfiguration(FindOutlookGrid(), DataManager.Instance.CollectionType)
+                End If
+            Finally
+                DisableEventsTemp = False
+            End Try
             LoadData(True, True, True, True)
         Else
             KryptonMessageBox.Show(String.Format(LangManager.Instance.GetString("LayoutNotExistError"), LayoutFile), LangManager.Instance.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -499,7 +502,9 @@ Partial Public Class MainForm
             If firstPos <> 0 AndAlso firstPos < FindOutlookGrid.Rows.Count Then
                 FindOutlookGrid.FirstDisplayedScrollingRowIndex = firstPos
             End If
-            FindOutlookGrid.Rows(selectedPos).Selected = True
+            If selectedPos < FindOutlookGrid.Rows.Count Then
+                FindOutlookGrid.Rows(selectedPos).Selected = True
+            End If
             DisplayGame(GetSelectedGame, False)
         End If
         myform.Dispose()
