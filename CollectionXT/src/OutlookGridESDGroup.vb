@@ -25,7 +25,7 @@ Public Class OutlookGridESDGroup
 
             ' The ESD name doubles as the LangManager key; a count of 1 uses OneItemText instead
             ' of the number.
-            Return String.Format("{0}: {1} ({2})", New Object() {Me.Column.DataGridViewColumn.HeaderText, LangManager.Instance.GetString(Me.Value.ToString()), If(Me.ItemCount = 1, Me.OneItemText, Me.ItemCount.ToString() + Me.XXXItemsText)})
+            Return String.Format("{0}: {1} ({2})", New Object() {Me.Column.DataGridViewColumn.HeaderText, If(Me.Value Is Nothing, String.Empty, LangManager.Instance.GetString(Me.Value.ToString())), If(Me.ItemCount = 1, Me.OneItemText, Me.ItemCount.ToString() + Me.XXXItemsText)})
         End Get
     End Property
 
