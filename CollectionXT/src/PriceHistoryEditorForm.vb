@@ -91,9 +91,9 @@ Public Class PriceHistoryEditorForm
     Private Sub KNumericUpDownInitPrice_KeyPress(sender As Object, e As KeyPressEventArgs) Handles KNumericUpDownInitPrice.KeyPress
         ' Replace dots and commas with the language-specific decimal separator
         If e.KeyChar.Equals("."c) OrElse e.KeyChar.Equals(","c) Then
-            ' Both "." and "," type the UI culture's decimal separator, so either key works on any
+            ' Both "." and "," type the current culture's decimal separator, so either key works on any
             ' keyboard, e.g. "," under a culture that writes 2,50.
-            e.KeyChar = Globalization.CultureInfo.CurrentUICulture.NumberFormat.NumberDecimalSeparator.ToCharArray()(0)
+            e.KeyChar = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator.ToCharArray()(0)
         End If
     End Sub
 End Class
