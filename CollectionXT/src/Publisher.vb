@@ -28,7 +28,7 @@ Public Class Publisher
     ''' Ordering and equality use Name only. Id, Website and sync fields are ignored.
     ''' </summary>
     Public Function CompareTo(ByVal other As Publisher) As Integer Implements IComparable(Of Publisher).CompareTo
-        Return Me.Name.CompareTo(other.Name)
+        Return String.Compare(Me.Name, other.Name)
     End Function
 
     Public Overloads Function Equals(ByVal other As Publisher) As Boolean Implements IEquatable(Of Publisher).Equals
