@@ -24,6 +24,10 @@ Public Class ShareGameXTForm
         Process.Start("https://www.facebook.com/sharer/sharer.php?u=https%3A//www.softwarehouse.example/products/gamext-desktop/")
     End Sub
 
+    Private Sub ShareGameXTForm_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Me.KeyPreview = True
+    End Sub
+
     Private Sub ShareGameXTForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' Setting DialogResult closes the form only when it was opened with ShowDialog.
         If e.KeyCode = Keys.Escape Then
