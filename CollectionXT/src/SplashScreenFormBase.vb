@@ -41,7 +41,7 @@ Public Class SplashScreenFormBase
         End If
     End Sub
 
-    Private Sub SplashForm_FormClosing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs)
+    Private Sub SplashForm_FormClosing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Only a close that came through CloseSplashScreen is let through; any other is cancelled,
         ' so the splash stays up until loading ends.
         If Me.CloseSplashScreenFlag = False Then
