@@ -70,7 +70,7 @@ Public Class UCGameDataGridView
     Friend Sub SelectFirstGame()
         Grid.ClearSelection()
         For Each r As KryptonOutlookGrid.OutlookGridRow In Grid.Rows
-            If Not r.IsGroupRow Then
+            If Not r.IsGroupRow AndAlso r.Visible Then
                 r.Selected = True
                 Grid.FirstDisplayedScrollingRowIndex = r.Cells(0).RowIndex
                 Exit For
