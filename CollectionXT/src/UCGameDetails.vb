@@ -68,9 +68,9 @@ Public Class UCGameDetails
 
     Private Async Sub InitializeAsync()
         Try
-            ' Result wraps a failure in an AggregateException, which is why the general Catch
-            ' below looks at InnerException.
-            Dim env As CoreWebView2Environment = CoreWebView2Environment.CreateAsync(Nothing, GetApplicationDataFolder() + ".WebView2", Nothing).Result
+            ' A failure may still arrive wrapped in another exception, which is why the general
+            ' Catch below looks at InnerException.
+            Dim env As CoreWebView2Environment = Await CoreWebView2Environment.CreateAsync(Nothing, GetApplicationDataFolder() + ".WebView2", Nothing)
             Await browser.EnsureCoreWebView2Async(env)
             KryptonPanelWebView2Needed.Visible = False
         Catch ex As WebView2RuntimeNotFoundException
@@ -78,6 +78,8 @@ Public Class UCGameDetails
         Catch ex As Exception
             If ex.InnerException IsNot Nothing AndAlso TypeOf ex.InnerException Is WebView2RuntimeNotFoundException Then
                 DownloadWebView2()
+            Else
+                MessageBox.Show(ex.Message)
             End If
         End Try
     End Sub
