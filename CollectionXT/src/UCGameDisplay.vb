@@ -272,7 +272,7 @@ Public Class UCGameDisplay
    End Sub
 
    Private Sub BtnDeleteFilterSet_Click(sender As Object, e As EventArgs) Handles BtnDeleteFilterSet.Click
-      Dim kliFilterSet As KryptonListItem = CType(KComboBoxFiltersSet.Items(KComboBoxFiltersSet.SelectedIndex), KryptonListItem)
+      Dim kliFilterSet As KryptonListItem = CType(KComboBoxFiltersSet.SelectedItem, KryptonListItem)
       If kliFilterSet IsNot Nothing Then
          If KryptonMessageBox.Show(String.Format(LangManager.Instance.GetString("FilterSetDeleteText"), CType(kliFilterSet.Tag, FilterSet).Name), LangManager.Instance.GetString("Confirmation"), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             DataManager.Instance.PFilterListSets.Remove(CType(kliFilterSet.Tag, FilterSet))
