@@ -391,6 +391,7 @@ Public Class UCGameStatistics
         ' when the current type is disabled for the new statistic. For example, Pie on
         ' ByYearReleaseAndPlatform becomes StackedArea.
         UpdateEnabledBtnSpecsChartType()
+        UpdateCheckedBtnSpecsChartType()
         UpdateEnabledBtnSpecsChartSort()
         CustomizeChart()
         ' Sorting comes after CustomizeChart and the button updates, so it reads the final sort
@@ -599,9 +600,9 @@ Public Class UCGameStatistics
         Next
 
         For Each s As Series In Chart1.Series
-            ' Yes Or Partial lets smart labels move outside the plot area, which pie labels set to
+            ' Yes lets smart labels move outside the plot area, which pie labels set to
             ' Outside need.
-            s.SmartLabelStyle.AllowOutsidePlotArea = LabelOutsidePlotAreaStyle.Yes Or LabelOutsidePlotAreaStyle.Partial 'true en enum
+            s.SmartLabelStyle.AllowOutsidePlotArea = LabelOutsidePlotAreaStyle.Yes 'true en enum
             ' With a single series, it takes one palette button color. With several series, colors
             ' come from PaletteCustomColors instead.
             If Chart1.Series.Count <= 1 Then s.Color = KryptonManager.CurrentGlobalPalette.GetBackColor1(PaletteBackStyle.ButtonButtonCheckedPressed, PaletteState.Normal)
@@ -743,15 +744,16 @@ Public Class UCGameStatistics
 
 #Region "=== Context Menu Picture ==="
     Private Sub KCtxItemChartSavePicture_Click(sender As Object, e As EventArgs) Handles KCtxItemChartSavePicture.Click
-        Dim sfd As New SaveFileDialog()
-        sfd.Filter = "PNG Image|*.png"
-        sfd.Title = LangManager.Instance.GetString("SaveAsPicture")
-        ' The success message appears only when SaveImage returns. An exception while writing the
-        ' file skips it.
-        If sfd.ShowDialog() = DialogResult.OK Then
-            Me.Chart1.SaveImage(sfd.FileName, ChartImageFormat.Png)
-            KryptonMessageBox.Show(LangManager.Instance.GetString("SaveAsPictureSuccessText"), LangManager.Instance.GetString("Success"), MessageBoxButtons.OK, MessageBoxIcon.Information)
-        End If
+        Using sfd As New SaveFileDialog()
+            sfd.Filter = "PNG Image|*.png"
+            sfd.Title = LangManager.Instance.GetString("SaveAsPicture")
+            ' The success message appears only when SaveImage returns. An exception while writing the
+            ' file skips it.
+            If sfd.ShowDialog() = DialogResult.OK Then
+                Me.Chart1.SaveImage(sfd.FileName, ChartImageFormat.Png)
+                KryptonMessageBox.Show(LangManager.Instance.GetString("SaveAsPictureSuccessText"), LangManager.Instance.GetString("Success"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        End Using
     End Sub
 
 #End Region
