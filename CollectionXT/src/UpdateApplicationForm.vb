@@ -18,7 +18,7 @@ Public Class UpdateApplicationForm
         Me.AllowFormChrome = Options.Instance.UseFormChrome
 
         If Not Me.AllowFormChrome Then
-            If Environment.OSVersion.Version.Major >= 8 Then
+            If Environment.OSVersion.Version >= New Version(6, 2) Then
                 KryptonGroup1.StateCommon.Border.DrawBorders = PaletteDrawBorders.None
             End If
         End If
@@ -162,7 +162,7 @@ Public Class UpdateApplicationForm
                     Catch ex As Exception
                         StatusLblDownload.StopAnimation()
                         StatusLblDownload.Status = KryptonStatusLabel.CurrentStatus.Failed
-                        StatusLblDownload.Visible = False
+                        StatusLblDownload.Text = String.Format("{0} : {1}", LangManager.Instance.GetString("DownloadFailed"), ex.Message)
                         PictureBoxDl.Visible = False
                         ArrowDl.Visible = False
                         If TaskbarManager.IsPlatformSupported Then
