@@ -83,15 +83,15 @@ Public Class PublicFcts
                 ' The first part still holds the "sc#" prefix, which Substring(3) drops.
                 ' Components are scaled from 0..1 to 0..255. For example, 0.5 gives 127.5, which
                 ' CByte rounds to 128.
-                Dim a As Double = Double.Parse(values(0).Substring(3))
-                Dim r As Double = Double.Parse(values(1))
-                Dim g As Double = Double.Parse(values(2))
-                Dim b As Double = Double.Parse(values(3))
+                Dim a As Double = Double.Parse(values(0).Substring(3), CultureInfo.InvariantCulture)
+                Dim r As Double = Double.Parse(values(1), CultureInfo.InvariantCulture)
+                Dim g As Double = Double.Parse(values(2), CultureInfo.InvariantCulture)
+                Dim b As Double = Double.Parse(values(3), CultureInfo.InvariantCulture)
                 Return Color.FromArgb(CByte(a * 255), CByte(r * 255), CByte(g * 255), CByte(b * 255))
             ElseIf values.Length = 3 Then
-                Dim r As Double = Double.Parse(values(0).Substring(3))
-                Dim g As Double = Double.Parse(values(1))
-                Dim b As Double = Double.Parse(values(2))
+                Dim r As Double = Double.Parse(values(0).Substring(3), CultureInfo.InvariantCulture)
+                Dim g As Double = Double.Parse(values(1), CultureInfo.InvariantCulture)
+                Dim b As Double = Double.Parse(values(2), CultureInfo.InvariantCulture)
                 Return Color.FromArgb(255, CByte(r * 255), CByte(g * 255), CByte(b * 255))
             Else
                 If throwOnFail Then
@@ -101,8 +101,11 @@ Public Class PublicFcts
                 End If
             End If
         End If
-        ' Text starting with neither '#' nor "sc#" ends here as Color.Empty, even when throwOnFail
-        ' is True.
+        ' Text starting with neither '#' nor "sc#" ends here: FormatException when throwOnFail
+        ' is True, otherwise Color.Empty.
+        If throwOnFail Then
+            Throw New FormatException([String].Format("The {0} string passed in the c argument is not a recognized Color format.", c))
+        End If
         Return Color.Empty
     End Function
 
