@@ -664,12 +664,12 @@ Partial Public Class GameEditorForm
     End Sub
 
     ''' <summary>
-    ''' Both '.' and ',' become the current UI culture's decimal separator. With "," as the
+    ''' Both '.' and ',' become the current culture's decimal separator. With "," as the
     ''' separator, a typed "." is entered as ",".
     ''' </summary>
     Private Sub KNumericUpDownInitPrice_KeyPress(sender As Object, e As KeyPressEventArgs) Handles KNumericUpDownInitPrice.KeyPress
         If e.KeyChar.Equals("."c) OrElse e.KeyChar.Equals(","c) Then
-            e.KeyChar = System.Globalization.CultureInfo.CurrentUICulture.NumberFormat.NumberDecimalSeparator.ToCharArray()(0)
+            e.KeyChar = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator.ToCharArray()(0)
         End If
     End Sub
 

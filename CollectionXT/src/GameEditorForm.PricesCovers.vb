@@ -9,15 +9,15 @@ Partial Public Class GameEditorForm
     'Nombre Kdecimalbox
     Private Sub KNumericUpDownPurchasePrice_KeyPress(sender As Object, e As KeyPressEventArgs) Handles KNumericUpDownPurchasePrice.KeyPress
         If e.KeyChar.Equals("."c) OrElse e.KeyChar.Equals(","c) Then
-            ' Either '.' or ',' is turned into the first character of the current UI culture's
+            ' Either '.' or ',' is turned into the first character of the current culture's
             ' decimal separator, so both keys type the separator the box expects. For example, on
             ' a culture that uses ',' a typed '.' becomes ','.
-            e.KeyChar = System.Globalization.CultureInfo.CurrentUICulture.NumberFormat.NumberDecimalSeparator.ToCharArray()(0)
+            e.KeyChar = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator.ToCharArray()(0)
         End If
     End Sub
     Private Sub KNumericUpDownLowestPrice_KeyPress(sender As Object, e As KeyPressEventArgs) Handles KNumericUpDownLowestPrice.KeyPress
         If e.KeyChar.Equals("."c) OrElse e.KeyChar.Equals(","c) Then
-            e.KeyChar = System.Globalization.CultureInfo.CurrentUICulture.NumberFormat.NumberDecimalSeparator.ToCharArray()(0)
+            e.KeyChar = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator.ToCharArray()(0)
         End If
     End Sub
 
