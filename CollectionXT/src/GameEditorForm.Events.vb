@@ -483,6 +483,7 @@ Partial Public Class GameEditorForm
                     ' The same stream is decoded twice, each time into a copy resized for one
                     ' picture box.
                     KPictureBoxFrontCover.Image = PublicFcts.GetResizedImage(DirectCast(Image.FromStream(ms), Bitmap), KPictureBoxFrontCover.Width, KPictureBoxFrontCover.Height)
+                    ms.Position = 0
                     KSimpleCover.Image = PublicFcts.GetResizedImage(DirectCast(Image.FromStream(ms), Bitmap), KSimpleCover.Width, KSimpleCover.Height)
                 End Using
             End If
