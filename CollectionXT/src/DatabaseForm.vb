@@ -13,7 +13,7 @@ Public Class DatabaseForm
 
         ' Add any initialization after the InitializeComponent() call.
         AllowFormChrome = Options.Instance.UseFormChrome
-        If (Not AllowFormChrome) AndAlso Environment.OSVersion.Version.Major >= 8 Then 'Windows >=8, form without chrome
+        If (Not AllowFormChrome) AndAlso Environment.OSVersion.Version >= New Version(6, 2) Then 'Windows >=8, form without chrome
             KryptonGroup1.StateCommon.Border.DrawBorders = ComponentFactory.Krypton.Toolkit.PaletteDrawBorders.None
         End If
     End Sub

@@ -50,7 +50,7 @@ Public Class ImportForm
     isFormShown = False
     ' Ajouter une initialisation quelconque apr√®s l'appel InitializeComponent().
     Me.AllowFormChrome = Options.Instance.UseFormChrome
-    If Not Me.AllowFormChrome AndAlso Environment.OSVersion.Version.Major >= 8 Then
+    If Not Me.AllowFormChrome AndAlso Environment.OSVersion.Version >= New Version(6, 2) Then
       Me.KryptonGroup1.StateCommon.Border.DrawBorders = 0
     End If
 

@@ -23,7 +23,7 @@ Public Class ImportSteamWizard
         Me.AllowFormChrome = Options.Instance.UseFormChrome
 
         If Not Me.AllowFormChrome Then
-            If Environment.OSVersion.Version.Major >= 8 Then
+            If Environment.OSVersion.Version >= New Version(6, 2) Then
                 KryptonGroup1.StateCommon.Border.DrawBorders = PaletteDrawBorders.None
             End If
         End If

@@ -20,7 +20,7 @@ Public Class ImportXboxWizard
     Private Sub ImportSteamWizard_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         AllowFormChrome = Options.Instance.UseFormChrome
 
-        If AllowFormChrome = False AndAlso Environment.OSVersion.Version.Major >= 8 Then
+        If AllowFormChrome = False AndAlso Environment.OSVersion.Version >= New Version(6, 2) Then
             KryptonGroup1.StateCommon.Border.DrawBorders = Krypton.Toolkit.PaletteDrawBorders.None
         End If
 

@@ -15,7 +15,7 @@ Partial Public Class SettingsForm
         ' UseFormChrome is read only here, so a change made in this dialog shows only after a
         ' restart.
         AllowFormChrome = Options.Instance.UseFormChrome
-        If Not AllowFormChrome AndAlso Environment.OSVersion.Version.Major >= 8 Then
+        If Not AllowFormChrome AndAlso Environment.OSVersion.Version >= New Version(6, 2) Then
             KryptonGroup1.StateCommon.Border.DrawBorders = Nothing
         End If
 
@@ -33,7 +33,7 @@ Partial Public Class SettingsForm
         InitializeComponent()
 
         AllowFormChrome = Options.Instance.UseFormChrome
-        If Not AllowFormChrome AndAlso Environment.OSVersion.Version.Major >= 8 Then
+        If Not AllowFormChrome AndAlso Environment.OSVersion.Version >= New Version(6, 2) Then
             KryptonGroup1.StateCommon.Border.DrawBorders = Nothing
         End If
 
