@@ -281,6 +281,7 @@ Partial Class BackupForm
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonGroup1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
         Me.MaximizeBox = False
         Me.Name = "BackupForm"
         Me.ShowInTaskbar = False

@@ -242,6 +242,7 @@ Partial Class CloudSynchronizationForm
         Me.ClientSize = New System.Drawing.Size(835, 513)
         Me.Controls.Add(Me.KryptonGroup1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
         Me.Name = "CloudSynchronizationForm"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent

@@ -392,6 +392,7 @@ Partial Class CrashForm
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonGroup1)
+        Me.KeyPreview = True
         Me.Name = "CrashForm"
         Me.ShowInTaskbar = False
         Me.TopMost = True

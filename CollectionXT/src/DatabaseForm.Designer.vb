@@ -186,6 +186,7 @@ Partial Class DatabaseForm
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonGroup1)
+        Me.KeyPreview = True
         Me.Name = "DatabaseForm"
         Me.ShowInTaskbar = False
         CType(Me.KryptonGroup1.Panel, System.ComponentModel.ISupportInitialize).EndInit()

@@ -334,6 +334,7 @@ Partial Class GenericItemEditorForm
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonGroup1)
+        Me.KeyPreview = True
         Me.Name = "GenericItemEditorForm"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False

@@ -309,6 +309,7 @@ Partial Class ImportForm
     resources.ApplyResources(Me, "$this")
     Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
     Me.Controls.Add(Me.KryptonGroup1)
+    Me.KeyPreview = True
     Me.Name = "ImportForm"
     CType(Me.KryptonGroup1.Panel, System.ComponentModel.ISupportInitialize).EndInit()
     Me.KryptonGroup1.Panel.ResumeLayout(False)

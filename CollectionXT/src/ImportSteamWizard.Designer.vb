@@ -216,6 +216,7 @@ Partial Class ImportSteamWizard
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonGroup1)
+        Me.KeyPreview = True
         Me.Name = "ImportSteamWizard"
         Me.KWizardSteam.ResumeLayout(False)
         CType(Me.KSteamWizardPFinish, System.ComponentModel.ISupportInitialize).EndInit()

@@ -213,6 +213,7 @@ Partial Class ImportXboxWizard
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonGroup1)
+        Me.KeyPreview = True
         Me.Name = "ImportXboxWizard"
         Me.KWizardSteam.ResumeLayout(False)
         CType(Me.KSteamWizardPProfile, System.ComponentModel.ISupportInitialize).EndInit()

@@ -310,6 +310,7 @@ Partial Class ListEditorForm
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonGroup2)
+        Me.KeyPreview = True
         Me.Name = "ListEditorForm"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False

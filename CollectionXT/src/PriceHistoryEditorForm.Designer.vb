@@ -200,6 +200,7 @@ Partial Class PriceHistoryEditorForm
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonGroup1)
+        Me.KeyPreview = True
         Me.Name = "PriceHistoryEditorForm"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False

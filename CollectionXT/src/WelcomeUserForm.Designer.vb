@@ -474,6 +474,7 @@ Partial Class WelcomeUserForm
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.KryptonWizard1)
+        Me.KeyPreview = True
         Me.Name = "WelcomeUserForm"
         Me.ShowIcon = False
         Me.KryptonWizard1.ResumeLayout(False)
