@@ -110,7 +110,7 @@ Public Class ImportXboxWizard
                 xboxParams.IdPlatform = -1
             End If
 
-            If KCheckBoxSeekData.Checked Then
+            If KCheckBoxSeekData.Checked AndAlso KComboGamesProvider.SelectedIndex >= 0 Then
                 xboxParams.UpdateDataFromProvider = True
                 xboxParams.Provider = CType(KComboGamesProvider.Items(KComboGamesProvider.SelectedIndex), Krypton.Toolkit.KryptonListItem).Tag
             Else
