@@ -99,6 +99,16 @@ Public Class EditingTests
         DataManager.Instance.DeleteGame(g)
         Assert.DoesNotContain(g, DataManager.Instance.PGameList)
         Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM Game WHERE Name=@v", name))
+
+        ' A deleted DLC no longer counts in its base game's total price and price per hour.
+        Dim baseGame As New Game With {.Name = Unique("Base"), .Description = "", .PurchasePrice = 20, .IsPurchased = True}
+        DataManager.Instance.CreateGame(baseGame)
+        Dim dlc As New Game With {.Name = Unique("Dlc"), .Description = "", .PurchasePrice = 5, .IdDLC = baseGame.Id}
+        DataManager.Instance.CreateGame(dlc)
+        Assert.Equal(25D, baseGame.PurchasePriceParent)
+        DataManager.Instance.DeleteGame(dlc)
+        Assert.Equal(20D, baseGame.PurchasePriceParent)
+        Assert.Equal(20D, baseGame.PricePerHour)
     End Sub
 
     ''' <summary>

@@ -7,11 +7,6 @@ Partial Public NotInheritable Class DataManager
 
     Public Sub DeleteGame(g As Game)
 
-        ' This runs before the database delete and while g is still in PGameList, which is only
-        ' updated at the end of this method.
-        UpdateInMemoryFields(g)
-        UpdateTotals(EnumCollectionType.Game)
-
         ' The game row and its tag and genre links are removed in one transaction. If any
         ' statement throws before Commit, disposing the uncommitted transaction rolls all of them
         ' back, and no file is touched.
@@ -92,6 +87,9 @@ Partial Public NotInheritable Class DataManager
 
         ' The null-conditional means no error is raised when the list is not loaded.
         PGameList?.Remove(g)
+        ' Run once g is out of PGameList, so that its base game and the totals no longer count it.
+        UpdateInMemoryFields(g)
+        UpdateTotals(EnumCollectionType.Game)
     End Sub
 
     Sub DeletePlatform(p As Platform)
@@ -238,6 +236,9 @@ Partial Public NotInheritable Class DataManager
             'update in-memory data of the base game
             baseGame.PurchasePriceParent = baseGame.PurchasePrice
             baseGame.TimePlayedParent = baseGame.TimePlayed
+            ' Its own figures first, which stand when it has no DLC left (its last one deleted).
+            UpdatePricePerHour(baseGame)
+            UpdateProfitability(baseGame)
         End If
 
         'Update parent including time and price
@@ -249,7 +250,7 @@ Partial Public NotInheritable Class DataManager
                 baseGame.PurchasePriceParent += dlc.PurchasePrice
                 baseGame.TimePlayedParent += dlc.TimePlayed
                 ' These run once per DLC, so the last pass uses the full totals. When the base
-                ' game has no DLC they are not called here at all.
+                ' game has no DLC they are not called in this loop.
                 UpdatePricePerHour(baseGame)
                 UpdateProfitability(baseGame)
                 ' DLC entries carry zero profitability and price per hour. The aggregated figures
