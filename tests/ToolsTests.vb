@@ -71,6 +71,9 @@ Public Class ToolsTests
         Using f As New DatabaseForm()
             f.Show()
             Find(Of Button)(f, "KBtnCompress").PerformClick()
+            ' A second click while it runs, and a thumbnail rebuild beside it: each wait form goes.
+            Find(Of Button)(f, "KBtnCompress").PerformClick()
+            Find(Of Button)(f, "KBtnRebuildThumbnails").PerformClick()
             Pump(Function() Options.Instance.LastDBCompactedDate <> 0 AndAlso Not Application.OpenForms.OfType(Of WaitingForm)().Any())
             Assert.Equal(0L, freePages())
             Assert.Equal(Date.Today, Date.FromBinary(Options.Instance.LastDBCompactedDate).Date)

@@ -4,6 +4,7 @@ Imports Microsoft.WindowsAPICodePack.Taskbar
 
 Public Class DatabaseForm
     Dim waitForm As WaitingForm
+    Dim thumbsWaitForm As WaitingForm
 
     Public DatabaseActions As List(Of ActionsAfterFormClosed)
 
@@ -77,11 +78,12 @@ Public Class DatabaseForm
     End Sub
 
     Private Sub KBtnCompress_Click(sender As Object, e As EventArgs) Handles KBtnCompress.Click
+        ' The wait form is modeless, so the button can be clicked again while a compaction runs.
+        If BackgroundWorkerCompact.IsBusy Then Return
         waitForm = New WaitingForm()
 
-        ' The wait form is shown only after the worker has started. Both workers share the
-        ' waitForm field, and each completed handler closes whichever form it holds at that
-        ' moment.
+        ' The wait form is shown only after the worker has started. Each worker has its own wait
+        ' form field, which its completed handler closes.
         BackgroundWorkerCompact.RunWorkerAsync()
         waitForm.Show()
         waitForm.BringToFront()
@@ -132,15 +134,16 @@ Public Class DatabaseForm
     End Sub
 
     Private Sub KBtnRebuildThumbnails_Click(sender As Object, e As EventArgs) Handles KBtnRebuildThumbnails.Click
-        waitForm = New WaitingForm()
+        If BackgroundWorkerThumbs.IsBusy Then Return
+        thumbsWaitForm = New WaitingForm()
         ' The taskbar progress API is only called where the platform supports it.
         If TaskbarManager.IsPlatformSupported Then
             TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.Indeterminate)
         End If
 
         BackgroundWorkerThumbs.RunWorkerAsync()
-        waitForm.Show()
-        waitForm.BringToFront()
+        thumbsWaitForm.Show()
+        thumbsWaitForm.BringToFront()
     End Sub
 
     Private Sub BackgroundWorkerThumbs_DoWork(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorkerThumbs.DoWork
@@ -156,8 +159,8 @@ Public Class DatabaseForm
             TaskbarManager.Instance.SetProgressState(TaskbarProgressBarState.NoProgress)
         End If
 
-        waitForm.Close()
-        waitForm.Dispose()
+        thumbsWaitForm.Close()
+        thumbsWaitForm.Dispose()
     End Sub
 
     Private Sub DatabaseForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
