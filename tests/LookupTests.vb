@@ -89,8 +89,8 @@ Public Class LookupTests
         Assert.Equal("KryptonPageParsers", page)
     End Sub
 
-    ''' <summary>Shows the import form, waits for the fetched rows, presses Start and waits for the run to end.</summary>
-    Private Shared Function Import(params As ImportParameters, rows As Integer) As List(Of CollectionXTImportGame)
+    ''' <summary>Shows the import form, waits for the fetched rows, presses Start (then whileRunning) and waits for the run to end.</summary>
+    Private Shared Function Import(params As ImportParameters, rows As Integer, Optional whileRunning As Action(Of DataGridView) = Nothing) As List(Of CollectionXTImportGame)
         Using f As New ImportForm(params)
             f.Show()
             Dim grid = Find(Of DataGridView)(f, "KryptonDataGridView1")
@@ -98,6 +98,7 @@ Public Class LookupTests
             Pump(Function() grid.Rows.Count = rows AndAlso start.Enabled)
             Dim games = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.Tag, CollectionXTImportGame)).ToList()
             start.PerformClick()
+            whileRunning?.Invoke(grid)
             Pump(Function() start.Text = LangManager.Instance.GetString("Start"))
             f.Close()
             Return games
@@ -111,7 +112,15 @@ Public Class LookupTests
         p.SteamProfileId = "testgamer"
         p.UpdateSteamTag = True
         p.Provider = GameProviders.TheGamesDB
-        Dim rows = Import(p, 4)
+        ' Update and Remove clicked while the import runs: no second run, no row taken out.
+        Dim rows = Import(p, 4, Sub(grid)
+                                    Dim click = Sub(column As String, row As Integer) GetType(DataGridView).
+                                        GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                        Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
+                                    grid.Rows(0).Selected = True
+                                    click("ColumnUpdate", 0)
+                                    click("ColumnRemove", 3)
+                                End Sub)
         Assert.Equal(CInt(EditAddType.ADD), rows.Single(Function(r) r.Name = "Portal 2").importType)
         Assert.Equal(CInt(EditAddType.EDIT), rows.Single(Function(r) r.Name = "Stardew Valley").importType)
 
@@ -123,6 +132,14 @@ Public Class LookupTests
         Dim stardew = DataManager.Instance.PGameList.Single(Function(g) g.Name = "Stardew Valley")
         Assert.Equal(TimeSpan.FromHours(40), stardew.TimePlayed)
         Assert.Equal("413150", stardew.IdSteam)
+
+        ' A private profile: the error is logged and the form is ready for another try.
+        p.SteamProfileId = "hiddengamer"
+        Using f As New ImportForm(p)
+            f.Show()
+            Pump(Function() Find(Of Button)(f, "KBtnProcess").Enabled)
+            Assert.Contains("This profile is private.", FindControl(Of RichTextBox)(f).Text)
+        End Using
     End Sub
 
     <Fact>

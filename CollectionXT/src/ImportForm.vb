@@ -365,7 +365,17 @@ Public Class ImportForm
         End Try
 
       Case SyncOperation.GetSteamGames
-        Dim gGames As IEnumerable(Of SteamGame) = Await (New SteamDB()).GetGamesAsync(CType(m_ImportParameters, SteamImportParameters).SteamProfileId)
+        Dim gGames As IEnumerable(Of SteamGame)
+        ' A failed fetch (network down, private profile) is logged as for Xbox, and the run ends.
+        Try
+          gGames = Await (New SteamDB()).GetGamesAsync(CType(m_ImportParameters, SteamImportParameters).SteamProfileId)
+        Catch ex As Exception
+          If Microsoft.WindowsAPICodePack.Taskbar.TaskbarManager.IsPlatformSupported Then
+            Microsoft.WindowsAPICodePack.Taskbar.TaskbarManager.Instance.SetProgressState(Microsoft.WindowsAPICodePack.Taskbar.TaskbarProgressBarState.Error)
+          End If
+          AddLine(DateTime.Now.ToString + " - " + ex.Message, Color.Red)
+          Exit Select
+        End Try
         Dim count As Integer = 0
         Dim countUpdate As Integer = 0
 
@@ -693,6 +703,8 @@ Public Class ImportForm
   End Sub
 
   Private Async Sub KryptonDataGridView1_CellContentClickAsync(sender As Object, e As DataGridViewCellEventArgs) Handles KryptonDataGridView1.CellContentClick
+    ' While a run goes through the rows, a click neither starts a second run nor removes a row.
+    If tasksInProgress Then Return
     ' Remove only takes the row out of the grid. Nothing in the collection changes.
     If e.ColumnIndex = ColumnRemove.Index Then
       KryptonDataGridView1.Rows.RemoveAt(e.RowIndex)
