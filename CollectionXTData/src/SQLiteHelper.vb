@@ -20,6 +20,7 @@ Public Class SQLiteHelper
             id = reader.GetInt32(0)
         End If
         reader.Close()
+        cmd.Dispose()
         Return id
     End Function
 
