@@ -293,17 +293,28 @@ Public Class ToolsTests
         DataManager.Instance.CreatePlatform(New Platform("Restored"))
         Dim zip = Path.Combine(NewFolder(), "backup.zip")
         BackUp(zip, 0)
+        ' A folder entry, as a backup of an empty folder holds: made in the data folder, not the current one.
+        Using archive = ZipFile.Open(zip, ZipArchiveMode.Update)
+            archive.CreateEntry("Layouts/")
+        End Using
         DataManager.Instance.DeletePlatform(DataManager.Instance.PPlatformList.Single(Function(p) p.Name = "Restored"))
 
-        Using main = OpenMainForm()
-            Dim local = RibbonButton(main, "Restore").KryptonContextMenu.Items.OfType(Of KryptonContextMenuItems)().
-                SelectMany(Function(i) i.Items.OfType(Of KryptonContextMenuItem)()).Single(Function(i) i.Text = "Local")
-            OnDialogs(Sub(d) ChooseFile(d, zip), Sub(d) Press(d, "Yes"), Sub(d) Press(d, "OK"))
-            local.PerformClick()
-            Assert.True(main.ToRestart)
-        End Using
+        Dim current = Environment.CurrentDirectory, elsewhere = NewFolder()
+        Environment.CurrentDirectory = elsewhere
+        Try
+            Using main = OpenMainForm()
+                Dim local = RibbonButton(main, "Restore").KryptonContextMenu.Items.OfType(Of KryptonContextMenuItems)().
+                    SelectMany(Function(i) i.Items.OfType(Of KryptonContextMenuItem)()).Single(Function(i) i.Text = "Local")
+                OnDialogs(Sub(d) ChooseFile(d, zip), Sub(d) Press(d, "Yes"), Sub(d) Press(d, "OK"))
+                local.PerformClick()
+                Assert.True(main.ToRestart)
+            End Using
+        Finally
+            Environment.CurrentDirectory = current
+        End Try
         Restart()
         Assert.Contains(DataManager.Instance.PPlatformList, Function(p) p.Name = "Restored")
+        Assert.Empty(Directory.GetDirectories(elsewhere))
     End Sub
 
     <Fact>

@@ -203,7 +203,7 @@ Partial Public Class MainForm
                         Else
                             ' An empty Name marks a directory entry in the archive.
                             If file.Name = "" Then
-                                Directory.CreateDirectory(Path.GetDirectoryName(file.FullName))
+                                Directory.CreateDirectory(targetPath)
                             Else
                                 ' Thumbnail caches in the archive are never written out.
                                 If Not file.Name.ToLower.Equals("thumbs.db") Then
