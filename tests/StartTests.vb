@@ -157,6 +157,15 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ASplashClosedRightAfterItIsShownGoes()
+        SplashScreenManager.ShowForm(TypeOfSplash.SplashForm, "")
+        SplashScreenManager.CloseSplashScreen()
+        Dim later = Date.Now.AddSeconds(3)
+        Pump(Function() Date.Now > later)
+        Assert.Empty(Application.OpenForms.OfType(Of SplashScreenForm)())
+    End Sub
+
+    <Fact>
     Public Sub TheAboutButtonShowsTheVersion()
         Dim seen As String = Nothing
         RunMainForm({"CollectionXT.exe"}, Sub(f)

@@ -22,6 +22,9 @@ Public NotInheritable Class SplashScreenManager
             ' main form exits.
             splashThread.IsBackground = True
             splashThread.Start()
+            ' CloseSplashScreen and UdpateStatusText hand their calls to the splash thread, so they
+            ' wait until that thread has created the form and owns its handle.
+            Threading.SpinWait.SpinUntil(Function() formBase IsNot Nothing AndAlso formBase.InvokeRequired)
         End If
     End Sub
 
